@@ -1,0 +1,52 @@
+Partial Class FrmBranchCashTransfer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents DtpToDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents DtpFrDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents cboProject As System.Windows.Forms.ComboBox
+    Friend WithEvents ChkPettyCash As System.Windows.Forms.CheckBox
+    Friend WithEvents TxtRemarks As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents CboNode As System.Windows.Forms.ComboBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents TxtTotal As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents CmbParty As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents CboTranType As System.Windows.Forms.ComboBox
+    Friend WithEvents PanMain As System.Windows.Forms.Panel
+    Friend WithEvents CmdAdd As System.Windows.Forms.Button
+    Friend WithEvents CmdExit As System.Windows.Forms.Button
+    Friend WithEvents CmdView As System.Windows.Forms.Button
+    Friend WithEvents CmdSave As System.Windows.Forms.Button
+    Friend WithEvents cmdMaster As System.Windows.Forms.Button
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents CboBranch As System.Windows.Forms.ComboBox
+    Friend WithEvents TxtAmount As System.Windows.Forms.TextBox
+    Friend WithEvents LstAdd As System.Windows.Forms.ListView
+    Friend WithEvents CboCashCounter As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents DtpDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents DataProduct As System.Windows.Forms.DataGridView
+    Friend WithEvents SkTimer As System.Windows.Forms.Timer
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents LblHelp As System.Windows.Forms.Label
+    Friend WithEvents TxtOpAmt As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents LstAddress As System.Windows.Forms.ListView
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents LinklblEdit As System.Windows.Forms.LinkLabel
+    Friend WithEvents ChkOfferRate As System.Windows.Forms.CheckBox
+    Friend WithEvents CboPoNo As System.Windows.Forms.ComboBox
+    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents TxtOPWt As System.Windows.Forms.TextBox
+End Class

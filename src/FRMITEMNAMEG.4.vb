@@ -273,7 +273,7 @@ L10:
         StrInsert = StrInsert & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
 
         StrColumn = StrColumn & "upstaff,"
-        StrInsert = StrInsert & "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+        StrInsert = StrInsert & "" & Val(Trim(MainForm.lblusercode.Text)) & ","
 
         StrColumn = StrColumn & "Node_Id,"
         StrInsert = StrInsert & "'" & Node_Id & "',"

@@ -382,7 +382,7 @@ Public Class FrmAreaLineMasterJewellers
                     End If
                     R = R + 1
                 Loop
-                CMDINSERT.CommandText = "update AreaLineMaster set Transfered=''," & strsql8 & "De='Y',destaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ",detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where AreaLineCode=" & Val(TxtCode.Text)
+                CMDINSERT.CommandText = "update AreaLineMaster set Transfered=''," & strsql8 & "De='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where AreaLineCode=" & Val(TxtCode.Text)
                 CMDINSERT.ExecuteNonQuery()
             End If
             With Msf
@@ -418,7 +418,7 @@ Public Class FrmAreaLineMasterJewellers
                         StrColumn = StrColumn & "uptime,"
                         StrInsert = StrInsert & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                         StrColumn = StrColumn & "upstaff"
-                        StrInsert = StrInsert & "'" & Replace(Trim(frmSKSUNMAIN.LBLUSERNAME.Text), "'", "''") & "'"
+                        StrInsert = StrInsert & "'" & Replace(Trim(MainForm.LBLUSERNAME.Text), "'", "''") & "'"
                         CMDINSERT.CommandText = "insert into AreaLineMaster(" & StrColumn & ") values (" & StrInsert & ")"
                         CMDINSERT.ExecuteNonQuery()
                     End If
@@ -625,7 +625,7 @@ Save_Err:
             Loop
             ' Delete marks the line's rows with De='Y' using the same SET list as an edit; no row
             ' is removed.
-            strsql7 = "update AreaLineMaster set Transfered=''," & strsql8 & "De='Y',destaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ",detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where AreaLineCode=" & Val(TxtCode.Text)
+            strsql7 = "update AreaLineMaster set Transfered=''," & strsql8 & "De='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where AreaLineCode=" & Val(TxtCode.Text)
             If SKCREATE(strsql7, HeadMainCon) Then
                 CmdView_Click(CmdView, SKClick)
             Else

@@ -22,7 +22,7 @@ Partial Public Class FrmCashCounterReportS
             ' Run = 1 ignores the branch, counter and user selections and keeps only the logged-in
             ' user. Val turns the label into a number before it is compared as text with upstaff,
             ' so "007" becomes '7'.
-            StrStr1 = " AND ISNULL(upstaff,'') = '" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & "'"
+            StrStr1 = " AND ISNULL(upstaff,'') = '" & Val(Trim(MainForm.lblusercode.Text)) & "'"
         Else
             StrStr1 = ""
             ' The combo text is split at the backtick and the code is the part after it: "Main`3"
@@ -40,7 +40,7 @@ Partial Public Class FrmCashCounterReportS
                 ' other company it falls back to the logged-in user.
                 If UCase(Trim(conset.compcode)) = "SRR90" Or UCase(Trim(conset.compcode)) = "SRR91" Or UCase(Trim(conset.compcode)) = "SRR92" Or UCase(Trim(conset.compcode)) = "SRRAC" Or UCase(Trim(conset.compcode)) = "SRRAD" Or UCase(Trim(conset.compcode)) = "SRRB0" Or UCase(Trim(conset.compcode)) = "SRRAE" Or UCase(Trim(conset.compcode)) = "SRRAV" Or UCase(Trim(conset.compcode)) = "SRRA9" Or UCase(Trim(conset.compcode)) = "SRR50" Then
                 Else
-                    StrStr1 = StrStr1 & " AND ISNULL(upstaff,'') = '" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & "'"
+                    StrStr1 = StrStr1 & " AND ISNULL(upstaff,'') = '" & Val(Trim(MainForm.lblusercode.Text)) & "'"
                 End If
             End If
         End If
@@ -207,7 +207,7 @@ Partial Public Class FrmCashCounterReportS
             ' ORDER BY keys are the same on every row, so the rows are ordered by CardAmount
             ' descending.
             StrStr = "select '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' RDate,"
-            StrStr = StrStr & "(Select Top 1 OperName from " & conset.MAINDB & ".Dbo.Operator  with (nolock) where oper_code=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ") cashcountercode,CardAmount,sum(Pieces) Pieces,sum(Amount) Amount,"
+            StrStr = StrStr & "(Select Top 1 OperName from " & conset.MAINDB & ".Dbo.Operator  with (nolock) where oper_code=" & Val(Trim(MainForm.lblusercode.Text)) & ") cashcountercode,CardAmount,sum(Pieces) Pieces,sum(Amount) Amount,"
             StrStr = StrStr & "'PAY OUT' flag from CardTrans  with (nolock) where RDate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and isnull(de,'')<>'Y'  " & StrStr1 & " AND RECISS='I' group by RecIss,cardamount order by cashcountercode,rdate,cardamount desc"
             mcntr = conset.SKDATA(StrStr, conset.TranCon)
             Do While mcntr.Read
@@ -296,13 +296,13 @@ Partial Public Class FrmCashCounterReportS
             ' The CASH branch and the branch below read the work table back with the to-date as
             ' RDate and the logged-in operator's name as CashCounterCode.
             StrStr = "select Rno,'" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' RDate,"
-            StrStr = StrStr & "(Select Top 1 OperName from " & conset.MAINDB & ".Dbo.Operator  with (nolock) where oper_code=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ") CashCounterCode,Sum(Amount) Amount,(CASE WHEN Sum(Amount)>= 0 THEN 'I' ELSE 'R' END) RECISS,Flag from SKCashCounterReport" & Trim(conset.Node_Id) & "  with (nolock) WHERE FLAG='CASH' group by Flag,Rno  "
+            StrStr = StrStr & "(Select Top 1 OperName from " & conset.MAINDB & ".Dbo.Operator  with (nolock) where oper_code=" & Val(Trim(MainForm.lblusercode.Text)) & ") CashCounterCode,Sum(Amount) Amount,(CASE WHEN Sum(Amount)>= 0 THEN 'I' ELSE 'R' END) RECISS,Flag from SKCashCounterReport" & Trim(conset.Node_Id) & "  with (nolock) WHERE FLAG='CASH' group by Flag,Rno  "
             StrStr = StrStr & "UNION ALL select Rno,'" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' RDate,"
             ' The grouping here is by RecIss, Flag and Rno only, so dates and counters are merged.
             ' A bill prefix whose daily nets had opposite signs keeps one row per tag, so it can
             ' appear twice. RDate is the same constant on every row, so the rows come out in Rno
             ' order.
-            StrStr = StrStr & "(Select Top 1 OperName from " & conset.MAINDB & ".Dbo.Operator  with (nolock) where oper_code=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ") CashCounterCode,Sum(Amount) Amount,RecIss,Flag from SKCashCounterReport" & conset.Node_Id & "  with (nolock) WHERE ISNULL(FLAG,'')<>'CASH' group by RecIss,Flag,Rno order by RDate,Rno"
+            StrStr = StrStr & "(Select Top 1 OperName from " & conset.MAINDB & ".Dbo.Operator  with (nolock) where oper_code=" & Val(Trim(MainForm.lblusercode.Text)) & ") CashCounterCode,Sum(Amount) Amount,RecIss,Flag from SKCashCounterReport" & conset.Node_Id & "  with (nolock) WHERE ISNULL(FLAG,'')<>'CASH' group by RecIss,Flag,Rno order by RDate,Rno"
             mcntr = conset.SKDATA(StrStr, conset.TranCon)
             ' In this section GTot sums CAmount, Tot2 sums DAmount, and Tot1 keeps CAmount minus
             ' DAmount for the Difference row.

@@ -133,7 +133,7 @@ Partial Public Class FrmConversion
                     StrColumn = StrColumn & "upstaff,"
                     ' Here upstaff is written as a number, and a non-numeric user code becomes 0.
                     ' The other methods write it as quoted text.
-                    StrInsert = StrInsert & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                    StrInsert = StrInsert & Val(Trim(MainForm.lblusercode.Text)) & ","
 
                     StrColumn = StrColumn & "de"
                     StrInsert = StrInsert & "'N'"
@@ -214,7 +214,7 @@ ERRH:
                         StrColumn = StrColumn & "uptime,"
                         StrInsert = StrInsert & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                         StrColumn = StrColumn & "upstaff"
-                        StrInsert = StrInsert & "'" & Replace(Trim(frmSKSUNMAIN.lblusercode.Text), "'", "''") & "'"
+                        StrInsert = StrInsert & "'" & Replace(Trim(MainForm.lblusercode.Text), "'", "''") & "'"
 Error_Handler:
                         On Error GoTo 0
                         Rs.Close()
@@ -294,7 +294,7 @@ SKIP:
                             StrColumn = StrColumn & "uptime,"
                             StrInsert = StrInsert & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                             StrColumn = StrColumn & "upstaff"
-                            StrInsert = StrInsert & "'" & Replace(Trim(frmSKSUNMAIN.lblusercode.Text), "'", "''") & "'"
+                            StrInsert = StrInsert & "'" & Replace(Trim(MainForm.lblusercode.Text), "'", "''") & "'"
 Error_Handler:
                             On Error GoTo 0
                             Rs.Close()

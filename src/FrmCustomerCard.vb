@@ -568,7 +568,7 @@ Begin2:
             StrColumn = StrColumn & "Edidated="
             StrColumn = StrColumn & "'" & Now.ToString("dd/MMM/yyyy") & "',"
             StrColumn = StrColumn & "Edistaff="
-            StrColumn = StrColumn & "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+            StrColumn = StrColumn & "" & Val(Trim(MainForm.lblusercode.Text)) & ","
             StrColumn = StrColumn & "Editime="
             ' Hour, minute and second are not zero-padded, so 9:05:03 is stored as 9:5:3.
             StrColumn = StrColumn & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
@@ -602,7 +602,7 @@ Begin2:
             StrInsert = StrInsert & "'" & Now.ToString("dd/MMM/yyyy") & "',"
 
             StrColumn = StrColumn & "upstaff,"
-            StrInsert = StrInsert & "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+            StrInsert = StrInsert & "" & Val(Trim(MainForm.lblusercode.Text)) & ","
 
             StrColumn = StrColumn & "uptime,"
             StrInsert = StrInsert & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
@@ -646,7 +646,7 @@ Begin3:
             StrInsert = StrInsert & "'" & Now.ToString("dd/MMM/yyyy") & "',"
 
             StrColumn = StrColumn & "upstaff,"
-            StrInsert = StrInsert & "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+            StrInsert = StrInsert & "" & Val(Trim(MainForm.lblusercode.Text)) & ","
 
             StrColumn = StrColumn & "uptime,"
             StrInsert = StrInsert & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"

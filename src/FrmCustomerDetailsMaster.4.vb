@@ -216,7 +216,7 @@ Partial Public Class FrmCustomerDetailsMaster
                 StrInsert += "'" & Now.ToString("dd/MMM/yyyy") & "',"
 
                 StrColumn += "upstaff,"
-                StrInsert += "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                StrInsert += "" & Val(Trim(MainForm.lblusercode.Text)) & ","
 
                 StrColumn += "uptime,"
                 ' The time is not zero padded, so 9 h 5 min 7 s is stored as '9:5:7'.
@@ -356,7 +356,7 @@ Partial Public Class FrmCustomerDetailsMaster
                     StrInsert = StrInsert + "'" & Now.ToString("dd/MMM/yyyy") & "',"
 
                     StrColumn = StrColumn + "upstaff,"
-                    StrInsert = StrInsert + "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                    StrInsert = StrInsert + "" & Val(Trim(MainForm.lblusercode.Text)) & ","
 
                     StrColumn = StrColumn + "Node_ID,"
                     StrInsert = StrInsert + "'" & EscapeQuotes(Trim(Node_Id)) & "',"
@@ -431,7 +431,7 @@ Partial Public Class FrmCustomerDetailsMaster
                             PStrInsert = PStrInsert + "'" & Now.ToString("dd/MMM/yyyy") & "',"
 
                             PStrColumn = PStrColumn + "upstaff,"
-                            PStrInsert = PStrInsert + "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                            PStrInsert = PStrInsert + "" & Val(Trim(MainForm.lblusercode.Text)) & ","
 
                             PStrColumn = PStrColumn + "uptime,"
                             PStrInsert = PStrInsert + "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
@@ -534,7 +534,7 @@ Partial Public Class FrmCustomerDetailsMaster
                 StrColumn = StrColumn + "de='N',"
 
                 StrColumn = StrColumn + "Edistaff="
-                StrColumn = StrColumn + "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                StrColumn = StrColumn + "" & Val(Trim(MainForm.lblusercode.Text)) & ","
 
                 If UCase(Trim(conset.compcode)) = "SRR59" Then
                     StrColumn = StrColumn + "MemberNo='" & EscapeQuotes(UCase(Trim(TxtMemberNo.Text))) & "',"
@@ -591,7 +591,7 @@ Partial Public Class FrmCustomerDetailsMaster
                 ' Existing family rows are marked De = 'Y' rather than removed. The loop below
                 ' then re-inserts every non-blank grid row, so after an edit the rows with De =
                 ' 'N' match the grid.
-                Scmd.CommandText = "update CustomerDetails set De='Y',Transfered='',BckUp='',DeDated='" & Now.ToString("dd/MMM/yyyy") & "',DeTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',DeStaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & " where cuscode=" & Ecuscode
+                Scmd.CommandText = "update CustomerDetails set De='Y',Transfered='',BckUp='',DeDated='" & Now.ToString("dd/MMM/yyyy") & "',DeTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',DeStaff=" & Val(Trim(MainForm.lblusercode.Text)) & " where cuscode=" & Ecuscode
                 Scmd.ExecuteNonQuery()
 
                 If conset.ReturnSet = "SAVINGSPROPOSED" Then
@@ -611,7 +611,7 @@ Partial Public Class FrmCustomerDetailsMaster
                     StrInsert = StrInsert + "'" & Now.ToString("dd/MMM/yyyy") & "',"
 
                     StrColumn = StrColumn + "upstaff,"
-                    StrInsert = StrInsert + "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                    StrInsert = StrInsert + "" & Val(Trim(MainForm.lblusercode.Text)) & ","
 
                     StrColumn = StrColumn + "Node_ID,"
                     StrInsert = StrInsert + "'" & EscapeQuotes(Trim(Node_Id)) & "',"
@@ -684,7 +684,7 @@ Partial Public Class FrmCustomerDetailsMaster
                             PStrInsert = PStrInsert + "'" & Now.ToString("dd/MMM/yyyy") & "',"
 
                             PStrColumn = PStrColumn + "upstaff,"
-                            PStrInsert = PStrInsert + "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                            PStrInsert = PStrInsert + "" & Val(Trim(MainForm.lblusercode.Text)) & ","
 
                             PStrColumn = PStrColumn + "uptime,"
                             PStrInsert = PStrInsert + "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"

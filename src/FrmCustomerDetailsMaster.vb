@@ -170,7 +170,7 @@ Partial Public Class FrmCustomerDetailsMaster
             StrColumn = StrColumn + "detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
             ' Val returns 0 when the label is blank or not numeric, so the staff code is then
             ' saved as 0.
-            StrColumn = StrColumn + "destaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+            StrColumn = StrColumn + "destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ","
             StrColumn = StrColumn + "de='Y'"
 
             ' Both an error and normal completion end up at EndLine1. The branch below uses

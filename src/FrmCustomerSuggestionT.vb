@@ -874,7 +874,7 @@ Public Class FrmCustomerSuggestionT
             ' This is a soft cancel: De='Y' keeps the row in the table, but FillDetails no longer
             ' lists it. The grid row is removed only when the update reports success. The cancel
             ' time is written unpadded, for example "14:3:9".
-            If SKCREATE("Update CustomerSuggestion Set DelReason='" & Replace(Trim(RepString), "'", "''") & "',Active='N',De='Y',Destaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where Rno=" & Val(Msf(Msf.Row, "Rno")), TranCon) Then
+            If SKCREATE("Update CustomerSuggestion Set DelReason='" & Replace(Trim(RepString), "'", "''") & "',Active='N',De='Y',Destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where Rno=" & Val(Msf(Msf.Row, "Rno")), TranCon) Then
                 Msf.RemoveItem(Msf.Row)
             Else
                 MsgMessage = "No Record Cancel"
@@ -1084,7 +1084,7 @@ Public Class FrmCustomerSuggestionT
             StrField = StrField & "updated,"
             StrValue = StrValue & "'" & Now.ToString("dd/MMM/yyyy") & "',"
             StrField = StrField & "upstaff,"
-            StrValue = StrValue & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+            StrValue = StrValue & Val(Trim(MainForm.lblusercode.Text)) & ","
             StrField = StrField & "uptime,"
             ' Time parts are not zero-padded, so 9:05:07 is stored as "9:5:7".
             StrValue = StrValue & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"

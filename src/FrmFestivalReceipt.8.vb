@@ -42,10 +42,10 @@ Partial Public Class FrmFestivalReceipt
             End If
         ElseIf (e.KeyCode = Keys.Delete) Then
             ' A blank or non-numeric user code gives Val = 0 and is refused.
-            If Val(Trim(frmSKSUNMAIN.lblusercode.Text)) = 0 Then
+            If Val(Trim(MainForm.lblusercode.Text)) = 0 Then
                 MsgBox("Invalid User") : Exit Sub
             End If
-            If SKAccess("SK20", Val(Trim(frmSKSUNMAIN.lblusercode.Text))) = False Then
+            If SKAccess("SK20", Val(Trim(MainForm.lblusercode.Text))) = False Then
                 MsgBox("You are not Authorised") : Exit Sub
             End If
             With MsfView
@@ -69,10 +69,10 @@ Partial Public Class FrmFestivalReceipt
                     ' Rows are marked with de = 'Y' and the reason, date, staff and time are
                     ' stored, not removed. DeTime has no zero padding, so 9:05:07 is stored as
                     ' "9:5:7".
-                    If SKCREATE("Update Collection  set Transfered='',DelReason='" & Replace(Trim(vReason), "'", "''") & "',de='Y',dedated='" & Now.ToString("dd/MMM/yyyy") & "',DeStaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ",DeTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where refno=" & Val(.Item(.Row, "RefNo") & "") & " and RecIssNo=" & Val(.Item(.Row, "RecIssNo") & "") & " and Branch=" & Val(.Item(.Row, "Branch") & "") & " and YearControl='" & Replace(Trim(.Item(.Row, "YearControl") & ""), "'", "''") & "' and RDate='" & Format(.Item(.Row, "RDate"), "dd/MMM/yyyy") & "' and cashcountercode='" & Replace(Trim(.Item(.Row, "CashCounterCode") & ""), "'", "''") & "' and node_id='" & Replace(Trim(.Item(.Row, "Node_ID") & ""), "'", "''") & "' ", TranCon) = True Then
+                    If SKCREATE("Update Collection  set Transfered='',DelReason='" & Replace(Trim(vReason), "'", "''") & "',de='Y',dedated='" & Now.ToString("dd/MMM/yyyy") & "',DeStaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",DeTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where refno=" & Val(.Item(.Row, "RefNo") & "") & " and RecIssNo=" & Val(.Item(.Row, "RecIssNo") & "") & " and Branch=" & Val(.Item(.Row, "Branch") & "") & " and YearControl='" & Replace(Trim(.Item(.Row, "YearControl") & ""), "'", "''") & "' and RDate='" & Format(.Item(.Row, "RDate"), "dd/MMM/yyyy") & "' and cashcountercode='" & Replace(Trim(.Item(.Row, "CashCounterCode") & ""), "'", "''") & "' and node_id='" & Replace(Trim(.Item(.Row, "Node_ID") & ""), "'", "''") & "' ", TranCon) = True Then
                         ' MemberTrans is updated only after the Collection update succeeds. VFlag
                         ' is set only when both updates return True.
-                        If SKCREATE("Update MemberTrans set Transfered='',DelReason='" & Replace(Trim(vReason), "'", "''") & "',de='Y',dedated='" & Now.ToString("dd/MMM/yyyy") & "',DeStaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ",DeTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(BillTypes,'') in('FE') and refno=" & Val(.Item(.Row, "RefNo") & "") & " and RecIssNo=" & Val(.Item(.Row, "RecIssNo") & "") & " and Branch=" & Val(.Item(.Row, "Branch") & "") & " and YearControl='" & Replace(Trim(.Item(.Row, "YearControl") & ""), "'", "''") & "' and RDate='" & Format(.Item(.Row, "RDate"), "dd/MMM/yyyy") & "' and cashcountercode='" & Replace(Trim(.Item(.Row, "CashCounterCode") & ""), "'", "''") & "' and node_id='" & Replace(Trim(.Item(.Row, "Node_ID") & ""), "'", "''") & "' ", TranCon) = True Then
+                        If SKCREATE("Update MemberTrans set Transfered='',DelReason='" & Replace(Trim(vReason), "'", "''") & "',de='Y',dedated='" & Now.ToString("dd/MMM/yyyy") & "',DeStaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",DeTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(BillTypes,'') in('FE') and refno=" & Val(.Item(.Row, "RefNo") & "") & " and RecIssNo=" & Val(.Item(.Row, "RecIssNo") & "") & " and Branch=" & Val(.Item(.Row, "Branch") & "") & " and YearControl='" & Replace(Trim(.Item(.Row, "YearControl") & ""), "'", "''") & "' and RDate='" & Format(.Item(.Row, "RDate"), "dd/MMM/yyyy") & "' and cashcountercode='" & Replace(Trim(.Item(.Row, "CashCounterCode") & ""), "'", "''") & "' and node_id='" & Replace(Trim(.Item(.Row, "Node_ID") & ""), "'", "''") & "' ", TranCon) = True Then
                             VFlag = True
                         End If
                     End If

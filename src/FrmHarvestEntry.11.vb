@@ -109,7 +109,7 @@ Partial Public Class FrmHarvestEntry
                 End If
                 ' The user code is written as EdiStaff, so 0 or a non-numeric value is refused
                 ' before any update.
-                If Val(Trim(frmSKSUNMAIN.lblusercode.Text)) = 0 Then
+                If Val(Trim(MainForm.lblusercode.Text)) = 0 Then
                     MsgBox("Invalid User")
                     Exit Sub
                 End If
@@ -142,7 +142,7 @@ Partial Public Class FrmHarvestEntry
                     ' The WHERE clause keeps the Flag 'HARV' filter, so once the flag becomes "PB"
                     ' or empty a repeated run on the same row matches nothing and reports "Fail".
                     ' EdiTime is not zero-padded, so 9:05:03 is stored as "9:5:3".
-                    If SKCREATE("Update OutStanding set Flag='" & Trim(logic1) & "',Transfered='',DelReason='" & Replace(Trim(msgstr), "'", "''") & "',Edi='Y',EdiStaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ",EdiTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(Flag,'') in('HARV') and refno=" & Val(MsfReport(MsfReport.Row, "RefNo")) & " and RecIssNo=" & Val(MsfReport(MsfReport.Row, "RecIssNo")) & " and Branch=" & Val(MsfReport(MsfReport.Row, "Branch")) & " and YearControl='" & Replace(Trim(MsfReport(MsfReport.Row, "YearControl")), "'", "''") & "' and RDate='" & Replace(Format(MsfReport(MsfReport.Row, "RDate"), "dd/MMM/yyyy"), "'", "''") & "' and cashcountercode='" & Replace(Trim(MsfReport(MsfReport.Row, "CashCounterCode")), "'", "''") & "' and node_id='" & Replace(Trim(MsfReport(MsfReport.Row, "Node_Id")), "'", "''") & "' ", TranCon) Then logic = True
+                    If SKCREATE("Update OutStanding set Flag='" & Trim(logic1) & "',Transfered='',DelReason='" & Replace(Trim(msgstr), "'", "''") & "',Edi='Y',EdiStaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",EdiTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(Flag,'') in('HARV') and refno=" & Val(MsfReport(MsfReport.Row, "RefNo")) & " and RecIssNo=" & Val(MsfReport(MsfReport.Row, "RecIssNo")) & " and Branch=" & Val(MsfReport(MsfReport.Row, "Branch")) & " and YearControl='" & Replace(Trim(MsfReport(MsfReport.Row, "YearControl")), "'", "''") & "' and RDate='" & Replace(Format(MsfReport(MsfReport.Row, "RDate"), "dd/MMM/yyyy"), "'", "''") & "' and cashcountercode='" & Replace(Trim(MsfReport(MsfReport.Row, "CashCounterCode")), "'", "''") & "' and node_id='" & Replace(Trim(MsfReport(MsfReport.Row, "Node_Id")), "'", "''") & "' ", TranCon) Then logic = True
                     If logic = True Then
                         MsgBox("UpDate Success")
                         ' This re-runs the cmdSummary handler so the grid reflects the row's new

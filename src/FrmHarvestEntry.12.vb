@@ -91,7 +91,7 @@ Partial Public Class FrmHarvestEntry
             End If
             ' The user code is written to EdiStaff, so a blank or non-numeric code stops the
             ' move.
-            If Val(Trim(frmSKSUNMAIN.lblusercode.Text)) = 0 Then
+            If Val(Trim(MainForm.lblusercode.Text)) = 0 Then
                 MsgBox("Invalid User")
                 Exit Sub
             End If
@@ -113,12 +113,12 @@ Partial Public Class FrmHarvestEntry
                 ' including its old Branch, so the whole statement must be built before
                 ' anything changes that row. EdiTime is built from Now.Hour, Now.Minute and
                 ' Now.Second with no padding, so 9:05:07 is stored as "9:5:7".
-                SqlStr58 = "Update Collection  set Branch=" & Val(Trim(Mid(CboFind.Text, InStr(Trim(CboFind.Text), "`") + 1))) & ",Transfered='',DelReason='" & Trim(OldBr) & "',Edi='Y',EdiStaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ",EdiTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where refno=" & Val(MsfReport.Item(MsfReport.Row, "RefNo")) & " and RecIssNo=" & Val(MsfReport.Item(MsfReport.Row, "RecIssNo")) & " and Branch=" & Val(MsfReport.Item(MsfReport.Row, "Branch")) & " and YearControl='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "YearControl")), "'", "''") & "' and RDate='" & Format(MsfReport.Item(MsfReport.Row, "RDate"), "dd/MMM/yyyy") & "' and cashcountercode='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "CashCounterCode")), "'", "''") & "' and node_id='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "Node_Id")), "'", "''") & "' "
+                SqlStr58 = "Update Collection  set Branch=" & Val(Trim(Mid(CboFind.Text, InStr(Trim(CboFind.Text), "`") + 1))) & ",Transfered='',DelReason='" & Trim(OldBr) & "',Edi='Y',EdiStaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",EdiTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where refno=" & Val(MsfReport.Item(MsfReport.Row, "RefNo")) & " and RecIssNo=" & Val(MsfReport.Item(MsfReport.Row, "RecIssNo")) & " and Branch=" & Val(MsfReport.Item(MsfReport.Row, "Branch")) & " and YearControl='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "YearControl")), "'", "''") & "' and RDate='" & Format(MsfReport.Item(MsfReport.Row, "RDate"), "dd/MMM/yyyy") & "' and cashcountercode='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "CashCounterCode")), "'", "''") & "' and node_id='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "Node_Id")), "'", "''") & "' "
                 If SKCREATE(SqlStr58, TranCon) = True Then
                     ' This update runs only after the Collection update reports success. It
                     ' uses the same row key and touches only OutStanding rows whose Flag is
                     ' 'HARV'.
-                    SqlStr59 = "Update OutStanding set Branch=" & Val(Trim(Mid(CboFind.Text, InStr(Trim(CboFind.Text), "`") + 1))) & ",Transfered='',DelReason='" & Trim(OldBr) & "',Edi='Y',EdiStaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ",EdiTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(Flag,'') in('HARV') and refno=" & Val(MsfReport.Item(MsfReport.Row, "RefNo")) & " and RecIssNo=" & Val(MsfReport.Item(MsfReport.Row, "RecIssNo")) & " and Branch=" & Val(MsfReport.Item(MsfReport.Row, "Branch")) & " and YearControl='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "YearControl")), "'", "''") & "' and RDate='" & Format(MsfReport.Item(MsfReport.Row, "RDate"), "dd/MMM/yyyy") & "' and cashcountercode='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "CashCounterCode")), "'", "''") & "' and node_id='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "Node_Id")), "'", "''") & "' "
+                    SqlStr59 = "Update OutStanding set Branch=" & Val(Trim(Mid(CboFind.Text, InStr(Trim(CboFind.Text), "`") + 1))) & ",Transfered='',DelReason='" & Trim(OldBr) & "',Edi='Y',EdiStaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",EdiTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(Flag,'') in('HARV') and refno=" & Val(MsfReport.Item(MsfReport.Row, "RefNo")) & " and RecIssNo=" & Val(MsfReport.Item(MsfReport.Row, "RecIssNo")) & " and Branch=" & Val(MsfReport.Item(MsfReport.Row, "Branch")) & " and YearControl='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "YearControl")), "'", "''") & "' and RDate='" & Format(MsfReport.Item(MsfReport.Row, "RDate"), "dd/MMM/yyyy") & "' and cashcountercode='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "CashCounterCode")), "'", "''") & "' and node_id='" & Replace(Trim(MsfReport.Item(MsfReport.Row, "Node_Id")), "'", "''") & "' "
                     If SKCREATE(SqlStr59, TranCon) = True Then
                         DesTran = True
                     End If

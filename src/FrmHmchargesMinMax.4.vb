@@ -77,7 +77,7 @@ Label1:
         ' Both parameters are added once, and every later CommandText on StrSqlT reuses them.
         ' Changing CommandText does not clear Parameters, so adding them again would duplicate the
         ' names.
-        StrSqlT.Parameters.AddWithValue("@destaff", Trim(frmSKSUNMAIN.lblusercode.Text))
+        StrSqlT.Parameters.AddWithValue("@destaff", Trim(MainForm.lblusercode.Text))
         StrSqlT.Parameters.AddWithValue("@yearcontrol", YearControl)
         StrSqlT.CommandText = "Update Bcontrol set RefNo=" & RefNo
         StrSqlT.ExecuteNonQuery()

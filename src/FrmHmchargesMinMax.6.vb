@@ -302,7 +302,7 @@ Partial Public Class FrmHmchargesMinMax
                 StrSqlT.ExecuteNonQuery()
                 ' Added once on the reused command, so every later CommandText that names
                 ' @Edistaff gets the same user code.
-                StrSqlT.Parameters.AddWithValue("@Edistaff", Trim(frmSKSUNMAIN.lblusercode.Text))
+                StrSqlT.Parameters.AddWithValue("@Edistaff", Trim(MainForm.lblusercode.Text))
                 '---------------------------------------------------------------------------
                 For I = 1 To LstProduct.Items.Count - 1
                     If LstProduct.GetItemChecked(I) Then

@@ -84,7 +84,7 @@ Partial Public Class FrmHmchargesMinMax
                 ' the selected list row. Quotes in the user code are doubled so the SQL string
                 ' stays intact. The time parts are not zero-padded, so 9:05:03 is stored as
                 ' "9:5:3".
-                VatSqlStr = "Update HMMCWastageS set de='Y',destaff='" & Replace(Trim(frmSKSUNMAIN.lblusercode.Text), "'", "''") & "',dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where rno=" & Val(Trim(.Items(.SelectedItems(0).Index).SubItems(20).Text)) & ""
+                VatSqlStr = "Update HMMCWastageS set de='Y',destaff='" & Replace(Trim(MainForm.lblusercode.Text), "'", "''") & "',dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where rno=" & Val(Trim(.Items(.SelectedItems(0).Index).SubItems(20).Text)) & ""
 
                 ' The row leaves the list only after the update reports success. On failure it
                 ' stays visible, so the user can press Delete again.

@@ -32,7 +32,7 @@ Partial Public Class FrmItemNameG
         StrInsert = StrInsert & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "'" & ","
 
         StrColumn = StrColumn & "upstaff" & ","
-        StrInsert = StrInsert & "'" & Replace(Trim(frmSKSUNMAIN.LBLUSERNAME.Text), "'", "''") & "'" & ","
+        StrInsert = StrInsert & "'" & Replace(Trim(MainForm.LBLUSERNAME.Text), "'", "''") & "'" & ","
 
         On Error GoTo KK
         Ser = New SqlConnection(HeadMainStr)

@@ -43,7 +43,7 @@ Partial Public Class FrmItemNameG
             ' The retire step marks every active row for this party and subcode as inactive and
             ' deleted, and stamps the staff, date and time. The time is not zero-padded, so
             ' 9:05:07 is stored as 9:5:7. MMM uses the current culture's month abbreviation.
-            If SKCREATE("Update VendorProduct set active='N',de='Y',destaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(active,'')<>'N' and cuscode=" & Val(Trim(Mid(Trim(CmbParty.Text), InStr(Trim(CmbParty.Text), "`") + 1))) & " and SubCode=" & Val(TxtSubcode.Text), HeadMainCon) = True Then
+            If SKCREATE("Update VendorProduct set active='N',de='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(active,'')<>'N' and cuscode=" & Val(Trim(Mid(Trim(CmbParty.Text), InStr(Trim(CmbParty.Text), "`") + 1))) & " and SubCode=" & Val(TxtSubcode.Text), HeadMainCon) = True Then
             Else
                 ' This rollback happens before the insert, so nothing new has been written.
                 Tran.Rollback()
@@ -66,7 +66,7 @@ Partial Public Class FrmItemNameG
         StrColumn = StrColumn & "uptime,"
         StrInsert = StrInsert & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
         StrColumn = StrColumn & "upstaff,"
-        StrInsert = StrInsert & "" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+        StrInsert = StrInsert & "" & Val(Trim(MainForm.lblusercode.Text)) & ","
         StrColumn = StrColumn & "de"
         StrInsert = StrInsert & "'N'"
         ' StrSql is enlisted in Tran, so the Commit or Rollback below decides whether this insert

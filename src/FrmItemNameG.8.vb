@@ -152,7 +152,7 @@ Partial Public Class FrmItemNameG
         tran = con.BeginTransaction
         cmd.Transaction = tran
         ' These parameters stay on cmd, so the insert and the update share them.
-        cmd.Parameters.AddWithValue("@UserName", Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+        cmd.Parameters.AddWithValue("@UserName", Trim(MainForm.LBLUSERNAME.Text))
         cmd.Parameters.AddWithValue("@EanCode", Trim(TxtEanCode.Text))
         If Trim(Perornet) = "PERCENTAGE" Then
             If UCase(Mid(Trim(CboTaged.Text), 1, 1)) <> "Y" Then

@@ -183,9 +183,9 @@ Public Class RepBranchIssueReport
             crreport.ParameterFields.Item(3).AddCurrentValue(LblMeterial.Text & " " & LblVehicle.Text & " ")
             crreport.ParameterFields.Item(4).AddCurrentValue(" ")
             crreport.ParameterFields.Item(5).AddCurrentValue(LblDate.Text & " ")
-            ' The preparer line takes the user name shown on frmSKSUNMAIN, trimmed. If that label
+            ' The preparer line takes the user name shown on MainForm, trimmed. If that label
             ' is blank, the line reads "Prepared By. " alone.
-            crreport.ParameterFields.Item(6).AddCurrentValue("Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            crreport.ParameterFields.Item(6).AddCurrentValue("Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         ElseIf UCase(Trim(BranchIssueFilter)) = "ACCOUNTSLEDGERS" Then
             crreport.SQLQueryString = "Select * from SKLedAcRep Order By CusCode,Sno,RDate,VchType,VchNo"
             crreport.ParameterFields.Item(1).AddCurrentValue(LblHead.Text & " ")
@@ -193,7 +193,7 @@ Public Class RepBranchIssueReport
             crreport.ParameterFields.Item(3).AddCurrentValue(LblMeterial.Text & " " & LblVehicle.Text & " ")
             crreport.ParameterFields.Item(4).AddCurrentValue(" ")
             crreport.ParameterFields.Item(5).AddCurrentValue(LblDate.Text & " ")
-            crreport.ParameterFields.Item(6).AddCurrentValue("Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            crreport.ParameterFields.Item(6).AddCurrentValue("Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         ElseIf UCase(Trim(BranchIssueFilter)) = "ACCOUNTSLEDGERALL" Then
             crreport.SQLQueryString = "Select * from SKLedAcRepAll Order By ACName,CusCode,Sno,RDate,VchType,VchNo"
             crreport.ParameterFields.Item(1).AddCurrentValue(LblVehicle.Text & " ")
@@ -201,7 +201,7 @@ Public Class RepBranchIssueReport
             crreport.ParameterFields.Item(3).AddCurrentValue(LblSite.Text & " ")
             crreport.ParameterFields.Item(4).AddCurrentValue(LblHead.Text & " ")
             crreport.ParameterFields.Item(5).AddCurrentValue(LblDate.Text & " ")
-            crreport.ParameterFields.Item(6).AddCurrentValue("Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            crreport.ParameterFields.Item(6).AddCurrentValue("Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         ElseIf UCase(Trim(BranchIssueFilter)) = "DAYBOOK" Then
             crreport.SQLQueryString = "Select * from SKSavDAYBOOK Order By RDate,Sno,VchType,VchNo "
             crreport.ParameterFields.Item(1).AddCurrentValue(LblVehicle.Text & " ")
@@ -209,7 +209,7 @@ Public Class RepBranchIssueReport
             crreport.ParameterFields.Item(3).AddCurrentValue(LblSite.Text & " ")
             crreport.ParameterFields.Item(4).AddCurrentValue(LblHead.Text & " ")
             crreport.ParameterFields.Item(5).AddCurrentValue(LblDate.Text & " ")
-            crreport.ParameterFields.Item(6).AddCurrentValue("Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            crreport.ParameterFields.Item(6).AddCurrentValue("Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         Else
             ' Filters with no branch above read SKPR by RDate and get no parameter values. This
             ' covers BRANCHISSUEALL, METERIALWITHVEHICLE, MACHINEWITHSHIFT and SHIFTWITHPIT.
@@ -380,8 +380,8 @@ Public Class RepBranchIssueReport
             oRpt.SetParameterValue(2, LblSite.Text)
             oRpt.SetParameterValue(3, LblHead.Text)
             oRpt.SetParameterValue(4, LblDate.Text)
-            ' Slot 5 carries the preparer line with the trimmed user name from frmSKSUNMAIN.
-            oRpt.SetParameterValue(5, "Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            ' Slot 5 carries the preparer line with the trimmed user name from MainForm.
+            oRpt.SetParameterValue(5, "Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         ElseIf UCase(Trim(BranchIssueFilter)) = "ACCOUNTSLEDGERALL" Then
             oRpt.SetParameterValue(0, LblVehicle.Text)
             oRpt.SetParameterValue(1, LblMeterial.Text)
@@ -537,14 +537,14 @@ Public Class RepBranchIssueReport
             reportDocument.SetParameterValue(2, LblSite.Text)
             reportDocument.SetParameterValue(3, LblHead.Text)
             reportDocument.SetParameterValue(4, LblDate.Text)
-            reportDocument.SetParameterValue(5, "Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            reportDocument.SetParameterValue(5, "Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         ElseIf UCase(Trim(BranchIssueFilter)) = "ACCOUNTSLEDGERALL" Then
             reportDocument.SetParameterValue(0, LblVehicle.Text)
             reportDocument.SetParameterValue(1, LblMeterial.Text)
             reportDocument.SetParameterValue(2, LblSite.Text)
             reportDocument.SetParameterValue(3, LblHead.Text)
             reportDocument.SetParameterValue(4, LblDate.Text)
-            reportDocument.SetParameterValue(5, "Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            reportDocument.SetParameterValue(5, "Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         Else
         End If
         ' The export uses the options set in the With block: an Excel file on disk at the chosen
@@ -726,28 +726,28 @@ Public Class RepBranchIssueReport
             report.SetParameterValue(2, LblMeterial.Text & " " & LblVehicle.Text & " ")
             report.SetParameterValue(3, " ")
             report.SetParameterValue(4, LblDate.Text)
-            report.SetParameterValue(5, "Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            report.SetParameterValue(5, "Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         ElseIf UCase(Trim(BranchIssueFilter)) = "ACCOUNTSLEDGERS" Then
             report.SetParameterValue(0, LblHead.Text)
             report.SetParameterValue(1, LblSite.Text)
             report.SetParameterValue(2, LblMeterial.Text & " " & LblVehicle.Text & " ")
             report.SetParameterValue(3, " ")
             report.SetParameterValue(4, LblDate.Text)
-            report.SetParameterValue(5, "Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            report.SetParameterValue(5, "Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         ElseIf UCase(Trim(BranchIssueFilter)) = "ACCOUNTSLEDGERALL" Then
             report.SetParameterValue(0, LblVehicle.Text)
             report.SetParameterValue(1, LblMeterial.Text)
             report.SetParameterValue(2, LblSite.Text)
             report.SetParameterValue(3, LblHead.Text)
             report.SetParameterValue(4, LblDate.Text)
-            report.SetParameterValue(5, "Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            report.SetParameterValue(5, "Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         ElseIf UCase(Trim(BranchIssueFilter)) = "DAYBOOK" Then
             report.SetParameterValue(0, LblVehicle.Text)
             report.SetParameterValue(1, LblMeterial.Text)
             report.SetParameterValue(2, LblSite.Text)
             report.SetParameterValue(3, LblHead.Text)
             report.SetParameterValue(4, LblDate.Text)
-            report.SetParameterValue(5, "Prepared By. " & Trim(frmSKSUNMAIN.LBLUSERNAME.Text))
+            report.SetParameterValue(5, "Prepared By. " & Trim(MainForm.LBLUSERNAME.Text))
         Else
         End If
 

@@ -74,7 +74,7 @@ Partial Public Class frmCustomerDob
                     StrInsert += "'',"
                 End If
                 StrColumn += "updated," : StrInsert += "'" & Now.ToString("dd/MMM/yyyy") & "',"
-                StrColumn += "upstaff," : StrInsert += Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                StrColumn += "upstaff," : StrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
                 StrColumn += "uptime," : StrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                 StrColumn += "edi," : StrInsert += "'N',"
                 StrColumn += "PanNo," : StrInsert += "'" & UCase(Trim(TxtPanNo.Text)) & "',"
@@ -144,7 +144,7 @@ Partial Public Class frmCustomerDob
                     StrColumn += "SchemeCode," : StrInsert += Val(Trim(Mid(CboScheme.Text, InStr(Trim(CboScheme.Text), "`") + 1))) & ","
                     StrColumn += "DueDate," : StrInsert += "'" & Format(DtpDueDate.Value, "dd/MMM/yyyy") & "',"
                     StrColumn += "updated," : StrInsert += "'" & Now.ToString("dd/MMM/yyyy") & "',"
-                    StrColumn += "upstaff," : StrInsert += Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                    StrColumn += "upstaff," : StrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
                     StrColumn += "Node_ID," : StrInsert += "'" & Trim(Node_Id) & "',"
                     StrColumn += "Remarks," : StrInsert += "'" & Trim(TxtRemarks.Text) & "',"
                     StrColumn += "uptime," : StrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
@@ -175,7 +175,7 @@ Partial Public Class frmCustomerDob
                                 End If
                                 PStrColumn += "Occupation," : PStrInsert += "'" & UCase(Trim(.Items(I).SubItems(5).Text)) & "',"
                                 PStrColumn += "updated," : PStrInsert += "'" & Now.ToString("dd/MMM/yyyy") & "',"
-                                PStrColumn += "upstaff," : PStrInsert += Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                                PStrColumn += "upstaff," : PStrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
                                 PStrColumn += "uptime," : PStrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                                 PStrColumn += "edi," : PStrInsert += "'N',"
                                 StrColumn += "Branch," : StrInsert += Val(DefaultBranch) & ","
@@ -233,7 +233,7 @@ Partial Public Class frmCustomerDob
                 StrColumn += "Transfered='',BckUp='',"
                 StrColumn += "de='N',"
                 StrColumn += "Edistaff="
-                StrColumn += Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                StrColumn += Val(Trim(MainForm.lblusercode.Text)) & ","
                 If UCase(Trim(compcode)) = "SRR59" Then
                     StrColumn += "MemberNo='" & UCase(Trim(TxtMemberNo.Text)) & "',"
                     StrColumn += "MemberEmployeeNo='" & UCase(Trim(TxtEmployeeNo.Text)) & "',"
@@ -267,7 +267,7 @@ Partial Public Class frmCustomerDob
                 InsCMD.ExecuteNonQuery()
 
 
-                InsCMD.CommandText = "update CustomerDetails set De='Y',Transfered='',BckUp='',DeDated='" & Now.ToString("dd/MMM/yyyy") & "',DeTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',DeStaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & " where cuscode=" & Ecuscode
+                InsCMD.CommandText = "update CustomerDetails set De='Y',Transfered='',BckUp='',DeDated='" & Now.ToString("dd/MMM/yyyy") & "',DeTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',DeStaff=" & Val(Trim(MainForm.lblusercode.Text)) & " where cuscode=" & Ecuscode
                 InsCMD.ExecuteNonQuery()
                 If ReturnSet = "SAVINGSPROPOSED" Then
                     StrColumn = "cusCode," : StrInsert = "" & cuscode & ","
@@ -275,7 +275,7 @@ Partial Public Class frmCustomerDob
                     StrColumn += "SchemeCode," : StrInsert += Val(Trim(Mid(CboScheme.Text, InStr(Trim(CboScheme.Text), "`") + 1))) & ","
                     StrColumn += "DueDate," : StrInsert += "'" & Format(DtpDueDate.Value, "dd/MMM/yyyy") & "',"
                     StrColumn += "updated," : StrInsert += "'" & Now.ToString("dd/MMM/yyyy") & "',"
-                    StrColumn += "upstaff," : StrInsert += Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                    StrColumn += "upstaff," : StrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
                     StrColumn += "Node_ID," : StrInsert += "'" & Trim(Node_Id) & "',"
                     StrColumn += "Remarks," : StrInsert += "'" & Trim(TxtRemarks.Text) & "',"
                     StrColumn += "uptime," : StrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
@@ -305,7 +305,7 @@ Partial Public Class frmCustomerDob
                                 End If
                                 PStrColumn += "Occupation," : PStrInsert += "'" & UCase(Trim(.Items(J).SubItems(5).Text)) & "',"
                                 PStrColumn += "updated," : PStrInsert += "'" & Now.ToString("dd/MMM/yyyy") & "',"
-                                PStrColumn += "upstaff," : PStrInsert += Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+                                PStrColumn += "upstaff," : PStrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
                                 PStrColumn += "uptime," : PStrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                                 PStrColumn += "edi," : PStrInsert += "'N',"
                                 StrColumn += "Branch," : StrInsert += Val(EdiBranch) & ","

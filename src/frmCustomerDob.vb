@@ -183,7 +183,7 @@ Partial Public Class frmCustomerDob
             ' Hour, minute and second are not zero-padded, so 09:05:07 is stored as 9:5:7.
             StrColumn = StrColumn & "detime='" & VB.Now.Hour & ":" & VB.Now.Minute & ":" & VB.Now.Second & "',"
             ' Val yields 0 when the user code label is empty or not numeric.
-            StrColumn = StrColumn & "destaff=" & Val(Trim(frmSKSUNMAIN.lblusercode.Text)) & ","
+            StrColumn = StrColumn & "destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ","
             StrColumn = StrColumn & "de='Y'"
 
             ' Any failure from here jumps to L0, and success also falls through to it, so the

@@ -1,0 +1,9 @@
+-- The year's transaction database (company code CALRT followed by the year): the counters.
+CREATE DATABASE CALRT2026
+GO
+USE CALRT2026
+GO
+CREATE TABLE BControl (RefNo numeric(18,0), Lok char(1))
+GO
+INSERT INTO BControl (RefNo, Lok) VALUES (0, 'N')
+GO

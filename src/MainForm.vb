@@ -1,0 +1,51 @@
+Imports System.Data.SqlClient
+
+''' <summary>
+''' The MDI main window. Its menu opens each form; it holds the shared command, reader and table
+''' the forms use, the operator's code and name, the server date, the financial year and the licence
+''' dates that every form's timer checks.
+''' </summary>
+Public Class MainForm
+    Public RSS As SqlDataReader, rs As DataTable, StrSql As SqlCommand, StrSqlT As SqlCommand
+    Public rep As Integer
+
+    Public Sub New()
+        InitializeComponent()
+        StrSql = New SqlCommand("", MainCon) : StrSqlT = New SqlCommand("", TranCon)
+        RSS = SKDATA("select 1 where 1=2", MainCon) : RSS.Close()
+        DtpServerDate.Value = ServerDate : DtpFrDate.Value = ServerDate
+        DtpFinancialYearFrDate.Value = FrDate : DtpFinancialYearToDate.Value = ToDate
+        ' The licence's last day; with no licence row the licence counts as expired.
+        Dim Licence As Date
+        If Date.TryParse(SKPARAMCONTROL("LICENCEDATE", "PARAMTEXT"), Licence) Then DtpToDate.Value = Licence Else DtpToDate.Value = DtpToDate.MinDate
+    End Sub
+
+    ''' <summary>Shows the main picture again once no child form is on view.</summary>
+    Public Sub ViewSet()
+        Picture1.Visible = Not MdiChildren.Any(Function(F) F.Visible And F.WindowState <> FormWindowState.Minimized)
+    End Sub
+
+    ''' <summary>Hides the main picture before a form is brought up.</summary>
+    Public Sub VISIBLES()
+        Picture1.Visible = False
+    End Sub
+
+    ''' <summary>Shows a child form once, guarded by its open flag, and brings it up.</summary>
+    Private Sub OpenChild(ByVal Frm As Form, ByRef Flag As Boolean)
+        Picture1.Visible = False : VISIBLES()
+        If Frm.MdiParent Is Nothing Then Frm.MdiParent = Me
+        If Flag = False Then Frm.Show()
+        Flag = True : Frm.WindowState = FormWindowState.Normal : Frm.Activate()
+    End Sub
+
+    Private Sub OpenChild(ByVal Frm As Form)
+        OpenChild(Frm, False)
+    End Sub
+
+    Private Sub Menu_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Select Case CType(sender, ToolStripItem).Name
+            Case "MnuExit" : Close()
+            Case Else : MsgBox(CType(sender, ToolStripItem).Text & " is not in this build yet", MsgBoxStyle.Information, CompName)
+        End Select
+    End Sub
+End Class

@@ -1,0 +1,88 @@
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs each test's body on one UI thread, the program's start done once (settings, connections,
+''' the operator signed in), and answers the message boxes the program shows: each box's text is
+''' kept in Messages, and it gets the next queued answer (OK or Yes when none is queued).
+''' </summary>
+Public Module Ui
+    Public ReadOnly Messages As New List(Of String)
+    Public ReadOnly Answers As New Queue(Of DialogResult)
+    Private ReadOnly Work As New BlockingCollection(Of Action)
+    Private Started As Boolean, StartFailure As Exception
+
+    Public Sub Run(ByVal Body As Action)
+        Dim Failure As Exception = Nothing, Done As New ManualResetEventSlim
+        SyncLock Work
+            If Not Started Then
+                Started = True
+                Dim T As New Thread(AddressOf Loop1) With {.IsBackground = True}
+                T.SetApartmentState(ApartmentState.STA) : T.Start()
+                Work.Add(Sub()
+                             Dim Tm As New Windows.Forms.Timer With {.Interval = 150}
+                             AddHandler Tm.Tick, AddressOf AnswerBoxes
+                             Tm.Start()
+                             Try
+                                 LoadSettings()
+                                 If Not SignIn("ADMIN", "admin") Then Throw New Exception("sign-in failed")
+                             Catch ex As Exception
+                                 StartFailure = ex
+                             End Try
+                         End Sub)
+            End If
+        End SyncLock
+        Messages.Clear() : Answers.Clear()
+        Work.Add(Sub()
+                     Try
+                         If StartFailure IsNot Nothing Then Throw New Exception("start failed: " & StartFailure.Message, StartFailure)
+                         Body()
+                     Catch ex As Exception
+                         Failure = ex
+                     Finally
+                         Done.Set()
+                     End Try
+                 End Sub)
+        Done.Wait()
+        If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
+    End Sub
+
+    Private Sub Loop1()
+        For Each A As Action In Work.GetConsumingEnumerable
+            Try
+                A()
+            Catch ex As Exception
+                Console.WriteLine(ex)
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>The program's forms, as its own code reaches them (its default instances).</summary>
+    Friend ReadOnly Property Forms As CALRITEC.My.MyProject.MyForms
+        Get
+            Return CALRITEC.My.MyProject.Forms
+        End Get
+    End Property
+
+    Private Function NextAnswer(ByVal Fallback As DialogResult) As DialogResult
+        Return If(Answers.Count > 0, Answers.Dequeue, Fallback)
+    End Function
+
+    Private Sub AnswerBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not F.Visible Then Continue For
+            If F.GetType.Name = "MessageBoxForm" Then
+                Messages.Add(F.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F))
+                Dim Buttons As MessageBoxButtons = F.GetType.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)
+                F.DialogResult = NextAnswer(If(Buttons = MessageBoxButtons.YesNo, DialogResult.Yes, DialogResult.OK))
+            ElseIf TypeOf F Is FrmMsgBox Then
+                Dim Box As FrmMsgBox = F
+                Messages.Add(Box.LblMessage.Text)
+                If NextAnswer(DialogResult.Yes) = DialogResult.No Then Box.CmdNo.PerformClick() Else Box.CmdYes.PerformClick()
+            End If
+        Next
+    End Sub
+End Module

@@ -42,10 +42,37 @@ Public Class MainForm
         OpenChild(Frm, False)
     End Sub
 
+    Private Sub NotYet(ByVal Item As ToolStripItem)
+        MsgBox(Item.Text & " is not in this build yet", MsgBoxStyle.Information, CompName)
+    End Sub
+
     Private Sub Menu_Click(ByVal sender As Object, ByVal e As EventArgs)
         Select Case CType(sender, ToolStripItem).Name
+            Case "MnuCustomerDetailsMaster" : NotYet(sender)
+            Case "MnuCustomerDob" : NotYet(sender)
+            Case "MnuCustomerCard" : NotYet(sender)
+            Case "MnuCustomerSuggestionT" : NotYet(sender)
+            Case "MnuItemNameG" : NotYet(sender)
+            Case "MnuHmchargesMinMax" : NotYet(sender)
+            Case "MnuDivision" : NotYet(sender)
+            Case "MnuDesignMaster" : NotYet(sender)
+            Case "MnuBarcodePrint" : NotYet(sender)
+            Case "MnuDiscountMaster" : NotYet(sender)
+            Case "MnuCashCounterReportS" : NotYet(sender)
+            Case "MnuBranchCashTransfer" : NotYet(sender)
+            Case "MnuBranchIssueReport" : NotYet(sender)
+            Case "MnuFestivalReceipt" : NotYet(sender)
+            Case "MnuHarvestEntry" : NotYet(sender)
+            Case "MnuSavAuto" : NotYet(sender)
+            Case "MnuSavingsRecovery" : NotYet(sender)
+            Case "MnuReportForm" : NotYet(sender)
+            Case "MnuConversion" : NotYet(sender)
+            Case "MnuDeleteTransactions" : NotYet(sender)
+            Case "MnuExcel" : NotYet(sender)
+            Case "MnuAreaLineMasterJewellers" : NotYet(sender)
+            Case "MnuWeightTransfer" : NotYet(sender)
+            Case "MnuForm3" : NotYet(sender)
             Case "MnuExit" : Close()
-            Case Else : MsgBox(CType(sender, ToolStripItem).Text & " is not in this build yet", MsgBoxStyle.Information, CompName)
         End Select
     End Sub
 End Class

@@ -29,6 +29,7 @@ Public Module Ui
                              Try
                                  LoadSettings()
                                  If Not SignIn("ADMIN", "admin") Then Throw New Exception("sign-in failed")
+                                 Forms.MainForm.Show()
                              Catch ex As Exception
                                  StartFailure = ex
                              End Try
@@ -66,6 +67,16 @@ Public Module Ui
             Return CALRITEC.My.MyProject.Forms
         End Get
     End Property
+
+    ''' <summary>Opens a form as MainForm's menu does: clicks the menu item of that name.</summary>
+    Public Sub OpenFromMenu(ByVal ItemName As String)
+        For Each Top As ToolStripMenuItem In Forms.MainForm.MenuStrip1.Items
+            For Each Item As ToolStripItem In Top.DropDownItems
+                If Item.Name = ItemName Then Item.PerformClick() : Exit Sub
+            Next
+        Next
+        Throw New ArgumentException("no menu item " & ItemName)
+    End Sub
 
     Private Function NextAnswer(ByVal Fallback As DialogResult) As DialogResult
         Return If(Answers.Count > 0, Answers.Dequeue, Fallback)

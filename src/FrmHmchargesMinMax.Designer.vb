@@ -1072,4 +1072,13 @@ Partial Class FrmHmchargesMinMax
         Me.ResumeLayout(False)
 
     End Sub
+    'Form overrides dispose to clean up the component list.
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+    Private components As System.ComponentModel.IContainer
 End Class

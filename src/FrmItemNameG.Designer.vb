@@ -2127,4 +2127,19 @@ Partial Class FrmItemNameG
         Me.PerformLayout()
 
     End Sub
+    'Form overrides dispose to clean up the component list.
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents Button1, Button2, CmdSave, CmdEdit, CmdDelete, CmdView, CmdPrint, CmdExport, CmdExit, cmdMain As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents LblTrans, Label1, Label2, Label3, Label4, Label6, Label7, Label10, Label14, Label15, Label16, Label17, Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label23, Label25, Label27, Label32, Label33, Label34, Label35, Label42, Label47 As System.Windows.Forms.Label
+    Friend WithEvents cbostone, CboMetal, CmbParty, CboIssueBill, CboPurchaseBill, CboReceiptBill, CboSalesBill As System.Windows.Forms.ComboBox
+    Friend WithEvents TxtSubProName As System.Windows.Forms.TextBox
 End Class

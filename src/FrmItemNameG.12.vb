@@ -227,7 +227,7 @@ Partial Public Class FrmItemNameG
             If Val(DataSearch.CurrentRow.Index) < 0 Then Exit Sub
             ' A backtick separates name and subcode, e.g. "Rice 1kg`125".
             CboSubProduct.Text = Trim(DataSearch.Item("SubProName", DataSearch.CurrentRow.Index).Value & "") & "`" & Val(Trim(DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & ""))
-            TxtSearch.Text = ""
+            TxtSearch.Text = Mid(CboSubProduct.Text, 1, InStr(CboSubProduct.Text, "`") - 1)
             TxtSearch.Visible = False
             CboSubProduct_KeyDown(CboSubProduct, E1)
             ' Two rows means one row besides row 0. That row is picked and opened straight away.

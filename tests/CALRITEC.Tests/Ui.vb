@@ -12,6 +12,8 @@ Imports System.Threading
 Public Module Ui
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Answers As New Queue(Of DialogResult)
+    ' Texts typed into the next input boxes (FrmMsgBox with TxtInput shown) and file dialogs; none queued keeps the offered text.
+    Public ReadOnly Inputs As New Queue(Of String)
     Private ReadOnly Work As New BlockingCollection(Of Action)
     Private Started As Boolean, StartFailure As Exception
 
@@ -36,7 +38,7 @@ Public Module Ui
                          End Sub)
             End If
         End SyncLock
-        Messages.Clear() : Answers.Clear()
+        Messages.Clear() : Answers.Clear() : Inputs.Clear()
         Work.Add(Sub()
                      Try
                          If StartFailure IsNot Nothing Then Throw New Exception("start failed: " & StartFailure.Message, StartFailure)
@@ -91,9 +93,36 @@ Public Module Ui
                 F.DialogResult = NextAnswer(If(Buttons = MessageBoxButtons.YesNo, DialogResult.Yes, DialogResult.OK))
             ElseIf TypeOf F Is FrmMsgBox Then
                 Dim Box As FrmMsgBox = F
+                If Box.TxtInput.Visible AndAlso Inputs.Count > 0 Then Box.TxtInput.Text = Inputs.Dequeue
                 Messages.Add(Box.LblMessage.Text)
                 If NextAnswer(DialogResult.Yes) = DialogResult.No Then Box.CmdNo.PerformClick() Else Box.CmdYes.PerformClick()
+            Else
+                AnswerDialog(F)
             End If
         Next
+    End Sub
+
+    ''' <summary>Answers Mono's common dialogs (a file dialog takes the next of Inputs) with OK, and the grid's
+    ''' print preview with Print (posted, as printing opens the print dialog).</summary>
+    Private Sub AnswerDialog(ByVal F As Form)
+        Dim Flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        If F.GetType.Name = "DialogForm" Then
+            Dim Owner = F.GetType.GetField("owner", Flags).GetValue(F)
+            If TypeOf Owner Is FileDialog Then
+                GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner).Text = Inputs.Dequeue
+                CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner), Button).PerformClick()
+            ElseIf F.AcceptButton IsNot Nothing Then
+                F.AcceptButton.PerformClick()
+            End If
+        ElseIf F.GetType.Name = "PreviewWindow" AndAlso F.Tag Is Nothing Then
+            F.Tag = "answered"
+            Dim Print = F.Controls.Cast(Of Control).SelectMany(Function(C) C.Controls.Cast(Of Control)).First(Function(C) C.Text = "Print")
+            F.BeginInvoke(New Action(AddressOf CType(Print, Button).PerformClick))
+        End If
+    End Sub
+
+    ''' <summary>Sends a key to a control as the keyboard would: its KeyDown handlers run.</summary>
+    Public Sub SendKey(ByVal C As Control, ByVal K As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {New KeyEventArgs(K)})
     End Sub
 End Module

@@ -1,0 +1,88 @@
+Imports System.Data.SqlClient
+
+''' <summary>The item forms: the item master (FrmItemNameG), the weight-slab charges (FrmHmchargesMinMax),
+''' FrmDivision and FrmDesignMaster, driven from MainForm's menu.</summary>
+Public Class ItemTests
+    Private Shared Function Q(ByVal Sql As String) As Object
+        Using Con As New SqlConnection(MainStr)
+            Con.Open()
+            Return New SqlCommand(Sql, Con).ExecuteScalar
+        End Using
+    End Function
+
+    Private Shared Sub Exec(ByVal Sql As String)
+        Using Con As New SqlConnection(MainStr)
+            Con.Open()
+            Dim Cmd As New SqlCommand(Sql, Con) : Cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>An item with its product and one price line, as the add job leaves it; returns its SubCode.</summary>
+    Private Shared Function NewItem(ByVal Name As String, Optional ByVal Ean As String = "") As Integer
+        Dim Code As Integer = Val(Q("select isnull(max(SubCode),0)+100 from SubProduct") & "")
+        Exec("insert into Product (ProCode,ProName,ShName,Category,Active) values (" & Code & ",'P" & Code & "','P" & Code & "','GEN','Y')")
+        Exec("insert into SubProduct (SubCode,SubProName,SubShName,ProCode,Category,DivisionCode,PDepartmentCode,PCounter,TagType,Stone,Active,Taged,Sales,Purchase,SaleBillGenerate,PurchaseBillGenerate,SaleReturnBillGenerate,PurchaseReturnBillGenerate,ReceiptBillGenerate,IssueBillGenerate,EanCode,Unit,UOMCode,SOrder,Pieces,DefaultWeight,FIFOGP,Rate) values (" &
+             Code & ",'" & Name & "','" & Left(Name, 10) & "'," & Code & ",'GEN',0,0,0,0,'N','Y','N','Y','Y','GENERAL','GENERAL','GENERAL','GENERAL','GENERAL','GENERAL','" & IIf(Ean = "", Code, Ean) & "','PCS',0,1,0,0,0,0)")
+        Exec("insert into RateMaster (ProCode,SubCode,EanCode,MRP,SalRate,Active) values (" & Code & "," & Code & ",'" & IIf(Ean = "", Code, Ean) & "',50,45,'Y')")
+        Return Code
+    End Function
+
+    ''' <summary>Opens the item master from the menu, behind the licence check.</summary>
+    Private Shared Function OpenItems() As FrmItemNameG
+        Ui.OpenFromMenu("MnuItemNameG")
+        Forms.FrmItemNameG.SkTimer.Enabled = False
+        Return Forms.FrmItemNameG
+    End Function
+
+    <Fact>
+    Public Sub ItemMasterOpensWithItsLists()
+        Ui.Run(Sub()
+                   Dim F = OpenItems()
+                   Assert.True(F.Visible) : Assert.True(VFrmItemMaster)
+                   Assert.Equal("ITEM MASTER [MAIN BRANCH]", F.LblTrans.Text)
+                   Assert.Contains("GENERAL", F.CboCategory.Items(0).ToString)
+                   Assert.Equal("COUNTER 1", Trim(Split(F.CboCashCounter.Text, "`")(0)))
+                   Assert.Equal(7, F.CboIssueBill.Items.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddItemThroughTheEnterChain()
+        Ui.Run(Sub()
+                   Dim F = OpenItems()
+                   F.CmdAdd.PerformClick()
+                   F.TxtSubProName.Text = "GOLD RING PLAIN" : SendKey(F.TxtSubProName, Keys.Enter)
+                   SendKey(F.TxtTamilName, Keys.Enter)
+                   F.CboProduct.Text = "HSN7113" : SendKey(F.CboProduct, Keys.Enter)
+                   F.CboCategory.Text = F.CboCategory.Items(0) : SendKey(F.CboCategory, Keys.Enter)
+                   F.CboUnit.Text = "NOS" : SendKey(F.CboUnit, Keys.Enter)
+                   F.TxtAscending.Text = "4" : SendKey(F.TxtAscending, Keys.Enter)
+                   F.TxtDefaultWeight.Text = "2.5" : SendKey(F.TxtDefaultWeight, Keys.Enter)
+                   Dim Code = Val(Q("select SubCode from SubProduct where SubProName='GOLD RING PLAIN'") & "")
+                   Assert.True(Code > 0, String.Join("|", Messages))
+                   Assert.Contains("SubCode = " & Code, Messages)
+                   Assert.Equal("HSN7113|GEN|NOS|4|2.5|" & Code & "|GOLD RING", Q("select P.ProName+'|'+S.Category+'|'+S.Unit+'|'+cast(S.SOrder as varchar)+'|'+cast(cast(S.DefaultWeight as float) as varchar)+'|'+S.EanCode+'|'+S.SubShName from SubProduct S join Product P on P.ProCode=S.ProCode where S.SubCode=" & Code))
+                   Assert.Equal(Code, Val(Q("select SubCode from Code") & ""))
+                   Assert.Equal(1, Val(Q("select count(*) from UOMMaster where UOM='NOS'") & ""))
+                   Assert.Equal("", F.TxtSubProName.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FindItemsByViewNameBarcodeAndCode()
+        Ui.Run(Sub()
+                   Dim A = NewItem("SILVER CHAIN A", "SC1"), B = NewItem("SILVER COIN", "SC2")
+                   Dim F = OpenItems()
+                   F.CmdView.PerformClick()
+                   Assert.True(F.FrameView.Visible)
+                   Assert.Equal(Val(Q("select count(*) from SubProduct") & ""), F.Msf.Rows.Count - 1)
+                   F.TxtSearch.Text = "SILVER C"
+                   Assert.Equal(2, F.DataSearch.Rows.Cast(Of DataGridViewRow).Count(Function(R) Not R.IsNewRow))
+                   F.TxtSearch.Text = "SC2" : SendKey(F.TxtSearch, Keys.Enter)
+                   Assert.Equal("SILVER COIN", F.TxtSubProName.Text)
+                   Assert.Equal(B.ToString, F.TxtSubcode.Text)
+                   F.TxtSearch.Visible = True : F.TxtSearch.Text = A.ToString : SendKey(F.TxtSearch, Keys.Enter)
+                   Assert.Equal("SILVER CHAIN A", F.TxtSubProName.Text)
+               End Sub)
+    End Sub
+End Class

@@ -249,6 +249,7 @@ Partial Public Class FrmItemNameG
         TxtWholeSaleRate4R.Text = ""
         TxtWholeSaleRate5R.Text = ""
         TxtReOrdDays.Text = ""
+        TxtEanCode.Text = ""
         TxtSubProName.Focus()
 
     End Sub

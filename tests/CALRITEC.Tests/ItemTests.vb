@@ -46,25 +46,99 @@ Public Class ItemTests
                End Sub)
     End Sub
 
+    ''' <summary>Types a new item into the add chain, Enter after each field, down to its save.</summary>
+    Private Shared Sub AddChain(ByVal F As FrmItemNameG, ByVal Name As String, ByVal Hsn As String, ByVal Unit As String)
+        F.CmdAdd.PerformClick()
+        F.TxtSubProName.Text = Name : SendKey(F.TxtSubProName, Keys.Enter)
+        SendKey(F.TxtTamilName, Keys.Enter)
+        F.CboProduct.Text = Hsn : SendKey(F.CboProduct, Keys.Enter)
+        F.CboCategory.Text = F.CboCategory.Items(0) : SendKey(F.CboCategory, Keys.Enter)
+        F.CboUnit.Text = Unit : SendKey(F.CboUnit, Keys.Enter)
+        F.TxtAscending.Text = "4" : SendKey(F.TxtAscending, Keys.Enter)
+        F.TxtDefaultWeight.Text = "2.5" : SendKey(F.TxtDefaultWeight, Keys.Enter)
+    End Sub
+
+    ''' <summary>Loads the item of that code from the VIEW grid (Enter on its row), as for an edit.</summary>
+    Private Shared Sub LoadFromGrid(ByVal F As FrmItemNameG, ByVal Code As Integer)
+        F.CmdView.PerformClick()
+        For R = 1 To F.Msf.Rows.Count - 1
+            If Val(F.Msf.Item(R, "SubCode") & "") = Code Then F.Msf.Row = R
+        Next
+        SendKey(F.Msf, Keys.Enter)
+    End Sub
+
+    ''' <summary>The Enter chain of an edit, from the name down to its save.</summary>
+    Private Shared Sub EditChain(ByVal F As FrmItemNameG)
+        For Each C As Control In {F.TxtSubProName, F.TxtTamilName, F.CboProduct, F.CboUnit, F.TxtAscending, F.TxtDefaultWeight, F.CboActive}
+            SendKey(C, Keys.Enter)
+        Next
+    End Sub
+
     <Fact>
     Public Sub AddItemThroughTheEnterChain()
         Ui.Run(Sub()
                    Dim F = OpenItems()
-                   F.CmdAdd.PerformClick()
-                   F.TxtSubProName.Text = "GOLD RING PLAIN" : SendKey(F.TxtSubProName, Keys.Enter)
-                   SendKey(F.TxtTamilName, Keys.Enter)
-                   F.CboProduct.Text = "HSN7113" : SendKey(F.CboProduct, Keys.Enter)
-                   F.CboCategory.Text = F.CboCategory.Items(0) : SendKey(F.CboCategory, Keys.Enter)
-                   F.CboUnit.Text = "NOS" : SendKey(F.CboUnit, Keys.Enter)
-                   F.TxtAscending.Text = "4" : SendKey(F.TxtAscending, Keys.Enter)
-                   F.TxtDefaultWeight.Text = "2.5" : SendKey(F.TxtDefaultWeight, Keys.Enter)
+                   AddChain(F, "GOLD RING PLAIN", "HSN7113", "NOS")
                    Dim Code = Val(Q("select SubCode from SubProduct where SubProName='GOLD RING PLAIN'") & "")
-                   Assert.True(Code > 0, String.Join("|", Messages))
                    Assert.Contains("SubCode = " & Code, Messages)
                    Assert.Equal("HSN7113|GEN|NOS|4|2.5|" & Code & "|GOLD RING", Q("select P.ProName+'|'+S.Category+'|'+S.Unit+'|'+cast(S.SOrder as varchar)+'|'+cast(cast(S.DefaultWeight as float) as varchar)+'|'+S.EanCode+'|'+S.SubShName from SubProduct S join Product P on P.ProCode=S.ProCode where S.SubCode=" & Code))
                    Assert.Equal(Code, Val(Q("select SubCode from Code") & ""))
                    Assert.Equal(1, Val(Q("select count(*) from UOMMaster where UOM='NOS'") & ""))
                    Assert.Equal("", F.TxtSubProName.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EditItemLoadedFromTheGrid()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("COPPER BANGLE")
+                   Dim F = OpenItems()
+                   LoadFromGrid(F, Code)
+                   Assert.Equal("COPPER BANGLE", F.TxtSubProName.Text) : Assert.False(F.FrameView.Visible)
+                   Exec("update RateMaster set ProCode=0 where SubCode=" & Code)
+                   F.TxtSubProName.Text = "COPPER BANGLE WIDE" : EditChain(F)
+                   Assert.Contains("Edit Sucessfully", Messages)
+                   Assert.Equal("COPPER BANGLE WIDE||" & Code, Q("select SubProName+'|'+Transfered+'|'+cast(ProCode as varchar) from SubProduct where SubCode=" & Code))
+                   Assert.Equal(Code, Val(Q("select ProCode from RateMaster where SubCode=" & Code) & ""))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddAndEditAtABranchWriteTheHeadOfficeAndTheBranch()
+        Ui.Run(Sub()
+                   ' A head-office database beside the branch's, holding the item tables; its item counter past the branch's codes.
+                   Dim Code = Val(Q("select isnull(max(SubCode),0)+1 from SubProduct") & "")
+                   Exec("create database CALHOMAIN")
+                   Dim Script = IO.File.ReadAllText(AppDomain.CurrentDomain.BaseDirectory & "../../../../../../src/Database/20_Items.sql").Replace(vbCrLf, vbLf)
+                   Script = Split(Split(Script, "USE CALRTMAIN" & vbLf & "GO" & vbLf)(1), vbLf & "GO" & vbLf)(0)
+                   Dim Ho = Replace(MainStr, MAINDB, "CALHOMAIN")
+                   Dim HoQ = Function(Sql As String) As String
+                                 Using Con As New SqlConnection(Ho)
+                                     Con.Open()
+                                     Return New SqlCommand(Sql, Con).ExecuteScalar & ""
+                                 End Using
+                             End Function
+                   For Each Stmt In {Script, "create table Branch (BranchCode int, Branch varchar(50), Active char(1))", "insert into Branch values (1,'MAIN BRANCH','Y')", "insert into Code values (" & Code - 1 & ")", "insert into Category values ('GEN','GENERAL',0,'Y')"}
+                       HoQ(Stmt)
+                   Next
+                   Dim OldHo = HeadMainStr
+                   Try
+                       If VFrmItemMaster Then Forms.FrmItemNameG.Close()
+                       HeadOffice = False : HeadMainStr = Ho
+                       Dim F = OpenItems()
+                       AddChain(F, "BRANCH ITEM", "HSNBR", "BOX")
+                       Dim Both = "select cast(SubCode as varchar)+'|'+cast((select count(*) from UOMMaster where UOM='BOX') as varchar) from SubProduct where SubProName="
+                       Assert.Equal(Code & "|1", HoQ(Both & "'BRANCH ITEM'"))
+                       Assert.Equal(Code & "|1", Q(Both & "'BRANCH ITEM'"))
+                       LoadFromGrid(F, Code)
+                       F.TxtSubProName.Text = "BRANCH ITEM 2" : EditChain(F)
+                       Assert.Contains("Edit Sucessfully", Messages)
+                       Assert.Equal(Code & "|1", HoQ(Both & "'BRANCH ITEM 2'"))
+                       Assert.Equal(Code & "|1", Q(Both & "'BRANCH ITEM 2'"))
+                   Finally
+                       Forms.FrmItemNameG.Close()
+                       HeadOffice = True : HeadMainStr = OldHo : HeadMainCon.Close() : HeadMainCon.ConnectionString = OldHo
+                   End Try
                End Sub)
     End Sub
 

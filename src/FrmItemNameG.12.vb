@@ -51,7 +51,7 @@ Partial Public Class FrmItemNameG
             MsgTitle = "M.Raman"
             ' A blank barcode is offered as "|" plus the subcode, e.g. subcode 125 gives "|125". A
             ' blank answer cancels the whole key.
-            FrmMsgBox.TxtInput.Text = IIf(Trim(Trim(DataSearch.Item("EANCODE", DataSearch.CurrentRow.Index).Value & "")) = "", "|" & Val(Trim(DataSearch.Item("SUBCODE", DataSearch.CurrentRow.Index).Value & "")), Trim(Trim(DataSearch.Item("EANCODE", DataSearch.CurrentRow.Index).Value & "")))
+            FrmMsgBox.TxtInput.Text = IIf(Trim(Trim(DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & "")) = "", "|" & Val(Trim(DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")), Trim(Trim(DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & "")))
             MsgShow = "3"
             FrmMsgBox.ShowDialog()
             If Trim(MsgReturn) = "" Then Exit Sub
@@ -123,7 +123,7 @@ Partial Public Class FrmItemNameG
             MsgReturn = ""
             MsgMessage = "EANCODE"
             MsgTitle = "M.Raman"
-            FrmMsgBox.TxtInput.Text = IIf(Trim(Trim(DataSearch.Item("EANCODE", DataSearch.CurrentRow.Index).Value & "")) = "", "|" & Val(Trim(DataSearch.Item("SUBCODE", DataSearch.CurrentRow.Index).Value & "")), Trim(Trim(DataSearch.Item("EANCODE", DataSearch.CurrentRow.Index).Value & "")))
+            FrmMsgBox.TxtInput.Text = IIf(Trim(Trim(DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & "")) = "", "|" & Val(Trim(DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")), Trim(Trim(DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & "")))
             MsgShow = "3"
             FrmMsgBox.ShowDialog()
             If Trim(MsgReturn) = "" Then Exit Sub

@@ -159,4 +159,83 @@ Public Class ItemTests
                    Assert.Equal("SILVER CHAIN A", F.TxtSubProName.Text)
                End Sub)
     End Sub
+
+    ''' <summary>Types the name into the live search and puts the search grid on the price line of that barcode.</summary>
+    Private Shared Function SearchRow(ByVal F As FrmItemNameG, ByVal Name As String, ByVal Ean As String) As DataGridView
+        F.TxtSearch.Visible = True : F.TxtSearch.Text = Name
+        For Each R As DataGridViewRow In F.DataSearch.Rows
+            If R.Cells("EanCode").Value & "" = Ean Then F.DataSearch.CurrentCell = R.Cells(2)
+        Next
+        Return F.DataSearch
+    End Function
+
+    <Fact>
+    Public Sub SearchGridAAndEAddPriceLinesAndBarcodes()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("PEARL STUD", "PS1")
+                   Exec("insert into RateMaster (ProCode,SubCode,EanCode,MRP,SalRate,Active,WholeSale1Per,SalRatePer) values (" & Code & "," & Code & ",'OLD',40,35,'N',5,2)")
+                   Dim F = OpenItems()
+                   Inputs.Enqueue("120") : Inputs.Enqueue("110") : Inputs.Enqueue("PS2")
+                   SendKey(SearchRow(F, "PEARL STUD", "PS1"), Keys.A)
+                   Dim Line = "select cast(cast(MRP as int) as varchar)+'|'+cast(cast(SalRate as int) as varchar)+'|'+Active+'|'+cast(cast(WholeSale1Per as int) as varchar) from RateMaster where SubCode=" & Code & " and EanCode="
+                   Assert.Equal("120|110|Y|5", Q(Line & "'PS2'"))
+                   Assert.Equal("50|45|Y|5", Q(Line & "'PS1'"))
+                   Assert.Equal("PS2", Q("select EanCode from SubProduct where SubCode=" & Code))
+                   Assert.Equal("PEARL STUD", F.TxtSubProName.Text)
+                   Inputs.Enqueue("130") : Inputs.Enqueue("125") : Inputs.Enqueue("PS3")
+                   SendKey(SearchRow(F, "PEARL STUD", "PS2"), Keys.E)
+                   Assert.Equal("120|110|N|5", Q(Line & "'PS2'"))
+                   Assert.Equal("130|125|Y|5", Q(Line & "'PS3'"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SearchGridDeleteSwitchesAPriceLineOff()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("RUBY DROP", "RD1")
+                   Dim F = OpenItems()
+                   SendKey(SearchRow(F, "RUBY DROP", "RD1"), Keys.Delete)
+                   Assert.Contains("Do You Want Delete?", Messages)
+                   Assert.Equal("N", Q("select Active from RateMaster where EanCode='RD1'"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SearchGridSSetsTheItemFlags()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("JADE BEAD", "JB1")
+                   Dim F = OpenItems()
+                   For Each A In {"N", "Y", "N", "Y"} : Inputs.Enqueue(A) : Next
+                   Dim G = SearchRow(F, "JADE BEAD", "JB1")
+                   SendKey(G, Keys.S)
+                   Assert.Equal("N|Y|N|Y|", Q("select Active+'|'+Taged+'|'+Sales+'|'+Purchase+'|'+Transfered from SubProduct where SubCode=" & Code))
+                   Assert.Equal("N", G.CurrentRow.Cells("Sales").Value)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SearchGridWSetsTheDefaultWeight()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("ONYX RING", "OR1")
+                   Dim F = OpenItems()
+                   Inputs.Enqueue("3.25")
+                   SendKey(SearchRow(F, "ONYX RING", "OR1"), Keys.W)
+                   Assert.Equal(3.25, CDbl(Q("select DefaultWeight from SubProduct where SubCode=" & Code)))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SearchGridKeysWriteNothingWhenAnEntryIsCancelled()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("OPAL PIN", "OP1")
+                   Dim F = OpenItems()
+                   Answers.Enqueue(DialogResult.No)
+                   SendKey(SearchRow(F, "OPAL PIN", "OP1"), Keys.A)
+                   Inputs.Enqueue("")
+                   SendKey(SearchRow(F, "OPAL PIN", "OP1"), Keys.W)
+                   Answers.Enqueue(DialogResult.No)
+                   SendKey(SearchRow(F, "OPAL PIN", "OP1"), Keys.Delete)
+                   Assert.Equal("1|Y|0", Q("select cast(count(*) as varchar)+'|'+min(R.Active)+'|'+cast(cast(min(S.DefaultWeight) as int) as varchar) from RateMaster R join SubProduct S on S.SubCode=R.SubCode where R.SubCode=" & Code))
+               End Sub)
+    End Sub
 End Class

@@ -238,4 +238,53 @@ Public Class ItemTests
                    Assert.Equal("1|Y|0", Q("select cast(count(*) as varchar)+'|'+min(R.Active)+'|'+cast(cast(min(S.DefaultWeight) as int) as varchar) from RateMaster R join SubProduct S on S.SubCode=R.SubCode where R.SubCode=" & Code))
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub PrintTheItemList()
+        Ui.Run(Sub()
+                   NewItem("TOPAZ CUFFLINK")
+                   Dim Before = IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf")
+                   Dim F = OpenItems()
+                   F.CmdView.PerformClick()
+                   SendKey(F.Msf, Keys.Control Or Keys.P)
+                   Dim Found = False
+                   For T = 1 To 60
+                       For Each Pdf In IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf").Except(Before)
+                           Dim P = Process.Start(New ProcessStartInfo("pdftotext", Pdf & " -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                           If P.StandardOutput.ReadToEnd.Contains("TOPAZ CUFFLINK") Then Found = True
+                       Next
+                       If Found Then Exit For
+                       Threading.Thread.Sleep(500)
+                   Next
+                   Assert.True(Found, "no PDF of the item list")
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExportTheItemListToExcel()
+        Ui.Run(Sub()
+                   NewItem("AMBER BROOCH")
+                   Dim File = IO.Path.Combine(IO.Path.GetTempPath, "items" & Now.Ticks & ".xls")
+                   Dim F = OpenItems()
+                   F.CmdView.PerformClick()
+                   Inputs.Enqueue(File)
+                   SendKey(F.Msf, Keys.F4)
+                   Assert.Contains("AMBER BROOCH", IO.File.ReadAllText(File))
+                   Assert.True(Application.OpenForms.Cast(Of Form).Any(Function(W) W.Text = IO.Path.GetFileName(File) & " - Excel" AndAlso W.Visible))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveTheDisplayOrder()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("CORAL BEAD")
+                   Dim F = OpenItems()
+                   F.CmdView.PerformClick()
+                   For R = 1 To F.Msf.Rows.Count - 1
+                       If Val(F.Msf.Item(R, "SubCode") & "") = Code Then F.Msf.Item(R, "SOrder") = 9
+                   Next
+                   SendKey(F.Msf, Keys.Control Or Keys.O)
+                   Assert.Equal(9, CInt(Q("select SOrder from SubProduct where SubCode=" & Code)))
+               End Sub)
+    End Sub
 End Class

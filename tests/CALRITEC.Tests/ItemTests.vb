@@ -287,4 +287,105 @@ Public Class ItemTests
                    Assert.Equal(9, CInt(Q("select SOrder from SubProduct where SubCode=" & Code)))
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub EanCodeCreatesTheMissingBarcodeRowsForSRR71()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("BERYL TIKKA")
+                   Exec("update RateMaster set Active='N' where SubCode=" & Code)
+                   Dim Old = compcode
+                   Try
+                       If VFrmItemMaster Then Forms.FrmItemNameG.Close()
+                       compcode = "SRR71"
+                       Dim F = OpenItems()
+                       Assert.True(F.ButEanCode.Visible)
+                       F.ButEanCode.PerformClick()
+                       Assert.Contains("UpDate Success", Messages)
+                       Assert.Equal(Code & "|" & Code, Q("select cast(ProCode as varchar)+'|'+EanCode from RateMaster where Active='Y' and SubCode=" & Code))
+                   Finally
+                       compcode = Old : Forms.FrmItemNameG.Close()
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F3OpensTheHelperMastersAndTamilNameBox()
+        Ui.Run(Sub()
+                   Dim F = OpenItems()
+                   SendKey(F.CboProduct, Keys.F3)
+                   Assert.True(Forms.FrmTextileProduct.Visible And VfrmSuperMarketProduct) : Assert.Equal("TEXTILEITEM", ReturnSet2)
+                   SendKey(F.CmbProductCounter, Keys.F3)
+                   Assert.True(Forms.FrmPCounter.Visible And VfrmPCounter) : Assert.Equal("TEXTILEITEM", ReturnSet3)
+                   SendKey(F.CboDivision, Keys.F3)
+                   Assert.True(Forms.FrmDivision.Visible And VFrmDivision) : Assert.Equal("TEXTILEITEM", ReturnSet1)
+                   Forms.FrmTextileProduct.Close() : Forms.FrmPCounter.Close() : Forms.FrmDivision.Close()
+                   Assert.False(VfrmSuperMarketProduct Or VfrmPCounter Or VFrmDivision)
+                   Inputs.Enqueue("தங்க மோதிரம்")
+                   F.CmdTamil.PerformClick()
+                   Assert.Equal("தங்க மோதிரம்", F.TxtTamilName.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExitMinimisesTheItemMaster()
+        Ui.Run(Sub()
+                   Dim F = OpenItems()
+                   F.CmdExit.PerformClick()
+                   Assert.Equal(FormWindowState.Minimized, F.WindowState) : Assert.True(VFrmItemMaster)
+                   Assert.Same(F, OpenItems())
+                   Assert.Equal(FormWindowState.Normal, F.WindowState)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ItemMasterStopsWithoutTheHeadOffice()
+        Ui.Run(Sub()
+                   Dim Old = HeadMainStr
+                   Try
+                       If VFrmItemMaster Then Forms.FrmItemNameG.Close()
+                       HeadMainStr = Replace(MainStr, MAINDB, "NOSUCHDB") & ";ConnectRetryCount=0"
+                       Dim F = OpenItems()
+                       Assert.Contains("Head Office Not Set", Messages)
+                       Assert.Equal(0, F.CboCategory.Items.Count)
+                   Finally
+                       Forms.FrmItemNameG.Close() : HeadMainStr = Old : HeadMainCon.ConnectionString = Old
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddRefusesABlankOrTakenNameAMismatchedCategoryAndANo()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("SAPPHIRE NOSE PIN")
+                   Exec("insert into Category values ('OTH','OTHERS',5,'Y')")
+                   Dim F = OpenItems()
+                   F.CmdAdd.PerformClick()
+                   SendKey(F.TxtSubProName, Keys.Enter)
+                   Assert.Contains("Invalid Item Name", Messages)
+                   AddChain(F, "SAPPHIRE NOSE PIN", "P" & Code, "PCS")
+                   Assert.Contains("This SubProduct Name Already Exist", Messages)
+                   Answers.Enqueue(DialogResult.No)
+                   AddChain(F, "SAPPHIRE EAR PIN", "P" & Code, "PCS")
+                   Assert.Contains("Do You Want Add Record", Messages)
+                   F.CmdAdd.PerformClick()
+                   F.TxtSubProName.Text = "SAPPHIRE TOE RING" : F.TxtShName.Text = "SAPPHIRE T" : F.CboProduct.Text = "P" & Code : F.CboUnit.Text = "PCS"
+                   F.CboCategory.Text = F.CboCategory.Items.Cast(Of String).First(Function(C) C.EndsWith("`OTH"))
+                   SendKey(F.CboActive, Keys.Enter)
+                   Assert.Contains("Mismatch HSN DETAILS TO CATEGORY", Messages)
+                   Assert.Equal(1, CInt(Q("select count(*) from SubProduct where SubProName like 'SAPPHIRE%'")))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EditRefusesAnItemWithoutABarcode()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("GARNET CHARM")
+                   Exec("delete from RateMaster where SubCode=" & Code) : Exec("update SubProduct set EanCode='' where SubCode=" & Code)
+                   Dim F = OpenItems()
+                   LoadFromGrid(F, Code)
+                   F.TxtSubProName.Text = "GARNET CHARM 2" : EditChain(F)
+                   Assert.Contains("Ean Code is Empty", Messages)
+                   Assert.Equal("GARNET CHARM", Q("select SubProName from SubProduct where SubCode=" & Code))
+               End Sub)
+    End Sub
 End Class

@@ -96,7 +96,7 @@ Partial Public Class FrmHmchargesMinMax
                 .Columns.Add("HmPerMax", 50, HorizontalAlignment.Right)
                 ' Rows with de = 'Y' are excluded. A null de counts as not 'Y', so those rows are
                 ' kept.
-                Qry1 = "select (select top 1 ProName from Product where Procode=D.Procode) ProName,(select top 1 SubProName from SubProduct where Subcode=D.Subcode) SubProName,(select top 1 SizeName from Sizemaster where Sizecode=D.Sizecode) SizeName,(select top 1 Type from TagType where TagTypecode=D.TagType) TagTypeName,(select top 1 Branch from Branch where Branchcode=D.Branch) Branch,* from HMMCWastageS D where isnull(de,'')<>'Y' "
+                Qry1 = "select (select top 1 CusName from Customer where cuscode=D.cuscode) PartyName,(select top 1 SubProName from SubProduct where Subcode=D.Subcode) SubProName,(select top 1 SizeName from Sizemaster where Sizecode=D.Sizecode) SizeName,(select top 1 Type from TagType where TagTypecode=D.TagType) TagTypeName,(select top 1 Branch from Branch where Branchcode=D.Branch) Branch,* from HMMCWastageS D where isnull(de,'')<>'Y' "
                 ' This uses the same condition as above, so procode holds product codes here and
                 ' sub-product codes otherwise.
                 If LstSubProduct.GetSelected(0) = True Then

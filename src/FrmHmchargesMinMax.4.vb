@@ -246,6 +246,8 @@ Label1:
                 Next
             End If
         Next
+        ' The last RefNo handed out goes back to BControl, so the next save starts after it.
+        StrSqlT.CommandText = "Update Bcontrol set RefNo=" & RefNo : StrSqlT.ExecuteNonQuery()
 
 err99:
         ' An empty description is read as success, so the commit depends on Err.Description being

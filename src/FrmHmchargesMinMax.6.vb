@@ -96,7 +96,7 @@ Partial Public Class FrmHmchargesMinMax
                 .Columns.Add("HmPerMax", 50, HorizontalAlignment.Right)
                 ' Each name comes from a TOP 1 lookup, so a missing code gives NULL and a blank
                 ' cell. Rows marked de='Y' are left out.
-                cn = "select (select top 1 ProName from Product where Procode=D.Procode) ProName,(select top 1 SubProName from SubProduct where Subcode=D.Subcode) SubProName,(select top 1 SizeName from Sizemaster where Sizecode=D.Sizecode) SizeName,(select top 1 Type from TagType where TagTypecode=D.TagType) TagTypeName,(select top 1 Branch from Branch where Branchcode=D.Branch) Branch,* from HMMCWastageS D where isnull(de,'')<>'Y' "
+                cn = "select (select top 1 CusName from Customer where cuscode=D.cuscode) PartyName,(select top 1 SubProName from SubProduct where Subcode=D.Subcode) SubProName,(select top 1 SizeName from Sizemaster where Sizecode=D.Sizecode) SizeName,(select top 1 Type from TagType where TagTypecode=D.TagType) TagTypeName,(select top 1 Branch from Branch where Branchcode=D.Branch) Branch,* from HMMCWastageS D where isnull(de,'')<>'Y' "
                 If LstProduct.GetSelected(0) = True Then
                 Else
                     cn = cn & " and d.Procode in(" & Trim(procode) & ") "
@@ -310,7 +310,7 @@ Partial Public Class FrmHmchargesMinMax
                         ' Every product uses the party code from LstParty item 1. Only the four HM
                         ' fields change, and the MC and wastage boxes are not read. Editime is not
                         ' zero-padded, so 9h 5m 3s is stored as "9:5:3".
-                        StrSqlT.CommandText = "update " & MAINDB & ".dbo.HMMCWastageS set HMPer=" & Val(TxtHMper.Text) & ",HMFix=" & Val(TxtHMfix.Text) & ",HMPcs=" & Val(TxtHMpcs.Text) & ",HMGm=" & Val(TxtHMgm.Text) & ",Edi='Y',Edistaff=@Edistaff,Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(de,'')<>'Y'   and isnull(CusCode,0)=" & Val(Trim(Mid(LstParty.Items(J), InStr(Trim(LstParty.Items(J)), "`") + 1))) & " and SubCode in(Select SubCode from " & MAINDB & ".Dbo.SubProduct where Procode=" & Val(Trim(Mid(LstProduct.Items(I), InStr(Trim(LstProduct.Items(I)), "`") + 1))) & ")"
+                        StrSqlT.CommandText = "update " & MAINDB & ".dbo.HMMCWastageS set HMperMax=" & Val(TxtHMper.Text) & ",HMfixMax=" & Val(TxtHMfix.Text) & ",HMpcsMax=" & Val(TxtHMpcs.Text) & ",HMgmMax=" & Val(TxtHMgm.Text) & ",Edi='Y',Edistaff=@Edistaff,Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(de,'')<>'Y'   and isnull(CusCode,0)=" & Val(Trim(Mid(LstParty.Items(J), InStr(Trim(LstParty.Items(J)), "`") + 1))) & " and SubCode in(Select SubCode from " & MAINDB & ".Dbo.SubProduct where Procode=" & Val(Trim(Mid(LstProduct.Items(I), InStr(Trim(LstProduct.Items(I)), "`") + 1))) & ")"
                         StrSqlT.ExecuteNonQuery()
                         If ChkStockUpDate.Checked Then
                             ' Tagged stock counts as still on hand only while IDate is empty.

@@ -388,4 +388,157 @@ Public Class ItemTests
                    Assert.Equal("GARNET CHARM", Q("select SubProName from SubProduct where SubCode=" & Code))
                End Sub)
     End Sub
+
+    ' ---------- FrmHmchargesMinMax ----------
+
+    Private Shared Function OpenHm() As FrmHmchargesMinMax
+        Ui.OpenFromMenu("MnuHmchargesMinMax")
+        Forms.FrmHmchargesMinMax.SkTimer.Enabled = False
+        Return Forms.FrmHmchargesMinMax
+    End Function
+
+    ''' <summary>A product with two items; returns the product's code (the items are code+1 and code+2).</summary>
+    Private Shared Function NewHmProduct() As Integer
+        Dim Code = NewItem("HM ITEM A")
+        Exec("insert into SubProduct (SubCode,SubProName,ProCode,Active) values (" & Code + 1 & ",'HM ITEM B'," & Code & ",'Y')")
+        Return Code
+    End Function
+
+    Private Shared Sub Tick(ByVal L As CheckedListBox, ByVal Code As Integer)
+        For I = 0 To L.Items.Count - 1
+            If L.Items(I).ToString.EndsWith("`" & Code) Then L.SetItemChecked(I, True) : L.SelectedIndex = I
+        Next
+    End Sub
+
+    ''' <summary>ADD, then the product's first item ticked: the lists down to the weight boxes.</summary>
+    Private Shared Function PickHm(ByVal P As Integer) As FrmHmchargesMinMax
+        Dim F = OpenHm()
+        F.CmdAdd.PerformClick()
+        SendKey(F.LstProduct, Keys.F1) : Tick(F.LstProduct, P) : SendKey(F.LstProduct, Keys.Enter)
+        Tick(F.LstSubProduct, P) : SendKey(F.LstSubProduct, Keys.Enter)
+        Return F
+    End Function
+
+    ''' <summary>Types a slab into the Enter chain, from the weights down to the hallmark maximum that saves it.</summary>
+    Private Shared Sub SlabChain(ByVal F As FrmHmchargesMinMax, ParamArray V As String())
+        Dim Boxes = {F.TxtFrWt, F.TxtToWt, F.TxtWasPerMin, F.TxtWasPer, F.TxtMcPerMin, F.TxtMCper, F.TxtHMPerMin, F.TxtHMper}
+        For I = 0 To V.Length - 1
+            Boxes(I).Text = V(I) : SendKey(Boxes(I), Keys.Enter)
+        Next
+    End Sub
+
+    Private Const Slab = "select cast(cast(FromWeight as float) as varchar)+'-'+cast(cast(ToWeight as float) as varchar)+'|'+cast(cast(WasPerMin as float) as varchar)+'/'+cast(cast(WasPerMax as float) as varchar)+'|'+cast(cast(MCPerMin as float) as varchar)+'/'+cast(cast(MCPerMax as float) as varchar)+'|'+cast(cast(HMPerMin as float) as varchar)+'/'+cast(cast(HMPerMax as float) as varchar)+'|'+cast(CusCode as varchar)+'|'+cast(Branch as varchar)+'|'+isnull(de,'') from HMMCWastageS where SubCode="
+
+    <Fact>
+    Public Sub ChargesFormOpensWithItsLists()
+        Ui.Run(Sub()
+                   Dim F = OpenHm()
+                   Assert.Equal("CUSTOMER Wastage / Making Charges / HallMarkCharges", F.LblTrans.Text)
+                   Assert.Equal("ALL BRANCH", F.LstBranch.Items(0)) : Assert.Matches("^MAIN BRANCH +`1$", F.LstBranch.Items(1).ToString)
+                   Assert.Matches("^FIXWASTAGE +`1$", F.LstParty.Items(1).ToString)
+                   Assert.Equal("%", F.CboHm.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChargesAddPicksProductsAndShowsTheirSlabs()
+        Ui.Run(Sub()
+                   Dim P = NewHmProduct()
+                   Exec("insert into HMMCWastageS (RefNo,CusCode,ProCode,SubCode,SizeCode,TagType,Branch,FromWeight,ToWeight,WasPerMax,de) values (0,1," & P & "," & P + 1 & ",0,0,1,0.5,0.9,7,'N')")
+                   Dim F = OpenHm()
+                   F.CmdAdd.PerformClick()
+                   Assert.True(F.LstParty.GetItemChecked(0))
+                   SendKey(F.LstProduct, Keys.F1) : Tick(F.LstProduct, P) : SendKey(F.LstProduct, Keys.Enter)
+                   Assert.Equal(3, F.LstSubProduct.Items.Count)
+                   Assert.Equal("FIXWASTAGE|HM ITEM B|0.500|7.000", String.Join("|", F.LstAdd.Items(0).SubItems(1).Text, F.LstAdd.Items(0).SubItems(2).Text, F.LstAdd.Items(0).SubItems(6).Text, F.LstAdd.Items(0).SubItems(24).Text))
+                   Tick(F.LstSubProduct, P) : SendKey(F.LstSubProduct, Keys.Enter)
+                   Assert.Equal(0, F.LstAdd.Items.Count)
+                   Assert.True(F.LstSize.GetItemChecked(0) And F.LstBranch.GetItemChecked(0) And F.LstTagType.GetItemChecked(0))
+                   Assert.Equal("ALL", F.ListTagType.Items(0).Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChargesSaveASlabAndItsOverlap()
+        Ui.Run(Sub()
+                   Dim P = NewHmProduct()
+                   Dim Ref = CDbl(Q("select RefNo from CALRT2026.dbo.BControl"))
+                   Dim F = PickHm(P)
+                   SlabChain(F, "1", "5", "2", "8", "3", "12", "1", "4")
+                   Assert.Contains("Saved", Messages)
+                   Assert.Equal("1-5|2/8|3/12|1/4|1|1|N", Q(Slab & P))
+                   Assert.Equal("5.001", F.TxtFrWt.Text)
+                   Assert.Equal("FIXWASTAGE", F.LstAdd.Items(0).SubItems(1).Text)
+                   SlabChain(F, "4", "9", "0", "6", "0", "10", "0", "3")
+                   Assert.Equal("N|Y", Q("select min(de)+'|'+max(de) from HMMCWastageS where SubCode=" & P))
+                   Assert.Equal("4-9|0/6|0/10|0/3|1|1|N", Q(Slab & P & " and de='N'"))
+                   Assert.Equal(Ref + 1 & "|" & Ref + 2, Q("select cast(cast(min(RefNo) as int) as varchar)+'|'+cast(cast(max(RefNo) as int) as varchar) from HMMCWastageS where SubCode=" & P))
+                   Assert.Equal(Ref + 2, CDbl(Q("select RefNo from CALRT2026.dbo.BControl")))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChargesDeleteASlab()
+        Ui.Run(Sub()
+                   Dim P = NewHmProduct()
+                   Exec("insert into HMMCWastageS (RefNo,CusCode,ProCode,SubCode,SizeCode,TagType,Branch,FromWeight,ToWeight,de) values (0,1," & P & "," & P & ",0,0,1,1,2,'N')")
+                   Dim F = PickHm(P)
+                   F.LstAdd.Items(0).Selected = True
+                   SendKey(F.LstAdd, Keys.Delete)
+                   Assert.Equal(0, F.LstAdd.Items.Count)
+                   Assert.Equal("Y|1", Q("select de+'|'+DeStaff from HMMCWastageS where SubCode=" & P))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChargesF3AppliesHallmarkChargesToProductsAndStock()
+        Ui.Run(Sub()
+                   Dim P = NewHmProduct()
+                   Exec("insert into HMMCWastageS (RefNo,CusCode,ProCode,SubCode,SizeCode,TagType,Branch,FromWeight,ToWeight,HMPerMax,de) values (0,1," & P & "," & P + 1 & ",0,0,1,1,2,4,'N')")
+                   Exec("insert into CALRT2026.dbo.Taged (SubCode,HMPer) values (" & P & ",4)") : Exec("insert into CALRT2026.dbo.NonTaged (SubCode,RecIss,HMPer) values (" & P + 1 & ",'R',4)")
+                   Dim F = OpenHm()
+                   F.CmdAdd.PerformClick()
+                   SendKey(F.LstProduct, Keys.F1) : Tick(F.LstProduct, P)
+                   F.TxtHMper.Text = "6" : F.ChkStockUpDate.Checked = True
+                   SendKey(F.LstProduct, Keys.F3)
+                   Assert.Contains("Do You Want UpDate HM Charges ", Messages) : Assert.Contains("Saved", Messages)
+                   Assert.Equal("6|Y", Q("select cast(cast(HMPerMax as int) as varchar)+'|'+Edi from HMMCWastageS where SubCode=" & P + 1))
+                   Assert.Equal("6|6", Q("select cast(cast((select HMPer from CALRT2026.dbo.Taged where SubCode=" & P & ") as int) as varchar)+'|'+cast(cast((select HMPer from CALRT2026.dbo.NonTaged where SubCode=" & P + 1 & ") as int) as varchar)"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChargesViewListsEveryProduct()
+        Ui.Run(Sub()
+                   Exec("insert into Product (ProCode,ProName,Active) values (999,'OLD PRODUCT','N')")
+                   Dim F = OpenHm()
+                   F.CmdView.PerformClick()
+                   Assert.Equal("ALL", F.LstProduct.Items(0))
+                   Assert.Equal(CInt(Q("select count(*) from Product")) + 1, F.LstProduct.Items.Count)
+                   Assert.Contains(F.LstProduct.Items.Cast(Of String), Function(I) I.StartsWith("OLD PRODUCT") And I.EndsWith("`999"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChargesExitMinimises()
+        Ui.Run(Sub()
+                   Dim F = OpenHm()
+                   F.CmdExit.PerformClick()
+                   Assert.Equal(FormWindowState.Minimized, F.WindowState)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChargesRefuseAZeroWeightAndSaveNothingOnANo()
+        Ui.Run(Sub()
+                   Dim P = NewHmProduct()
+                   Dim F = PickHm(P)
+                   SlabChain(F, "1", "0")
+                   Assert.Contains("Fill Value", Messages)
+                   Answers.Enqueue(DialogResult.No)
+                   SlabChain(F, "1", "2", "0", "5", "0", "5", "0", "5")
+                   Assert.Contains("Do You Want Save", Messages)
+                   Assert.Equal(0, CInt(Q("select count(*) from HMMCWastageS where SubCode=" & P)))
+               End Sub)
+    End Sub
 End Class

@@ -227,7 +227,7 @@ Partial Public Class FrmItemNameG
                 StrColumn += "IssueBillGenerate,"
                 StrInsert = StrInsert & "'" & Replace(UCase(Trim(CboIssueBill.Text)), "'", "''") & "',"
 
-                On Error GoTo 0
+                On Error GoTo 2
                 ' A name already in SubProduct stops the add before any subcode is allocated.
                 RdNew = conset.SKDATA("Select * from SubProduct where SubProName='" & Replace(Trim(TxtSubProName.Text), "'", "''") & "'", HeadMainCon)
                 If RdNew.Read = True Then
@@ -314,7 +314,7 @@ LOOP1:
                 MCMD.ExecuteNonQuery()
 
 
-0:
+2:
                 ' When an error description is present, both transactions are rolled back.
                 ' Otherwise head office commits first, then the branch.
                 If Trim(Err.Description) <> "" Then

@@ -377,6 +377,24 @@ Public Class ItemTests
     End Sub
 
     <Fact>
+    Public Sub AddReportsAFailedSaveAndRollsBack()
+        Ui.Run(Sub()
+                   Dim Code = NewItem("LOCK PRODUCT ITEM")
+                   Exec("insert into UOMMaster (UOMCode,UOM,Active) values (90,'LOCKBOX','Y')")
+                   Dim F = OpenItems()
+                   Using Con As New SqlConnection(MainStr)
+                       Con.Open()
+                       Dim T = Con.BeginTransaction
+                       Dim Cmd As New SqlCommand("update Code set SubCode=SubCode", Con, T) : Cmd.ExecuteNonQuery()
+                       AddChain(F, "LOCKED ITEM", "P" & Code, "LOCKBOX")
+                       T.Rollback()
+                   End Using
+                   Assert.Contains(Messages, Function(M) M.StartsWith("Lock request time out"))
+                   Assert.Equal(0, CInt(Q("select count(*) from SubProduct where SubProName='LOCKED ITEM'")))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub EditRefusesAnItemWithoutABarcode()
         Ui.Run(Sub()
                    Dim Code = NewItem("GARNET CHARM")
@@ -539,6 +557,22 @@ Public Class ItemTests
                    SlabChain(F, "1", "2", "0", "5", "0", "5", "0", "5")
                    Assert.Contains("Do You Want Save", Messages)
                    Assert.Equal(0, CInt(Q("select count(*) from HMMCWastageS where SubCode=" & P)))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DivisionAndDesignMasterOpenFromTheMenu()
+        Ui.Run(Sub()
+                   Ui.OpenFromMenu("MnuDivision")
+                   Dim D = Forms.FrmDivision
+                   Assert.True(D.Visible And VFrmDivision) : Assert.Same(Forms.MainForm, D.MdiParent)
+                   D.CmdAdd.PerformClick() : D.Close()
+                   Assert.False(VFrmDivision)
+                   Ui.OpenFromMenu("MnuDivision")
+                   Assert.True(Forms.FrmDivision.Visible) : Forms.FrmDivision.Close()
+                   Ui.OpenFromMenu("MnuDesignMaster")
+                   Assert.True(Forms.FrmDesignMaster.Visible) : Assert.Same(Forms.MainForm, Forms.FrmDesignMaster.MdiParent)
+                   Forms.FrmDesignMaster.cmdAdd.PerformClick() : Forms.FrmDesignMaster.Close()
                End Sub)
     End Sub
 End Class

@@ -102,13 +102,14 @@ Public Module Ui
         Next
     End Sub
 
-    ''' <summary>Answers Mono's common dialogs (a file dialog takes the next of Inputs) with OK, and the grid's
+    ''' <summary>Answers Mono's common dialogs with OK (a file dialog takes the next of Inputs, or is cancelled without one), and the grid's
     ''' print preview with Print (posted, as printing opens the print dialog).</summary>
     Private Sub AnswerDialog(ByVal F As Form)
         Dim Flags = BindingFlags.NonPublic Or BindingFlags.Instance
         If F.GetType.Name = "DialogForm" Then
             Dim Owner = F.GetType.GetField("owner", Flags).GetValue(F)
             If TypeOf Owner Is FileDialog Then
+                If Inputs.Count = 0 Then F.DialogResult = DialogResult.Cancel : Exit Sub
                 GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner).Text = Inputs.Dequeue
                 CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner), Button).PerformClick()
             ElseIf F.AcceptButton IsNot Nothing Then

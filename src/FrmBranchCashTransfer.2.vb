@@ -81,6 +81,6 @@ Partial Public Class FrmBranchCashTransfer
     End Sub
 
     Private Sub CmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdSave.Click
-
+        SAV()
     End Sub
 End Class

@@ -187,7 +187,7 @@ Partial Public Class FrmBranchCashTransfer
         Da.Fill(DS, "SKCashTrans" & Node_Id)
         With DataProduct
             .Visible = True
-            .DataSource = ""
+            .DataSource = Nothing
             .DataSource = DS.Tables("SKCashTrans" & Node_Id)
             ' These grid column indexes follow the order of the SELECT list: 0 is BranchName and
             ' 15 is AuditDates. Columns 8 to 14 run from YearControl to RDate and are hidden.

@@ -3,7 +3,7 @@ Partial Public Class FrmCashCounterReportS
     Inherits System.Windows.Forms.Form
 
 #Region "View"
-    Private Sub CmdSalesView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdSalesView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSalesView.Click
         Dim K As Integer, I As Integer
         Dim qry As String = ""
         K = 0 : I = 0

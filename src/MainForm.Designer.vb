@@ -20,7 +20,7 @@ Partial Class MainForm
         For Each Group As String() In {
             New String() {"&Customer", "Customer Master", "MnuCustomerDetailsMaster", "Customer Birth && Wedding Dates", "MnuCustomerDob", "Customer Cards", "MnuCustomerCard", "Customer Remarks", "MnuCustomerSuggestionT"},
             New String() {"&Items", "Item Master", "MnuItemNameG", "Wastage && Charges Min/Max", "MnuHmchargesMinMax", "Division", "MnuDivision", "Design Master", "MnuDesignMaster", "Barcode Print", "MnuBarcodePrint", "Discount Master", "MnuDiscountMaster"},
-            New String() {"C&ash", "Cash Counter Report", "MnuCashCounterReportS", "Branch Cash Transfer", "MnuBranchCashTransfer", "Branch Issue Report", "MnuBranchIssueReport"},
+            New String() {"C&ash", "Cash Counter Report", "MnuCashCounterReportS", "My Cash Counter Report", "MnuCashView", "Branch Cash Transfer", "MnuBranchCashTransfer", "Branch Issue Report", "MnuBranchIssueReport"},
             New String() {"&Savings", "Festival Receipt", "MnuFestivalReceipt", "Harvest Entry", "MnuHarvestEntry", "Savings Auto Posting", "MnuSavAuto", "Savings Recovery", "MnuSavingsRecovery"},
             New String() {"&Reports", "Customer Greetings && Lists", "MnuReportForm"},
             New String() {"A&dmin", "Conversion", "MnuConversion", "Delete Transactions", "MnuDeleteTransactions", "Excel Import", "MnuExcel", "Area Line Master", "MnuAreaLineMasterJewellers", "Weight Transfer", "MnuWeightTransfer", "Form3", "MnuForm3", "E&xit", "MnuExit"}}
@@ -31,6 +31,14 @@ Partial Class MainForm
                 Top.DropDownItems.Add(Item)
             Next
             MenuStrip1.Items.Add(Top)
+        Next
+        ' Branch Issue Report: a sub-item for each report it knows; the item's Tag is its BranchIssueFilter.
+        Dim BranchIssue = MenuStrip1.Items.OfType(Of ToolStripMenuItem).SelectMany(Function(G) G.DropDownItems.OfType(Of ToolStripMenuItem)).First(Function(M) M.Name = "MnuBranchIssueReport")
+        For Each F As String In {"BRANCHISSUE", "INDENT", "INDENTSTATUS", "BRANCHRECEIPTS", "BRANCHRECEIPTSSTATUS", "BRANCHISSUEALL", "PURCHASEORDER", "PURCHASEENQUIRY", "PURCHASERETURN", "STOCKREPS", "STOCKSALESREPS",
+                                 "METERIALWITHVEHICLE", "MACHINEWITHSHIFT", "SHIFTWITHPIT", "JOBCARDRECEIPTS", "JOBCARDISSUE", "ACCOUNTSLEDGER", "ACCOUNTSLEDGERS", "ACCOUNTSLEDGERALL", "DAYBOOK"}
+            Dim Item As New ToolStripMenuItem(F) With {.Name = "MnuBranchIssueReport", .Tag = F}
+            AddHandler Item.Click, AddressOf Menu_Click
+            BranchIssue.DropDownItems.Add(Item)
         Next
         Picture1.Dock = DockStyle.Fill : Picture1.BackgroundImage = My.Resources.Resources._30 : Picture1.BackgroundImageLayout = ImageLayout.Stretch
         PnlStatus.Dock = DockStyle.Bottom : PnlStatus.Height = 28

@@ -58,9 +58,15 @@ Public Class MainForm
             Case "MnuDesignMaster" : NotYet(sender)
             Case "MnuBarcodePrint" : NotYet(sender)
             Case "MnuDiscountMaster" : NotYet(sender)
-            Case "MnuCashCounterReportS" : NotYet(sender)
-            Case "MnuBranchCashTransfer" : NotYet(sender)
-            Case "MnuBranchIssueReport" : NotYet(sender)
+            Case "MnuCashCounterReportS" : OpenChild(FrmCashCounterReportS)
+            Case "MnuCashView" : OpenChild(FrmCashCounterReportS) : FrmCashCounterReportS.cashview()
+            Case "MnuBranchCashTransfer" : OpenChild(FrmBranchCashTransfer)
+            Case "MnuBranchIssueReport"
+                ' The report is built for the filter of the sub-item; its licence timer runs once it is on view.
+                If CType(sender, ToolStripItem).Tag Is Nothing Then Exit Sub
+                BranchIssueFilter = CType(sender, ToolStripItem).Tag : ProductionReportFilter = CType(sender, ToolStripItem).Text & " REPORT"
+                OpenChild(RepBranchIssueReport) : RepBranchIssueReport.CmdReport_Click(RepBranchIssueReport.CmdReport, SKClick)
+                RepBranchIssueReport.SkTimer.Enabled = True
             Case "MnuFestivalReceipt" : NotYet(sender)
             Case "MnuHarvestEntry" : NotYet(sender)
             Case "MnuSavAuto" : NotYet(sender)

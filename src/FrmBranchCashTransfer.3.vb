@@ -617,6 +617,7 @@ L1:
                 .Columns.Add("Amount", 75, HorizontalAlignment.Right)
                 .Columns.Add("Remarks", 300, HorizontalAlignment.Right)
             End With
+            Tot()
             Exit Sub
         End If
     End Sub

@@ -48,6 +48,7 @@ Partial Public Class FrmBranchCashTransfer
         End With
 
         TxtAmount.Text = ""
+        Tot()
         ' A single project is selected automatically and its node's active cash counters are
         ' loaded. Otherwise the project list opens so the user can pick one.
         If cboProject.Items.Count = 1 Then
@@ -131,7 +132,7 @@ Partial Public Class FrmBranchCashTransfer
         Dim DS As DataSet
         Dim Condt As String = ""
         ' Only rows entered from this screen are read, with flag PA or RE and de not equal to 'Y'.
-        Condt = "select (select top 1 Branch from " & MAINDB & ".Dbo.Branch  with (nolock) where BranchCode=C.Branch) BranchName,CONVERT(VARCHAR(10), RDATE, 103) TRANDATE,(select top 1 cusname from " & MAINDB & ".Dbo.Customer  with (nolock) where cuscode=C.CusCode) CusName,CashCounterCode,RecIss,RecIssno,Amount,Remarks,YearControl,RefNo,Node_Id,Branch,CusCode,0 Sno,RDate,convert(varchar,AuditDate,103) AuditDates  from collection c  with (nolock) where isnull(flag,'') in('PA','RE') and rdate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and isnull(de,'')<>'Y' and EntryPoint='BRANCHCASHTRANSFER' "
+        Condt = "select (select top 1 Branch from " & MAINDB & ".Dbo.Branch  with (nolock) where BranchCode=C.Branch) BranchName,CONVERT(VARCHAR(10), RDATE, 103) TRANDATE,(select top 1 cusname from " & MAINDB & ".Dbo.Customer  with (nolock) where cuscode=C.CusCode) CusName,CashCounterCode,RecIss,RecIssNo,Amount,Remarks,YearControl,RefNo,Node_Id,Branch,CusCode,0 Sno,RDate,convert(varchar,AuditDate,103) AuditDates  from collection c  with (nolock) where isnull(flag,'') in('PA','RE') and rdate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and isnull(de,'')<>'Y' and EntryPoint='BRANCHCASHTRANSFER' "
 
         If Trim(CboTranTypeV.Text) = "PAYMENT" Then
             Condt = Condt & " and isnull(flag,'') in('PA')  "

@@ -34,6 +34,33 @@ Public Class CashTests
         Return Cbo.Text
     End Function
 
+    ' Answers the dialogs a job opens while Body runs: a file dialog gets File (cancelled without one), an
+    ' input box the next of Inputs, the print and page dialogs OK, the grid's print preview its Print button.
+    Private Shared Sub Dialogs(ByVal Body As Action, Optional ByVal File As String = Nothing, Optional ByVal Inputs() As String = Nothing)
+        Dim Q As New Queue(Of String)(If(Inputs, {}))
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If Not F.Visible Then Continue For
+                                   If F.GetType.Name = "DialogForm" Then
+                                       Dim Owner = F.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)
+                                       If TypeOf Owner Is FileDialog And File IsNot Nothing Then CType(Owner, FileDialog).FileName = File
+                                       F.DialogResult = If(TypeOf Owner Is FileDialog And File Is Nothing, DialogResult.Cancel, DialogResult.OK)
+                                   ElseIf F.GetType.Name = "PreviewWindow" Then
+                                       F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print").PerformClick()
+                                   ElseIf F.GetType Is GetType(Form) AndAlso F.Controls.OfType(Of TextBox).Any AndAlso Q.Count > 0 Then
+                                       F.Controls.OfType(Of TextBox).First.Text = Q.Dequeue : F.DialogResult = DialogResult.OK
+                                   End If
+                               Next
+                           End Sub
+        T.Start()
+        Try
+            Body()
+        Finally
+            T.Stop() : T.Dispose()
+        End Try
+    End Sub
+
     ' The transfer's masters: a cash account (900), an expense account (101), a second branch of this company
     ' whose cash account (CASHCODE) is 900.
     Private Shared Sub TransferMasters()
@@ -86,6 +113,150 @@ Public Class CashTests
                    Assert.Equal({"101,900,PA,I,1,PA5,300.00,11,5", "101,900,RE,R,2,RE5,300.00,11,5", "102,900,PA,I,1,PA5,200.00,11,5", "102,900,RE,R,2,RE5,200.00,11,5",
                                  "900,101,C,R,1,PA5,500.00,11,5", "900,101,C,I,2,RE5,500.00,11,5"}, Got)
                    Assert.Equal(5, CInt(Scalar(TranStr, "select CPayNo from BControl")))
+                   Assert.Equal(0, F.LstAdd.Items.Count)
+               End Sub)
+    End Sub
+
+    ' Saves a voucher of one line through the form; its number comes from BControl (CPayNo / CRecNo + 1).
+    Private Shared Function SaveVoucher(ByVal TranType As String, ByVal Amount As String, ByVal Party As String) As FrmBranchCashTransfer
+        Dim F = NewTransfer(TranType)
+        AddLine(F, Amount, Party, "VOUCHER " & Party)
+        F.CmdSave.PerformClick()
+        Return F
+    End Function
+
+    Private Shared Function Grid(ByVal F As FrmBranchCashTransfer) As List(Of String)
+        Return F.DataProduct.Rows.Cast(Of DataGridViewRow).Select(Function(R) CStr(R.Cells("CusName").Value & "," & R.Cells("RecIss").Value & "," & Format(Val(R.Cells("Amount").Value & ""), "0.00"))).ToList()
+    End Function
+
+    Private Shared Function Amounts(ByVal Where As String) As String
+        Dim T As New DataTable : Call New SqlDataAdapter("select CusCode,Flag,Amount,Remarks,OthRemrks,De,AuditDate from Collection where EntryPoint='BRANCHCASHTRANSFER' and " & Where & " order by Rno", TranStr).Fill(T)
+        Return String.Join(";", T.Rows.Cast(Of DataRow).Select(Function(R) String.Join(",", R.ItemArray.Take(6).Select(Function(V) CStr(V))) & If(IsDBNull(R(6)), "", ",A")))
+    End Function
+
+    <Fact>
+    Public Sub TransferListShowsVouchersByTypeWithTheirTotal()
+        Ui.Run(Sub()
+                   TransferMasters()
+                   Exec(TranStr, "update BControl set CPayNo=0,CRecNo=5")
+                   SaveVoucher("PAYMENT", "300", "SHOP EXPENSES")
+                   Dim F = SaveVoucher("RECEIPT", "150", "STAFF WELFARE")
+                   F.CboTranTypeV.Text = "ALL" : F.CmdView.PerformClick()
+                   Assert.Equal({"SHOP EXPENSES,I,300.00", "SHOP EXPENSES,R,300.00", "STAFF WELFARE,R,150.00", "STAFF WELFARE,I,150.00", "TOTAL,,0.00"}, Grid(F))
+                   F.CboTranTypeV.Text = "PAYMENT" : F.CmdView.PerformClick()
+                   Assert.Equal({"SHOP EXPENSES,I,300.00", "STAFF WELFARE,I,150.00", "TOTAL,,-450.00"}, Grid(F))
+                   F.CboTranTypeV.Text = "ALL" : F.ChkFilter.Checked = True : Pick(F.CmbParty, "STAFF WELFARE") : F.CboNode.Text = "1" : Key(F.CboNode, Keys.Enter)
+                   Assert.Equal({"STAFF WELFARE,R,150.00", "STAFF WELFARE,I,150.00", "TOTAL,,0.00"}, Grid(F))
+                   F.ChkFilter.Checked = False
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TransferAuditIsMarkedAndReleasedWithF3()
+        Ui.Run(Sub()
+                   TransferMasters()
+                   Dim F = SaveVoucher("PAYMENT", "300", "SHOP EXPENSES")
+                   F.DataProduct.CurrentCell = F.DataProduct.Rows(0).Cells(0)
+                   Key(F.DataProduct, Keys.F3)
+                   Assert.Equal(Now.ToString("dd/MM/yyyy"), F.DataProduct.Rows(0).Cells("AuditDates").Value)
+                   Assert.Equal("900,C,500.00,VOUCHER SHOP EXPENSES,,N,A".Replace("500.00", "300.00"), Amounts("Flag='C' and Branch=1"))
+                   F.RadioWOAudit.Checked = True : F.CmdView.PerformClick()
+                   Assert.Equal({"TOTAL,,0.00"}, Grid(F))
+                   F.RadioAudit.Checked = True : F.CmdView.PerformClick()
+                   Answers.Enqueue(DialogResult.No) : Key(F.DataProduct, Keys.F3)
+                   Assert.Contains("This Data Already Audit Are You Release Audit", Messages)
+                   Assert.NotEqual("", F.DataProduct.Rows(0).Cells("AuditDates").Value & "")
+                   Key(F.DataProduct, Keys.F3)
+                   Assert.Equal("", F.DataProduct.Rows(0).Cells("AuditDates").Value & "")
+                   Assert.Equal("900,C,300.00,VOUCHER SHOP EXPENSES,,N", Amounts("Flag='C' and Branch=1"))
+                   F.RadioAll.Checked = True
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TransferDeleteMarksTheWholeVoucher()
+        Ui.Run(Sub()
+                   TransferMasters()
+                   Dim F = SaveVoucher("PAYMENT", "300", "SHOP EXPENSES")
+                   F.DataProduct.CurrentCell = F.DataProduct.Rows(1).Cells(0)
+                   Key(F.DataProduct, Keys.Delete)
+                   Assert.Contains("Delete Sucess", Messages)
+                   Assert.Equal(4, CInt(Scalar(TranStr, "select count(*) from Collection where EntryPoint='BRANCHCASHTRANSFER' and De='Y'")))
+                   Assert.Equal({"TOTAL,,0.00"}, Grid(F))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TransferEditsAmountOfOneLineRemarksAndOtherRemarks()
+        Ui.Run(Sub()
+                   TransferMasters()
+                   Dim F = NewTransfer("PAYMENT")
+                   AddLine(F, "300", "SHOP EXPENSES", "TEA") : AddLine(F, "200", "STAFF WELFARE", "TEA")
+                   F.CmdSave.PerformClick()
+                   F.DataProduct.CurrentCell = F.DataProduct.Rows(0).Cells(0)
+                   Dialogs(Sub() Key(F.DataProduct, Keys.A), Inputs:={"350"})
+                   Assert.Equal("101,PA,350.00,TEA,,N;101,RE,350.00,TEA,,N;102,PA,200.00,TEA,,N;102,RE,200.00,TEA,,N;900,C,550.00,TEA,,N;900,C,550.00,TEA,,N", Amounts("1=1"))
+                   Dialogs(Sub() Key(F.DataProduct, Keys.R), Inputs:={"snacks"})
+                   Dialogs(Sub() Key(F.DataProduct, Keys.O), Inputs:={"for audit"})
+                   Assert.Equal("900,C,550.00,SNACKS,FOR AUDIT,N", Amounts("Flag='C' and Branch=1"))
+                   Assert.Equal(3, Messages.Where(Function(M) M = "Edit Succes").Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TransferAccountIsChangedFromTheFindPanel()
+        Ui.Run(Sub()
+                   TransferMasters()
+                   Dim F = SaveVoucher("PAYMENT", "300", "SHOP EXPENSES")
+                   F.DataProduct.CurrentCell = F.DataProduct.Rows(0).Cells(0)
+                   Key(F.DataProduct, Keys.N)
+                   Assert.True(F.PanelFind.Visible)
+                   Pick(F.CboFind, "STAFF WELFARE") : Key(F.CboFind, Keys.Enter)
+                   Assert.False(F.PanelFind.Visible)
+                   Assert.Equal("102,PA,300.00,VOUCHER SHOP EXPENSES,,N;102,RE,300.00,VOUCHER SHOP EXPENSES,,N;900,C,300.00,VOUCHER SHOP EXPENSES,,N;900,C,300.00,VOUCHER SHOP EXPENSES,,N", Amounts("1=1"))
+                   Assert.Equal(2, CInt(Scalar(TranStr, "select count(*) from Collection where Flag='C' and TCusCode=102")))
+                   Key(F.DataProduct, Keys.N) : Key(F.CboFind, Keys.Escape)
+                   Assert.False(F.PanelFind.Visible) : Assert.Equal("", FindResult)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TransferLinesShowThePartyAndCanBeDeleted()
+        Ui.Run(Sub()
+                   TransferMasters()
+                   Dim F = NewTransfer("PAYMENT")
+                   Pick(F.CmbParty, "SHOP EXPENSES")
+                   Dim Shown = F.LstAddress.Items.Cast(Of ListViewItem).Select(Function(I) I.Text).ToList()
+                   Assert.Equal("SHOP EXPENSES SEAL-7", F.LstAddress.Columns(0).Text)
+                   Assert.Equal({"INDIRECT EXPENSES", "12 MAIN ROAD", "SALEM   636001", "Pan No : ABCDE1234F"}, Shown)
+                   AddLine(F, "300", "SHOP EXPENSES", "TEA") : AddLine(F, "200", "STAFF WELFARE", "TEA")
+                   F.LstAdd.Items(0).Selected = True : Key(F.LstAdd, Keys.Delete)
+                   Assert.Equal("1,102,STAFF WELFARE,200.00,TEA", String.Join(",", F.LstAdd.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(I) I.Text)))
+                   Assert.Equal("200.00", F.TxtTotal.Text)
+                   F.TxtAmount.Text = "" : F.TxtRemarks.Text = "X" : Key(F.TxtRemarks, Keys.Enter)
+                   Assert.Contains("Invalid Amount", Messages) : Assert.Equal(1, F.LstAdd.Items.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TransferSaveRefusesBadEntries()
+        Ui.Run(Sub()
+                   TransferMasters()
+                   Dim F = NewTransfer("PAYMENT")
+                   F.CmdSave.PerformClick()
+                   Assert.Contains("Invalid Amount", Messages)
+                   AddLine(F, "300", "SHOP EXPENSES", "TEA")
+                   F.DtpDate.Value = Today.AddDays(1) : F.CmdSave.PerformClick()
+                   Assert.Contains("Not Accept Future Date ", Messages)
+                   F.DtpDate.Value = Today : F.CboReverse.Text = "" : F.CmdSave.PerformClick()
+                   Assert.Contains("Invalid To Branch", Messages)
+                   Pick(F.CboReverse, "SECOND BRANCH")
+                   Exec(MainStr, "delete from ParamControl where ParamCode='CASHCODE'") : F.CmdSave.PerformClick()
+                   Assert.Contains("Invalid Reverse Branch A/C Code", Messages)
+                   Exec(MainStr, "insert into ParamControl (ParamCode,ParamLong) values ('CASHCODE',900)")
+                   Answers.Enqueue(DialogResult.No) : F.CmdSave.PerformClick()
+                   Assert.Contains("Do You Want Add Record", Messages)
+                   Assert.Equal(0, CInt(Scalar(TranStr, "select count(*) from Collection where EntryPoint='BRANCHCASHTRANSFER'")))
                    Assert.Equal(0, F.LstAdd.Items.Count)
                End Sub)
     End Sub

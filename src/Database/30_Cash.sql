@@ -50,13 +50,13 @@ CREATE TABLE CollTran (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0),
 CREATE TABLE Sales (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TCusCode numeric(18,0), RDate datetime, BillNo varchar(30),
   SubCode int, Pieces decimal(10,1), MRP decimal(14,2), Rate decimal(14,2), Free char(1), Amount decimal(14,2), TaxPer decimal(6,2), Tax decimal(14,2),
   Total decimal(14,2), OrderNo varchar(30), HomeDel char(1), RefNo numeric(18,0), RecIssNo numeric(18,0), YearControl varchar(10),
-  Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpDated datetime, UpTime varchar(12), De char(1),
-  DelReason varchar(200))
+  Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpDated datetime, UpTime datetime, De char(1),
+  DelReason varchar(200), ReturnCash decimal(14,2))
 CREATE TABLE SalesTmp (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TCusCode numeric(18,0), RDate datetime, BillNo varchar(30),
   SubCode int, Pieces decimal(10,1), MRP decimal(14,2), Rate decimal(14,2), Free char(1), Amount decimal(14,2), TaxPer decimal(6,2), Tax decimal(14,2),
   Total decimal(14,2), OrderNo varchar(30), HomeDel char(1), RefNo numeric(18,0), RecIssNo numeric(18,0), YearControl varchar(10),
-  Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpDated datetime, UpTime varchar(12), De char(1),
-  DelReason varchar(200))
+  Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpDated datetime, UpTime datetime, De char(1),
+  DelReason varchar(200), ReturnCash decimal(14,2))
 CREATE TABLE SalesReturn (Rno int IDENTITY(1,1) PRIMARY KEY, TCusCode numeric(18,0), RDate datetime, SubCode int, Pieces decimal(10,1),
   Amount decimal(14,2), Tax decimal(14,2), Total decimal(14,2), RefNo numeric(18,0), RecIssNo numeric(18,0), YearControl varchar(10),
   Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpTime datetime, De char(1))
@@ -71,6 +71,7 @@ CREATE TABLE GiftCoupon (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0
   UpTime varchar(12), De char(1))
 CREATE TABLE GiftTrans (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TranDate datetime, SubCode int, Amount decimal(14,2),
   RecIss char(1), RecIssNo numeric(18,0), CashCounterCode varchar(20), Branch int, UpStaff int, UpDated datetime, UpTime varchar(12), De char(1))
+CREATE TABLE CustomerPoints (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), RecIss char(1), Amount decimal(14,2), De char(1))
 CREATE TABLE BranchInventoryTrans (Rno int IDENTITY(1,1) PRIMARY KEY, TranDate datetime, Branch int, RecIss char(1), Recd char(1), De char(1))
 -- The branch-issue report viewer's work tables, which the reports' callers fill.
 CREATE TABLE SKBranchIssue (RDate datetime, Details varchar(100), Qty decimal(14,3), Amount decimal(14,2))

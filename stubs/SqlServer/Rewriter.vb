@@ -440,16 +440,28 @@ Public Class Rewriter
         b.FirstQueryExpression = Member(b.FirstQueryExpression)
         b.SecondQueryExpression = Member(b.SecondQueryExpression)
         If b.OrderByClause IsNot Nothing Then
+          Dim first As QueryExpression = b
+          While TypeOf first Is BinaryQueryExpression OrElse TypeOf first Is QueryParenthesisExpression
+            first = If(TypeOf first Is BinaryQueryExpression, CType(first, BinaryQueryExpression).FirstQueryExpression, CType(first, QueryParenthesisExpression).QueryExpression)
+          End While
           For Each o In b.OrderByClause.OrderByElements
             Dim c = TryCast(o.Expression, ColumnReferenceExpression)
             If c IsNot Nothing AndAlso c.MultiPartIdentifier IsNot Nothing Then
-              While c.MultiPartIdentifier.Identifiers.Count > 1 : c.MultiPartIdentifier.Identifiers.RemoveAt(0) : End While
+              ' A column the first member names under an alias is ordered by that alias, as SQL Server matches it.
+              Dim ids = c.MultiPartIdentifier.Identifiers
+              Dim el = If(TryCast(first, QuerySpecification)?.SelectElements, New List(Of SelectElement)).OfType(Of SelectScalarExpression).FirstOrDefault(
+                Function(e) e.ColumnName IsNot Nothing AndAlso TypeOf e.Expression Is ColumnReferenceExpression AndAlso SameColumn(CType(e.Expression, ColumnReferenceExpression), ids))
+              If el IsNot Nothing Then ids.Clear() : ids.Add(Id(el.ColumnName.Value))
+              While ids.Count > 1 : ids.RemoveAt(0) : End While
             End If
           Next
         End If
         Dim c1 = ColsOf(b.FirstQueryExpression), c2 = ColsOf(b.SecondQueryExpression)
         If c1 IsNot Nothing Then
           QCols(b) = c1.Select(Function(c, i) New ColInfo(c.Name, If(c2 IsNot Nothing AndAlso i < c2.Count, SqlType.Higher(c.Type, c2(i).Type), c.Type))).ToList()
+          For i = 0 To QCols(b).Count - 1
+            If QCols(b)(i).Type.IsDate() Then ToDate(b, i, QCols(b)(i).Type)
+          Next
         End If
       Case TypeOf n Is QueryParenthesisExpression
         Dim q = CType(n, QueryParenthesisExpression)
@@ -470,6 +482,24 @@ Public Class Rewriter
     End Select
     Return n
   End Function
+
+  Shared Function SameColumn(e As ColumnReferenceExpression, ids As IList(Of Identifier)) As Boolean
+    Dim eids = e.MultiPartIdentifier?.Identifiers
+    If eids Is Nothing OrElse Not Eq(eids.Last().Value, ids.Last().Value) Then Return False
+    Return ids.Count = 1 OrElse eids.Count = 1 OrElse Eq(eids(eids.Count - 2).Value, ids(ids.Count - 2).Value)
+  End Function
+
+  ' As SQL Server does, a union member's text in a date column is converted to that date type.
+  Sub ToDate(q As QueryExpression, i As Integer, tp As SqlType)
+    If TypeOf q Is BinaryQueryExpression Then
+      ToDate(CType(q, BinaryQueryExpression).FirstQueryExpression, i, tp) : ToDate(CType(q, BinaryQueryExpression).SecondQueryExpression, i, tp)
+    ElseIf TypeOf q Is QueryParenthesisExpression Then
+      ToDate(CType(q, QueryParenthesisExpression).QueryExpression, i, tp)
+    ElseIf TypeOf q Is QuerySpecification AndAlso i < CType(q, QuerySpecification).SelectElements.Count Then
+      Dim se = TryCast(CType(q, QuerySpecification).SelectElements(i), SelectScalarExpression)
+      If se IsNot Nothing AndAlso T(se.Expression).IsStr() Then se.Expression = Fn("t_todt", tp, se.Expression)
+    End If
+  End Sub
 
   ' A member of a UNION: SQLite takes no parentheses, ORDER BY or LIMIT there, so such a member becomes a derived table.
   Function Member(q As QueryExpression) As QueryExpression

@@ -260,4 +260,132 @@ Public Class CashTests
                    Assert.Equal(0, F.LstAdd.Items.Count)
                End Sub)
     End Sub
+
+    ' ---------- FrmCashCounterReportS ----------
+    ' One day's trade of operator 1 at counter C1: a cash bill, a card bill, a cheque bill and a credit bill,
+    ' a sales return, the drawer's opening and closing, a payment and a deleted bill; operator 2 sells once.
+    Private Shared Sub ReportData()
+        Dim D = "'" & Today.ToString("dd/MMM/yyyy") & "'", Cols = "(RDate,BillNo,RefNo,RecIssNo,YearControl,Branch,CashCounterCode,Node_Id,UpStaff,TCusCode,"
+        Exec(MainStr, "delete from Customer where CusCode in(101,201,202)", "insert into Customer (CusCode,CusName) values (101,'SHOP EXPENSES')", "delete from SubProduct where SubCode=1", "delete from Operator where Oper_Code=2",
+             "insert into Operator (Oper_Code,OperName,OperPass,Active) values (2,'CLERK','clerk','Y')",
+             "insert into Customer (CusCode,CusName) values (201,'RAVI')", "insert into Customer (CusCode,CusName) values (202,'SITA')",
+             "insert into SubProduct (SubCode,SubProName) values (1,'RING')")
+        Exec(TranStr, "delete from Sales", "delete from SalesTmp", "delete from Collection", "delete from CollectionTmp", "delete from CardTrans", "delete from SalesReturn", "delete from CollTran",
+             "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA1',1,1,'2026',1,'C1','1',1,201,1,2,500,475,900,5,50,950,'I','N')",
+             "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA2',2,2,'2026',1,'C1','1',1,202,1,1,500,500,480,5,20,500,'I','N')",
+             "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA3',3,3,'2026',1,'C1','1',1,201,1,1,300,300,290,5,10,300,'I','N')",
+             "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA4',4,4,'2026',1,'C1','1',1,202,1,1,200,200,190,5,10,200,'I','N')",
+             "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De,DelReason) values (" & D & ",'SA5',5,5,'2026',1,'C1','1',1,201,1,1,100,100,95,5,5,100,'I','Y','WRONG ITEM')",
+             "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA6',6,6,'2026',1,'C1','1',2,202,1,1,700,700,665,5,35,700,'I','N')",
+             "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De) values (" & D & ",'SA1',1,1,'2026',1,'C1','1',1,201,1,'C','I',950,'N')",
+             "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De) values (" & D & ",'SA2',2,2,'2026',1,'C1','1',1,202,1,'R','I',500,'N')",
+             "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De) values (" & D & ",'SA3',3,3,'2026',1,'C1','1',1,201,1,'Q','I',300,'N')",
+             "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De) values (" & D & ",'SA4',4,4,'2026',1,'C1','1',1,202,1,'CR','I',200,'N')",
+             "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De) values (" & D & ",'SA6',6,6,'2026',1,'C1','1',2,202,1,'C','I',700,'N')",
+             "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De,Remarks,EntryPoint) values (" & D & ",'PA7',7,7,'2026',1,'C1','1',1,900,101,'PA','I',120,'N','TEA','BRANCHCASHTRANSFER')",
+             "insert into SalesReturn (RDate,RefNo,RecIssNo,YearControl,Branch,CashCounterCode,Node_Id,UpStaff,TCusCode,SubCode,Pieces,Amount,Tax,Total,RecIss,UpTime,De) values (" & D & ",8,8,'2026',1,'C1','1',1,201,1,1,95,5,100,'R'," & D & ",'N')",
+             "insert into CardTrans (RDate,CardAmount,Pieces,Amount,RecIss,CashCounterCode,Branch,UpStaff,De) values (" & D & ",0,0,1000,'R','C1',1,1,'N')",
+             "insert into CardTrans (RDate,CardAmount,Pieces,Amount,RecIss,CashCounterCode,Branch,UpStaff,De) values (" & D & ",500,3,1500,'I','C1',1,1,'N')")
+    End Sub
+
+    Private Shared Function Cells(ByVal G As C1.Win.C1FlexGrid.C1FlexGrid) As List(Of String)
+        Return Enumerable.Range(0, G.Rows.Count).Select(Function(R) String.Join("|", Enumerable.Range(0, G.Cols.Count).Select(Function(C) CStr(G(R, C) & "")))).ToList()
+    End Function
+
+    Private Shared Function OpenReport() As FrmCashCounterReportS
+        Ui.OpenFromMenu("MnuCashCounterReportS")
+        Dim F = Forms.FrmCashCounterReportS
+        F.SkTimer.Enabled = False
+        Pick(F.CboBranch, "MAIN BRANCH") : Pick(F.CboCashCounter, "COUNTER 1") : F.CboUser.Text = "" : F.DtpFrDate.Value = Today : F.DtpToDate.Value = Today
+        Return F
+    End Function
+
+    ' The grid's column of that caption, and its row of operator 1 (ADMIN).
+    Private Shared Sub Cell(ByVal F As FrmCashCounterReportS, ByVal Caption As String)
+        Dim G = F.C1FlexGrid2
+        G.Col = Enumerable.Range(0, G.Cols.Count).First(Function(C) UCase(G(0, C) & "") = Caption)
+        G.Row = Enumerable.Range(0, G.Rows.Count).First(Function(R) CStr(G(R, 0) & "").StartsWith("ADMIN"))
+        Raise(G, "OnDoubleClick")
+    End Sub
+
+    Private Shared Function NewPdf(ByVal Since As Date) As Boolean
+        For I = 1 To 100
+            If IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf").Any(Function(P) IO.File.GetLastWriteTime(P) >= Since) Then Return True
+            Threading.Thread.Sleep(200)
+        Next
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub ReportShowsTheDayBySectionForTheChosenUser()
+        Ui.Run(Sub()
+                   ReportData()
+                   Dim F = OpenReport()
+                   F.CmdView.PerformClick()
+                   Dim G = Cells(F.C1FlexGrid2)
+                   For Each Row In {"CASH SALES|950.00|", "CARD SALES|500.00|", "TOTAL SALES|1950.00|", "Rs. 500.00|3.0|1500.00", "OPENING|1000.00|", "SALES-CASH|950.00|",
+                                    "CASH IN HAND||1500.00", "Difference||450.00", "No : 4|200.00|", "RING|No 8/1|100.00", "TEA||", "RAVI (5)||100.00", "WRONG ITEM||"}
+                       Assert.Contains(Row, G)
+                   Next
+                   Pick(F.CboUser, "CLERK") : F.CmdView.PerformClick()
+                   Assert.Contains("CASH SALES|700.00|", Cells(F.C1FlexGrid2)) : Assert.DoesNotContain("CASH SALES|950.00|", Cells(F.C1FlexGrid2))
+                   F.DtpToDate.Value = Today.AddDays(-1) : Key(F.DtpToDate, Keys.Enter)
+                   Assert.Contains("Invalid Date", Messages)
+                   F.CmdExit.PerformClick()
+                   Assert.Equal(FormWindowState.Minimized, F.WindowState)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReportCashViewIsTheSignedInOperatorsOwn()
+        Ui.Run(Sub()
+                   ReportData()
+                   Dim F = OpenReport()
+                   Pick(F.CboUser, "CLERK") : F.DtpFrDate.Value = Today : F.DtpToDate.Value = Today
+                   Ui.OpenFromMenu("MnuCashView") : F.SkTimer.Enabled = False
+                   Assert.Contains("CASH SALES|950.00|", Cells(F.C1FlexGrid2)) : Assert.DoesNotContain("CASH SALES|700.00|", Cells(F.C1FlexGrid2))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReportStaffSummaryByDayAndByMonth()
+        Ui.Run(Sub()
+                   ReportData()
+                   Dim F = OpenReport()
+                   Key(F, Keys.F5)
+                   Dim G = Cells(F.C1FlexGrid2), Day = Today.ToString("dd/MM/yyyy")
+                   Assert.Equal("User|Date|PAY IN|Cash Sales|Cheque Sales|Card Sales|Credit Sales|SALES RETURN|PAYMENT|SALES|SALESCOUNT|PAY OUT|CASH|CARDI|CHEQUEI|CREDITI|SALESTOTAL", G(0))
+                   Assert.Equal(LSet("ADMIN", 100) & "`1|" & Day & "|1000.00|950.00|300.00|500.00|200.00|100.00|120.00|1950.00|4.00|1500.00|450.00|500.00|300.00|200.00|1950.00", G(1))
+                   Assert.StartsWith(LSet("CLERK", 100) & "`2|" & Day & "||700.00|", G(2))
+                   Assert.Equal("Total||1000.00|1650.00|300.00|500.00|200.00|100.00|120.00|2650.00|5.00|1500.00|1150.00|500.00|300.00|200.00|2650.00", G(3))
+                   F.ChkMonthSummary.Checked = True : Answers.Enqueue(DialogResult.No) : Key(F, Keys.F5) : F.ChkMonthSummary.Checked = False
+                   Assert.Contains("User Wise BreakUp", Messages)
+                   Assert.StartsWith("Total|01/" & Today.ToString("MM/yyyy") & "|1000.00|1650.00|", Cells(F.C1FlexGrid2)(1))
+                   Assert.Equal(3, F.C1FlexGrid2.Rows.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReportDrillsFromTheSummaryIntoBillsAndOneBill()
+        Ui.Run(Sub()
+                   ReportData()
+                   Dim F = OpenReport()
+                   Key(F, Keys.F5)
+                   Cell(F, "CASH SALES")
+                   Assert.True(F.C1FlexGrid3.Visible)
+                   Assert.StartsWith("RAVI|1|" & Today.ToString("dd/MMM/yyyy") & "|1|1|2|900.00|50.00|950.00|1|2026|201|1|C1|CASH SALES|", Cells(F.C1FlexGrid3)(2))
+                   F.C1FlexGrid3.Row = 2
+                   Assert.True(F.C1FlexGrid1.Visible)
+                   Assert.Contains("|RING|2|500.00|475.00|950.00", Cells(F.C1FlexGrid1))
+                   Key(F.C1FlexGrid3, Keys.Escape) : Assert.False(F.C1FlexGrid3.Visible)
+                   Cell(F, "SALES RETURN")
+                   Assert.Contains("RAVI|8|" & Today.ToString("dd/MMM/yyyy") & "|1|1|1|95.00|5.00|100.00|8|2026|201|1|C1|SR|", Cells(F.C1FlexGrid3))
+                   For Each Pair In {({"PAYMENT", "|SHOP EXPENSES||7||120.00"}), ({"CHEQUEI", "|RAVI||3||300.00"}), ({"CREDITI", "|SITA||4||200.00"})}
+                       Cell(F, Pair(0))
+                       Assert.Contains(Pair(1), Cells(F.C1FlexGrid1))
+                       Assert.Contains("|Total||||" & Split(Pair(1), "|").Last, Cells(F.C1FlexGrid1))
+                   Next
+                   Key(F.C1FlexGrid1, Keys.Escape) : Assert.False(F.C1FlexGrid1.Visible)
+               End Sub)
+    End Sub
 End Class

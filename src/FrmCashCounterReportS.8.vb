@@ -148,6 +148,7 @@ Partial Public Class FrmCashCounterReportS
             StrQry = "select (Select Top 1 SubProname from " & MAINDB & ".Dbo.SubProduct where subcode=S.SubCode) PName,*" _
                     & " from Sales S where isnull(pieces,0)<0 and refno=" & Val(AT) & " and RecIssNo=" & Val(ISRBillNo) & " and yearcontrol=@YearControl" _
                     & " and isnull(de,'')<>'Y' and rdate='" & InvoiceDate.ToString("dd/MMM/yyyy") & "' "
+            StrQry = StrQry & " union all " & Replace(StrQry, " from Sales S ", " from SalesTmp S ")
             Dim cmd As New SqlClient.SqlCommand(StrQry, TranCon)
             cmd.Parameters.AddWithValue("@YearControl", Trim(CurYrs))
             ' The connection is closed and reopened before ExecuteReader, so the command never

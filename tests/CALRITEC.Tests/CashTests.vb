@@ -37,20 +37,26 @@ Public Class CashTests
     ' Answers the dialogs a job opens while Body runs: a file dialog gets File (cancelled without one), an
     ' input box the next of Inputs, the print and page dialogs OK, the grid's print preview its Print button.
     Private Shared Sub Dialogs(ByVal Body As Action, Optional ByVal File As String = Nothing, Optional ByVal Inputs() As String = Nothing)
-        Dim Q As New Queue(Of String)(If(Inputs, {}))
-        Dim T As New Timer With {.Interval = 200}
+        Dim Q As New Queue(Of String)(If(Inputs, {})), Done As New HashSet(Of Form), T As New Timer With {.Interval = 200}
+        Dim Field = Function(O As Object, Ty As Type, N As String) Ty.GetField(N, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(O)
         AddHandler T.Tick, Sub()
                                For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If Not F.Visible Then Continue For
+                                   If Not F.Visible OrElse Done.Contains(F) Then Continue For
+                                   Dim Click As Button = Nothing
                                    If F.GetType.Name = "DialogForm" Then
-                                       Dim Owner = F.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)
-                                       If TypeOf Owner Is FileDialog And File IsNot Nothing Then CType(Owner, FileDialog).FileName = File
-                                       F.DialogResult = If(TypeOf Owner Is FileDialog And File Is Nothing, DialogResult.Cancel, DialogResult.OK)
+                                       Dim Owner = Field(F, F.GetType, "owner")
+                                       If TypeOf Owner Is FileDialog And File IsNot Nothing Then
+                                           CType(Field(Owner, GetType(FileDialog), "fileNameComboBox"), ComboBox).Text = File
+                                           Click = Field(Owner, GetType(FileDialog), "openSaveButton")
+                                       Else
+                                           F.DialogResult = If(TypeOf Owner Is FileDialog, DialogResult.Cancel, DialogResult.OK)
+                                       End If
                                    ElseIf F.GetType.Name = "PreviewWindow" Then
-                                       F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print").PerformClick()
+                                       Click = F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print")
                                    ElseIf F.GetType Is GetType(Form) AndAlso F.Controls.OfType(Of TextBox).Any AndAlso Q.Count > 0 Then
                                        F.Controls.OfType(Of TextBox).First.Text = Q.Dequeue : F.DialogResult = DialogResult.OK
                                    End If
+                                   If Click IsNot Nothing Then Done.Add(F) : F.BeginInvoke(New Action(AddressOf Click.PerformClick))
                                Next
                            End Sub
         T.Start()
@@ -277,6 +283,7 @@ Public Class CashTests
              "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA4',4,4,'2026',1,'C1','1',1,202,1,1,200,200,190,5,10,200,'I','N')",
              "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De,DelReason) values (" & D & ",'SA5',5,5,'2026',1,'C1','1',1,201,1,1,100,100,95,5,5,100,'I','Y','WRONG ITEM')",
              "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA6',6,6,'2026',1,'C1','1',2,202,1,1,700,700,665,5,35,700,'I','N')",
+             "insert into SalesTmp " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA9',9,9,'2026',1,'C1','1',1,202,1,-1,100,100,-95,5,-5,-100,'I','N')",
              "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De) values (" & D & ",'SA1',1,1,'2026',1,'C1','1',1,201,1,'C','I',950,'N')",
              "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De) values (" & D & ",'SA2',2,2,'2026',1,'C1','1',1,202,1,'R','I',500,'N')",
              "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De) values (" & D & ",'SA3',3,3,'2026',1,'C1','1',1,201,1,'Q','I',300,'N')",
@@ -355,9 +362,9 @@ Public Class CashTests
                    Key(F, Keys.F5)
                    Dim G = Cells(F.C1FlexGrid2), Day = Today.ToString("dd/MM/yyyy")
                    Assert.Equal("User|Date|PAY IN|Cash Sales|Cheque Sales|Card Sales|Credit Sales|SALES RETURN|PAYMENT|SALES|SALESCOUNT|PAY OUT|CASH|CARDI|CHEQUEI|CREDITI|SALESTOTAL", G(0))
-                   Assert.Equal(LSet("ADMIN", 100) & "`1|" & Day & "|1000.00|950.00|300.00|500.00|200.00|100.00|120.00|1950.00|4.00|1500.00|450.00|500.00|300.00|200.00|1950.00", G(1))
+                   Assert.Equal(LSet("ADMIN", 100) & "`1|" & Day & "|1000.00|950.00|300.00|500.00|200.00|200.00|120.00|1950.00|5.00|1500.00|450.00|500.00|300.00|200.00|1950.00", G(1))
                    Assert.StartsWith(LSet("CLERK", 100) & "`2|" & Day & "||700.00|", G(2))
-                   Assert.Equal("Total||1000.00|1650.00|300.00|500.00|200.00|100.00|120.00|2650.00|5.00|1500.00|1150.00|500.00|300.00|200.00|2650.00", G(3))
+                   Assert.Equal("Total||1000.00|1650.00|300.00|500.00|200.00|200.00|120.00|2650.00|6.00|1500.00|1150.00|500.00|300.00|200.00|2650.00", G(3))
                    F.ChkMonthSummary.Checked = True : Answers.Enqueue(DialogResult.No) : Key(F, Keys.F5) : F.ChkMonthSummary.Checked = False
                    Assert.Contains("User Wise BreakUp", Messages)
                    Assert.StartsWith("Total|01/" & Today.ToString("MM/yyyy") & "|1000.00|1650.00|", Cells(F.C1FlexGrid2)(1))
@@ -380,12 +387,76 @@ Public Class CashTests
                    Key(F.C1FlexGrid3, Keys.Escape) : Assert.False(F.C1FlexGrid3.Visible)
                    Cell(F, "SALES RETURN")
                    Assert.Contains("RAVI|8|" & Today.ToString("dd/MMM/yyyy") & "|1|1|1|95.00|5.00|100.00|8|2026|201|1|C1|SR|", Cells(F.C1FlexGrid3))
+                   Assert.StartsWith("SITA|9|", Cells(F.C1FlexGrid3)(2))
+                   F.C1FlexGrid3.Row = 2
+                   Assert.Contains("|RING|1|100.00|100.00|100.00", Cells(F.C1FlexGrid1))
                    For Each Pair In {({"PAYMENT", "|SHOP EXPENSES||7||120.00"}), ({"CHEQUEI", "|RAVI||3||300.00"}), ({"CREDITI", "|SITA||4||200.00"})}
                        Cell(F, Pair(0))
                        Assert.Contains(Pair(1), Cells(F.C1FlexGrid1))
                        Assert.Contains("|Total||||" & Split(Pair(1), "|").Last, Cells(F.C1FlexGrid1))
                    Next
                    Key(F.C1FlexGrid1, Keys.Escape) : Assert.False(F.C1FlexGrid1.Visible)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReportPrintsOnLaserOrAsTextAfterItsChecks()
+        Ui.Run(Sub()
+                   ReportData()
+                   Exec(TranStr, "delete from BranchInventoryTrans")
+                   Dim F = OpenReport()
+                   F.CmdView.PerformClick()
+                   F.ChkAudit.Checked = False : Key(F.C1FlexGrid2, Keys.P Or Keys.Control)
+                   Assert.Contains("Kindly Check Audit", Messages)
+                   F.ChkAudit.Checked = True
+                   Dim Start = Now
+                   Dialogs(Sub() Key(F.C1FlexGrid2, Keys.P Or Keys.Control))
+                   Assert.Contains("Do You Want Lazer Print", Messages) : Assert.True(NewPdf(Start))
+                   Start = Now : Answers.Enqueue(DialogResult.No) : Key(F.C1FlexGrid2, Keys.P Or Keys.Control)
+                   Assert.Contains("Print Over", Messages) : Assert.True(NewPdf(Start))
+                   Exec(TranStr, "insert into BranchInventoryTrans (TranDate,Branch,RecIss,Recd,De) values ('" & Today.ToString("dd/MMM/yyyy") & "',1,'R','N','N')")
+                   Messages.Clear() : Key(F.C1FlexGrid2, Keys.P Or Keys.Control)
+                   Assert.Equal({"Do You Want Lazer Print", "Branch Receipts is Pending"}, Messages)
+                   Exec(TranStr, "delete from BranchInventoryTrans")
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReportExportsTheGridToExcel()
+        Ui.Run(Sub()
+                   ReportData()
+                   Dim F = OpenReport(), File = IO.Path.GetTempFileName() & ".xls"
+                   F.CmdView.PerformClick()
+                   Dialogs(Sub() Key(F.C1FlexGrid2, Keys.F4), File)
+                   Assert.Contains("CASH SALES" & vbTab & "950.00" & vbTab, IO.File.ReadAllText(File))
+                   Dialogs(Sub() Key(F.C1FlexGrid2, Keys.F4))
+                   Assert.Contains("InValid File", Messages)
+                   For Each X In Application.OpenForms.Cast(Of Form).Where(Function(W) W.Text.EndsWith("- Excel")).ToList : X.Close() : Next
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SalesViewOfCompanyFreshShowsPrintsAndExportsTaxWise()
+        Ui.Run(Sub()
+                   ReportData()
+                   Dim Was = compcode, File = IO.Path.GetTempFileName() & ".xls"
+                   Try
+                       compcode = "FRESH" : Forms.FrmCashCounterReportS.Close()
+                       Dim F = OpenReport()
+                       F.CmdSalesView.PerformClick()
+                       Assert.Contains("Process Finished", Messages)
+                       Dim G = Cells(F.Msf)
+                       Assert.EndsWith("|SALES 5.00%||2525.00", G.First(Function(R) R.Contains("SALES 5.00%")))
+                       Assert.EndsWith("|Day Total|6.0|2650.00", G.First(Function(R) R.Contains("Day Total")))
+                       Dialogs(Sub() Key(F.Msf, Keys.F4), File)
+                       Assert.Contains("Day Total", IO.File.ReadAllText(File))
+                       Dim Start = Now : Answers.Enqueue(DialogResult.No) : Key(F.Msf, Keys.P Or Keys.Control)
+                       Assert.True(NewPdf(Start))
+                       Key(F.Msf, Keys.Escape) : Assert.False(F.Msf.Visible)
+                   Finally
+                       compcode = Was
+                       For Each X In Application.OpenForms.Cast(Of Form).Where(Function(W) W.Text.EndsWith("- Excel")).ToList : X.Close() : Next
+                   End Try
                End Sub)
     End Sub
 End Class

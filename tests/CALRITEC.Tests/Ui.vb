@@ -48,7 +48,7 @@ Public Module Ui
                      End Try
                  End Sub)
         Done.Wait()
-        If Failure IsNot Nothing Then Console.WriteLine("MSGS: " & String.Join("|", Messages)) : Throw New Exception(Failure.Message, Failure)
+        If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
     End Sub
 
     Private Sub Loop1()

@@ -614,10 +614,9 @@ Public Class RepBranchIssueReport
             FindString = SKCurDir & "\Reports\IndentReport.rpt"
 
         ElseIf UCase(Trim(BranchIssueFilter)) = "BRANCHISSUEALL" Then
-
+            FindString = SKCurDir & "\Reports\BranchIssueAll.rpt"
         ElseIf UCase(Trim(BranchIssueFilter)) = "PURCHASERETURN" Then
             FindString = SKCurDir & "\Reports\PurchaseReturn.rpt"
-            FindString = SKCurDir & "\Reports\BranchIssueAll.rpt"
         ElseIf UCase(Trim(BranchIssueFilter)) = "METERIALWITHVEHICLE" Then
             FindString = SKCurDir & "\Reports\MeterialWiseReport.rpt"
         ElseIf UCase(Trim(BranchIssueFilter)) = "MACHINEWITHSHIFT" Then
@@ -651,9 +650,7 @@ Public Class RepBranchIssueReport
 
         ElseIf UCase(Trim(BranchIssueFilter)) = "JOBCARDISSUE" Then
             sSQL = "Select * from SKJobCardRepIss Order By RDate"
-        ElseIf UCase(Trim(BranchIssueFilter)) = "STOCKREPS" Then
-            ' STOCKSALESREPS has no branch here. It falls through to the SKPR query at the end of
-            ' this chain.
+        ElseIf UCase(Trim(BranchIssueFilter)) = "STOCKREPS" Or UCase(Trim(BranchIssueFilter)) = "STOCKSALESREPS" Then
             sSQL = "Select * from SKStkReps Order by ProName,ProCode,ItemName,SubCode,BatchNo,RDates "
         ElseIf UCase(Trim(BranchIssueFilter)) = "INDENTSTATUS" Or UCase(Trim(BranchIssueFilter)) = "BRANCHRECEIPTSSTATUS" Then
             sSQL = "Select * from SKIndBalView order by IndentBranch,indentrecissno"
@@ -846,9 +843,7 @@ Public Class RepBranchIssueReport
 
     End Sub
     Private Sub AxCrystalActiveXReportViewer1_ExportButtonClicked(ByVal sender As Object, ByVal e As AxCrystalActiveXReportViewerLib105._ICRViewerEvents_ExportButtonClickedEvent) Handles AxCrystalActiveXReportViewer1.ExportButtonClicked
-        Dim rpt As New ReportDocument
-        rpt.Load(SKCurDir & "\Reports\AccountsLedger.rpt")
-        rpt.ExportToDisk(ExportFormatType.WordForWindows, "D:\Test.doc")
-        MsgBox("done")
+        ' The shown report is exported, as the Excel export writes it.
+        PdfExportNew1()
     End Sub
 End Class

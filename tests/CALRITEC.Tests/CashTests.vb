@@ -267,6 +267,28 @@ Public Class CashTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub TransferOfAPettyCashCompanyNumbersByCounterAndWritesCollTran()
+        Ui.Run(Sub()
+                   TransferMasters()
+                   Dim Was = compcode
+                   Try
+                       compcode = "SRR90" : Exec(MainStr, "update CashCounter set PaymentNo=20 where CashCounterCode='C1'")
+                       Dim F = NewTransfer("PAYMENT")
+                       F.ChkPettyCash.Checked = True
+                       AddLine(F, "75", "SHOP EXPENSES", "BUS FARE")
+                       F.CmdSave.PerformClick()
+                       Assert.Contains("ReceiptNo : 21", Messages)
+                       Assert.Equal(21, CInt(Scalar(MainStr, "select PaymentNo from CashCounter where CashCounterCode='C1'")))
+                       Assert.Equal("101,PA,75.00,Y,PA,N", CStr(Scalar(TranStr, "select cast(CusCode as varchar(10))+','+Flag+','+cast(Amount as varchar(10))+','+PettyCash+','+BillType+','+CashCounterReport from CollTran")))
+                       Assert.Equal(4, CInt(Scalar(TranStr, "select count(*) from Collection where CashCounterReport='N' and RecIssNo=21")))
+                       F.CmdExit.PerformClick() : Assert.Equal(FormWindowState.Minimized, F.WindowState)
+                   Finally
+                       compcode = Was
+                   End Try
+               End Sub)
+    End Sub
+
     ' ---------- FrmCashCounterReportS ----------
     ' One day's trade of operator 1 at counter C1: a cash bill, a card bill, a cheque bill and a credit bill,
     ' a sales return, the drawer's opening and closing, a payment and a deleted bill; operator 2 sells once.
@@ -457,6 +479,75 @@ Public Class CashTests
                        compcode = Was
                        For Each X In Application.OpenForms.Cast(Of Form).Where(Function(W) W.Text.EndsWith("- Excel")).ToList : X.Close() : Next
                    End Try
+               End Sub)
+    End Sub
+
+    ' ---------- RepBranchIssueReport ----------
+    ' Each work table holds rows naming it; SKPR holds Rows of them.
+    Private Shared Sub IssueData(ByVal Rows As Integer)
+        Dim D = "'" & Today.ToString("dd/MMM/yyyy") & "'"
+        Dim Sqls As New List(Of String)
+        For Each T In {"SKBranchIssue", "SKPR", "SKIndBalView", "SKStkReps", "SKJobCardRep", "SKJobCardRepIss", "SKLedAcRep", "SKLedAcRepAll", "SKSavDAYBOOK"}
+            Sqls.Add("delete from " & T)
+            If T <> "SKPR" Then Sqls.Add("insert into " & T & If(T = "SKStkReps", " (ItemName) values ('", " (Details) values ('") & T & "')")
+        Next
+        For I = 1 To Rows : Sqls.Add("insert into SKPR (RDate,IntLineSet,Details) values (" & D & "," & I & ",'SKPR')") : Next
+        Exec(TranStr, Sqls.ToArray)
+    End Sub
+
+    Private Shared Function OpenIssueReport(ByVal Filter As String) As RepBranchIssueReport
+        Dim Rep = Forms.MainForm.MenuStrip1.Items.OfType(Of ToolStripMenuItem).SelectMany(Function(G) G.DropDownItems.OfType(Of ToolStripMenuItem)).First(Function(M) M.Name = "MnuBranchIssueReport")
+        Rep.DropDownItems.Cast(Of ToolStripItem).First(Function(I) I.Text = Filter).PerformClick()
+        Forms.RepBranchIssueReport.SkTimer.Enabled = False
+        Return Forms.RepBranchIssueReport
+    End Function
+
+    ' The viewer's header lines and the cells of its rows on view, and its page line.
+    Private Shared Function Shown(ByVal F As RepBranchIssueReport) As String
+        Dim V = F.AxCrystalActiveXReportViewer1
+        Return V.Controls.OfType(Of Label).First.Text.Replace(vbCr, "") & vbLf & String.Join(vbLf, V.Controls.OfType(Of ListView).First.Items.Cast(Of ListViewItem).Select(Function(I) String.Join("|", I.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(X) X.Text)))) &
+               vbLf & V.Controls.OfType(Of Panel).First.Controls.OfType(Of Label).First.Text
+    End Function
+
+    <Fact>
+    Public Sub IssueReportShowsEachFilterFromItsTableWithItsParameters()
+        Ui.Run(Sub()
+                   IssueData(2)
+                   For Each Case1 In {"BRANCHISSUE BranchIssue SKPR", "INDENT BranchIssue SKBranchIssue", "INDENTSTATUS IndentReport SKIndBalView", "BRANCHRECEIPTS BranchReceipts SKBranchIssue",
+                                      "BRANCHRECEIPTSSTATUS IndentReport SKIndBalView", "BRANCHISSUEALL BranchIssueAll SKPR", "PURCHASEORDER PurchaseOrder SKBranchIssue", "PURCHASEENQUIRY PurchaseEnquiry SKPR",
+                                      "PURCHASERETURN PurchaseReturn SKPR", "STOCKREPS StockBatchRep SKStkReps", "STOCKSALESREPS StockBatchSalesRep SKStkReps", "METERIALWITHVEHICLE MeterialWiseReport SKPR",
+                                      "MACHINEWITHSHIFT MachineShiftWise SKPR", "SHIFTWITHPIT ShiftWiseReport SKPR", "JOBCARDRECEIPTS JobCardReceipt SKJobCardRep", "JOBCARDISSUE JobCardIssue SKJobCardRepIss",
+                                      "ACCOUNTSLEDGER AccountsLedger SKLedAcRep", "ACCOUNTSLEDGERS AccountsLedgerS SKLedAcRep", "ACCOUNTSLEDGERALL AccountsLedgerAll SKLedAcRepAll", "DAYBOOK DAYBOOK SKSavDAYBOOK"}
+                       Dim W = Case1.Split(" "c), F = OpenIssueReport(W(0)), Text = Shown(F)
+                       Assert.Equal(W(0), BranchIssueFilter) : Assert.StartsWith(W(1) & vbLf, Text) : Assert.Contains("|" & W(2) & "|", "|" & Text.Replace(vbLf, "|") & "|")
+                       Assert.Equal(W(0) & " REPORT", ProductionReportFilter)
+                   Next
+                   Assert.Contains("Prepared By. ADMIN", Shown(OpenIssueReport("ACCOUNTSLEDGER")))
+                   Assert.Equal(2 * 21, Messages.Where(Function(M) M = "Report Generate Start" Or M = "Finished").Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IssueReportPagesPrintsAndExportsTheShownReport()
+        Ui.Run(Sub()
+                   IssueData(45)
+                   Dim F = OpenIssueReport("BRANCHISSUE"), File = IO.Path.GetTempFileName() & ".xls"
+                   Assert.EndsWith("Page 1 of 2   (45 rows)", Shown(F))
+                   F.CmdNextPageIcon.PerformClick() : Assert.EndsWith("Page 2 of 2   (45 rows)", Shown(F))
+                   F.CmdPreviousPageIcon.PerformClick() : Assert.EndsWith("Page 1 of 2   (45 rows)", Shown(F))
+                   F.CmdLastPageIcon.PerformClick() : Assert.EndsWith("Page 2 of 2   (45 rows)", Shown(F))
+                   F.CmdFirstPageIcon.PerformClick() : Assert.EndsWith("Page 1 of 2   (45 rows)", Shown(F))
+                   Dim Start = Now : F.CmdPrintIcon.PerformClick() : Assert.True(NewPdf(Start))
+                   For Each Case1 In {"BRANCHISSUE BranchIssue SKPR", "BRANCHISSUEALL BranchIssueAll SKPR", "STOCKSALESREPS StockBatchSalesRep SKStkReps"}
+                       Dim W = Case1.Split(" "c)
+                       F = OpenIssueReport(W(0)) : F.CmdSave.PerformClick()
+                       Dim Export = F.AxCrystalActiveXReportViewer1.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First
+                       Assert.True(Export.Visible)
+                       Dialogs(Sub() Export.PerformClick(), File)
+                       Dim Lines = IO.File.ReadAllLines(File)
+                       Assert.Equal(W(1), Lines(0)) : Assert.Contains(W(2), Lines.Last)
+                   Next
+                   Assert.Equal(3, Messages.Where(Function(M) M = "Export Over").Count)
                End Sub)
     End Sub
 End Class

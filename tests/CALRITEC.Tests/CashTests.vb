@@ -440,6 +440,13 @@ Public Class CashTests
                    Messages.Clear() : Key(F.C1FlexGrid2, Keys.P Or Keys.Control)
                    Assert.Equal({"Do You Want Lazer Print", "Branch Receipts is Pending"}, Messages)
                    Exec(TranStr, "delete from BranchInventoryTrans")
+                   Dim Was = OFFLINESERVER : OFFLINESERVER = "127.0.0.1" : Messages.Clear()
+                   Try
+                       Key(F.C1FlexGrid2, Keys.P Or Keys.Control) : Answers.Enqueue(DialogResult.No) : Key(F.C1FlexGrid2, Keys.P Or Keys.Control)
+                   Finally
+                       OFFLINESERVER = Was
+                   End Try
+                   Assert.Equal({"Do You Want Lazer Print", "Offline DataTransfer Pending", "Do You Want Lazer Print", "Offline DataTransfer Pending"}, Messages)
                End Sub)
     End Sub
 

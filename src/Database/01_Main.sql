@@ -9,7 +9,7 @@ CREATE TABLE ParamControl (ParamCode varchar(50) NOT NULL PRIMARY KEY, ParamLong
 CREATE TABLE Params (Rno int IDENTITY(1,1) PRIMARY KEY, Code int, Area varchar(50), Pincode varchar(10), City varchar(50), District varchar(50),
   State varchar(50), Category varchar(50), Occupation varchar(50), Religion varchar(50), BloodGroup varchar(10), Member varchar(50),
   IssBranch varchar(50), Active char(1))
-CREATE TABLE Branch (BranchCode int NOT NULL PRIMARY KEY, Branch varchar(50), Active char(1), de char(1))
+CREATE TABLE Branch (BranchCode int NOT NULL PRIMARY KEY, Branch varchar(50), Active char(1), de char(1), CompCode varchar(10), ServerName varchar(100))
 GO
 INSERT INTO Operator (Oper_Code, OperName, Oper_ShName, OperPass, Active, AUser, OperLevel, SK6, SK20) VALUES (1, 'ADMIN', 'ADM', 'admin', 'Y', 'Y', 'Y', 'Y', 'Y')
 INSERT INTO Branch (BranchCode, Branch, Active) VALUES (1, 'MAIN BRANCH', 'Y')

@@ -3,7 +3,7 @@ CREATE DATABASE CALRT2026
 GO
 USE CALRT2026
 GO
-CREATE TABLE BControl (RefNo numeric(18,0), Lok char(1))
+CREATE TABLE BControl (RefNo numeric(18,0), Lok char(1), YearControl varchar(10), CRecNo numeric(18,0), CPayNo numeric(18,0))
 GO
 INSERT INTO BControl (RefNo, Lok) VALUES (0, 'N')
 GO

@@ -1,14 +1,6 @@
 -- The item masters (items, their product groups, price lines, units and lookups) and the weight-slab charges.
 USE CALRTMAIN
 GO
-CREATE TABLE SubProduct (Rno int IDENTITY(1,1) PRIMARY KEY, SubCode int, SubProName varchar(50), SubProNameT nvarchar(100), SubShName varchar(10),
-  ProCode int, Category varchar(20), DivisionCode int, PDepartmentCode int, PCounter int, TagType int, Metal varchar(10), Rate numeric(12,2),
-  Pieces numeric(12,3), SOrder int, UOMCode int, Unit varchar(20), NoDaysReOrder int, DefaultWeight numeric(12,3), FIFOGP numeric(10,2),
-  Stone char(1), Taged char(1), Active char(1), Sales char(1), SalesReturn char(1), Purchase char(1), PurchaseReturn char(1), RateEdit char(1),
-  UnitEdit char(1), CustomerIncentive char(1), BulkRate char(1), SaleBillGenerate varchar(20), PurchaseBillGenerate varchar(20),
-  SaleReturnBillGenerate varchar(20), PurchaseReturnBillGenerate varchar(20), ReceiptBillGenerate varchar(20), IssueBillGenerate varchar(20),
-  SaleBillNo int, SaleReturnBillNo int, PurchaseBillNo int, PurchaseReturnBillNo int, ReceiptBillNo int, IssueBillNo int, SubName varchar(50),
-  ProjectCode int, EanCode varchar(20), Transfered varchar(1), BR1 varchar(1))
 CREATE TABLE Product (Rno int IDENTITY(1,1) PRIMARY KEY, ProCode int, ProName varchar(100), ShName varchar(100), SubPro char(1), Category varchar(20),
   DivisionCode int, PDepartmentCode int, PCounter int, Taged char(1), Tax char(1), Metal varchar(10), Active char(1), TagNo int, TagPre varchar(10),
   Purity numeric(10,3), DefaultWeight numeric(12,3), Pieces numeric(12,3), FIFOGP numeric(10,2), Stone char(1), SaleBillGenerate varchar(20),
@@ -30,13 +22,10 @@ CREATE TABLE Division (DivisionCode int, Division varchar(50), PDepartmentCode i
 CREATE TABLE PDepartment (PDepartmentCode int, PDepartment varchar(50), Active char(1))
 CREATE TABLE PCounter (CounterCode int, Counter varchar(50), Active char(1))
 CREATE TABLE TagType (TagTypeCode int, Type varchar(50), Active char(1))
-CREATE TABLE CashCounter (CashCounterCode varchar(10), CashCounter varchar(50), Node_Id varchar(50), Active char(1))
 CREATE TABLE Metal (MetalCode varchar(10), MetalName varchar(50))
-CREATE TABLE Project (ProjectCode int, ProjectName varchar(50), Active char(1))
 CREATE TABLE LinkProduct (ProCode int, ProjectCode int, Active char(1))
 CREATE TABLE Code (SubCode int)
 CREATE TABLE VendorProduct (CusCode int, SubCode int, Active char(1))
-CREATE TABLE Customer (CusCode int, CusName varchar(100), de char(1))
 CREATE TABLE SizeMaster (SizeCode int, SizeName varchar(50), Active char(1))
 CREATE TABLE HMMCWastageS (Rno int IDENTITY(1,1) PRIMARY KEY, RefNo numeric(18,0), YearControl varchar(10), CusCode int, ProCode int, SubCode int,
   SizeCode int, TagType int, Branch int, FromWeight numeric(12,3), ToWeight numeric(12,3), RateMax numeric(12,2),
@@ -50,14 +39,12 @@ CREATE TABLE HMMCWastageS (Rno int IDENTITY(1,1) PRIMARY KEY, RefNo numeric(18,0
   de char(1), DeStaff varchar(20), DeDated datetime, DeTime varchar(10))
 GO
 INSERT INTO Code (SubCode) VALUES (0)
-INSERT INTO CashCounter (CashCounterCode, CashCounter, Node_Id, Active) VALUES ('1', 'COUNTER 1', '1', 'Y')
 INSERT INTO Category (CategoryCode, CategoryName, Tax, Active) VALUES ('GEN', 'GENERAL', 0, 'Y')
 INSERT INTO Customer (CusCode, CusName, de) VALUES (1, 'FIXWASTAGE', 'N')
 INSERT INTO ParamControl (ParamCode, ParamLong, ParamText) VALUES ('SUBPRODUCTWISEWASTAGE', NULL, 'N')
 GO
 USE CALRT2026
 GO
-ALTER TABLE BControl ADD YearControl varchar(10)
 CREATE TABLE InventoryTrans (Rno int IDENTITY(1,1) PRIMARY KEY, SubCode int, EanCode varchar(20), MRP numeric(12,2), Pieces numeric(12,3),
   RecIss char(1), de char(1))
 CREATE TABLE Taged (Rno int IDENTITY(1,1) PRIMARY KEY, SubCode int, IDate datetime, HMPer numeric(12,2), HMFix numeric(12,2), HMPcs numeric(12,2),

@@ -1,16 +1,7 @@
 -- The cash forms: cash-counter report, branch cash transfer, branch-issue report viewer.
 USE CALRTMAIN
 GO
-ALTER TABLE Branch ADD CompCode varchar(10), ServerName varchar(100)
-CREATE TABLE CashCounter (CashCounterCode varchar(20) NOT NULL PRIMARY KEY, CashCounter varchar(50), Active char(1), Node_Id varchar(20),
-  BranchCode int, PaymentNo numeric(18,0))
-CREATE TABLE Customer (CusCode numeric(18,0) NOT NULL PRIMARY KEY, CusName varchar(100), DE char(1), Category varchar(30), SOF varchar(100),
-  COF varchar(100), DoorNo varchar(100), Add1 varchar(100), Add2 varchar(100), Add3 varchar(100), Area varchar(100), City varchar(100),
-  Pincode varchar(10), Phone varchar(30), Cell varchar(30), PanNo varchar(20), TinNo varchar(20), BankName varchar(100), BankAcNo varchar(30),
-  IFSCCode varchar(20), ContactPerson varchar(100), ContactPersonCell varchar(30))
-CREATE TABLE Project (ProjectCode int NOT NULL PRIMARY KEY, ProjectName varchar(100), Active char(1))
 CREATE TABLE Flag (Flag varchar(5) NOT NULL PRIMARY KEY, FlagDetail varchar(50))
-CREATE TABLE SubProduct (SubCode int NOT NULL PRIMARY KEY, SubProName varchar(100), Active char(1))
 CREATE TABLE GiftCouponMaster (CouponCode varchar(20) NOT NULL PRIMARY KEY, GiftCode int)
 GO
 INSERT INTO CashCounter (CashCounterCode, CashCounter, Active, Node_Id, BranchCode, PaymentNo) VALUES ('C1', 'COUNTER 1', 'Y', '1', 1, 0)
@@ -28,7 +19,6 @@ INSERT INTO Flag (Flag, FlagDetail) VALUES ('OR', 'ORDER ADVANCE')
 GO
 USE CALRT2026
 GO
-ALTER TABLE BControl ADD YearControl varchar(10), CRecNo numeric(18,0), CPayNo numeric(18,0)
 CREATE TABLE AcHeadMaster (CusCode numeric(18,0) NOT NULL PRIMARY KEY, AcSubGroup varchar(50), DealerSeal varchar(50), De char(1))
 CREATE TABLE Collection (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TCusCode numeric(18,0), RDate datetime, BillDate datetime,
   BillNo varchar(30), Flag varchar(5), BType varchar(10), Amount decimal(14,2), Pieces decimal(12,3), Weight decimal(12,3), LessWeight decimal(12,3),

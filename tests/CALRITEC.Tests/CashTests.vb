@@ -20,11 +20,6 @@ Public Class CashTests
         End Using
     End Function
 
-    ' A key as the control receives it (its KeyDown handlers run).
-    Private Shared Sub Key(ByVal C As Control, ByVal K As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {New KeyEventArgs(K)})
-    End Sub
-
     Private Shared Sub Raise(ByVal C As Control, ByVal Name As String)
         GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {EventArgs.Empty})
     End Sub
@@ -33,39 +28,6 @@ Public Class CashTests
         Cbo.Text = Cbo.Items.Cast(Of Object).First(Function(I) Trim(Split(I & "", "`")(0)) = Name) & ""
         Return Cbo.Text
     End Function
-
-    ' Answers the dialogs a job opens while Body runs: a file dialog gets File (cancelled without one), an
-    ' input box the next of Inputs, the print and page dialogs OK, the grid's print preview its Print button.
-    Private Shared Sub Dialogs(ByVal Body As Action, Optional ByVal File As String = Nothing, Optional ByVal Inputs() As String = Nothing)
-        Dim Q As New Queue(Of String)(If(Inputs, {})), Done As New HashSet(Of Form), T As New Timer With {.Interval = 200}
-        Dim Field = Function(O As Object, Ty As Type, N As String) Ty.GetField(N, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(O)
-        AddHandler T.Tick, Sub()
-                               For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If Not F.Visible OrElse Done.Contains(F) Then Continue For
-                                   Dim Click As Button = Nothing
-                                   If F.GetType.Name = "DialogForm" Then
-                                       Dim Owner = Field(F, F.GetType, "owner")
-                                       If TypeOf Owner Is FileDialog And File IsNot Nothing Then
-                                           CType(Field(Owner, GetType(FileDialog), "fileNameComboBox"), ComboBox).Text = File
-                                           Click = Field(Owner, GetType(FileDialog), "openSaveButton")
-                                       Else
-                                           F.DialogResult = If(TypeOf Owner Is FileDialog, DialogResult.Cancel, DialogResult.OK)
-                                       End If
-                                   ElseIf F.GetType.Name = "PreviewWindow" Then
-                                       Click = F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print")
-                                   ElseIf F.GetType Is GetType(Form) AndAlso F.Controls.OfType(Of TextBox).Any AndAlso Q.Count > 0 Then
-                                       F.Controls.OfType(Of TextBox).First.Text = Q.Dequeue : F.DialogResult = DialogResult.OK
-                                   End If
-                                   If Click IsNot Nothing Then Done.Add(F) : F.BeginInvoke(New Action(AddressOf Click.PerformClick))
-                               Next
-                           End Sub
-        T.Start()
-        Try
-            Body()
-        Finally
-            T.Stop() : T.Dispose()
-        End Try
-    End Sub
 
     ' The transfer's masters: a cash account (900), an expense account (101), a second branch of this company
     ' whose cash account (CASHCODE) is 900.
@@ -88,16 +50,16 @@ Public Class CashTests
         Dim F = Forms.FrmBranchCashTransfer
         F.SkTimer.Enabled = False
         F.CmdAdd.PerformClick()
-        Key(F.CboReverse, Keys.F1) : Pick(F.CboReverse, "SECOND BRANCH") : Key(F.CboReverse, Keys.Enter)
+        SendKey(F.CboReverse, Keys.F1) : Pick(F.CboReverse, "SECOND BRANCH") : SendKey(F.CboReverse, Keys.Enter)
         F.CboTranType.Text = TranType : F.DtpDate.Value = Today
-        Key(F.CmbParty, Keys.F1)
+        SendKey(F.CmbParty, Keys.F1)
         Return F
     End Function
 
     Private Shared Sub AddLine(ByVal F As FrmBranchCashTransfer, ByVal Amount As String, ByVal Party As String, ByVal Remarks As String)
-        F.TxtAmount.Text = Amount : Key(F.TxtAmount, Keys.Enter)
-        Pick(F.CmbParty, Party) : Key(F.CmbParty, Keys.Enter)
-        F.TxtRemarks.Text = Remarks : Key(F.TxtRemarks, Keys.Enter)
+        F.TxtAmount.Text = Amount : SendKey(F.TxtAmount, Keys.Enter)
+        Pick(F.CmbParty, Party) : SendKey(F.CmbParty, Keys.Enter)
+        F.TxtRemarks.Text = Remarks : SendKey(F.TxtRemarks, Keys.Enter)
     End Sub
 
     ' ---------- FrmBranchCashTransfer ----------
@@ -151,7 +113,7 @@ Public Class CashTests
                    Assert.Equal({"SHOP EXPENSES,I,300.00", "SHOP EXPENSES,R,300.00", "STAFF WELFARE,R,150.00", "STAFF WELFARE,I,150.00", "TOTAL,,0.00"}, Grid(F))
                    F.CboTranTypeV.Text = "PAYMENT" : F.CmdView.PerformClick()
                    Assert.Equal({"SHOP EXPENSES,I,300.00", "STAFF WELFARE,I,150.00", "TOTAL,,-450.00"}, Grid(F))
-                   F.CboTranTypeV.Text = "ALL" : F.ChkFilter.Checked = True : Pick(F.CmbParty, "STAFF WELFARE") : F.CboNode.Text = "1" : Key(F.CboNode, Keys.Enter)
+                   F.CboTranTypeV.Text = "ALL" : F.ChkFilter.Checked = True : Pick(F.CmbParty, "STAFF WELFARE") : F.CboNode.Text = "1" : SendKey(F.CboNode, Keys.Enter)
                    Assert.Equal({"STAFF WELFARE,R,150.00", "STAFF WELFARE,I,150.00", "TOTAL,,0.00"}, Grid(F))
                    F.ChkFilter.Checked = False
                End Sub)
@@ -163,16 +125,16 @@ Public Class CashTests
                    TransferMasters()
                    Dim F = SaveVoucher("PAYMENT", "300", "SHOP EXPENSES")
                    F.DataProduct.CurrentCell = F.DataProduct.Rows(0).Cells(0)
-                   Key(F.DataProduct, Keys.F3)
+                   SendKey(F.DataProduct, Keys.F3)
                    Assert.Equal(Now.ToString("dd/MM/yyyy"), F.DataProduct.Rows(0).Cells("AuditDates").Value)
                    Assert.Equal("900,C,500.00,VOUCHER SHOP EXPENSES,,N,A".Replace("500.00", "300.00"), Amounts("Flag='C' and Branch=1"))
                    F.RadioWOAudit.Checked = True : F.CmdView.PerformClick()
                    Assert.Equal({"TOTAL,,0.00"}, Grid(F))
                    F.RadioAudit.Checked = True : F.CmdView.PerformClick()
-                   Answers.Enqueue(DialogResult.No) : Key(F.DataProduct, Keys.F3)
+                   Answers.Enqueue(DialogResult.No) : SendKey(F.DataProduct, Keys.F3)
                    Assert.Contains("This Data Already Audit Are You Release Audit", Messages)
                    Assert.NotEqual("", F.DataProduct.Rows(0).Cells("AuditDates").Value & "")
-                   Key(F.DataProduct, Keys.F3)
+                   SendKey(F.DataProduct, Keys.F3)
                    Assert.Equal("", F.DataProduct.Rows(0).Cells("AuditDates").Value & "")
                    Assert.Equal("900,C,300.00,VOUCHER SHOP EXPENSES,,N", Amounts("Flag='C' and Branch=1"))
                    F.RadioAll.Checked = True
@@ -185,7 +147,7 @@ Public Class CashTests
                    TransferMasters()
                    Dim F = SaveVoucher("PAYMENT", "300", "SHOP EXPENSES")
                    F.DataProduct.CurrentCell = F.DataProduct.Rows(1).Cells(0)
-                   Key(F.DataProduct, Keys.Delete)
+                   SendKey(F.DataProduct, Keys.Delete)
                    Assert.Contains("Delete Sucess", Messages)
                    Assert.Equal(4, CInt(Scalar(TranStr, "select count(*) from Collection where EntryPoint='BRANCHCASHTRANSFER' and De='Y'")))
                    Assert.Equal({"TOTAL,,0.00"}, Grid(F))
@@ -200,10 +162,10 @@ Public Class CashTests
                    AddLine(F, "300", "SHOP EXPENSES", "TEA") : AddLine(F, "200", "STAFF WELFARE", "TEA")
                    F.CmdSave.PerformClick()
                    F.DataProduct.CurrentCell = F.DataProduct.Rows(0).Cells(0)
-                   Dialogs(Sub() Key(F.DataProduct, Keys.A), Inputs:={"350"})
+                   Inputs.Enqueue("350") : SendKey(F.DataProduct, Keys.A)
                    Assert.Equal("101,PA,350.00,TEA,,N;101,RE,350.00,TEA,,N;102,PA,200.00,TEA,,N;102,RE,200.00,TEA,,N;900,C,550.00,TEA,,N;900,C,550.00,TEA,,N", Amounts("1=1"))
-                   Dialogs(Sub() Key(F.DataProduct, Keys.R), Inputs:={"snacks"})
-                   Dialogs(Sub() Key(F.DataProduct, Keys.O), Inputs:={"for audit"})
+                   Inputs.Enqueue("snacks") : SendKey(F.DataProduct, Keys.R)
+                   Inputs.Enqueue("for audit") : SendKey(F.DataProduct, Keys.O)
                    Assert.Equal("900,C,550.00,SNACKS,FOR AUDIT,N", Amounts("Flag='C' and Branch=1"))
                    Assert.Equal(3, Messages.Where(Function(M) M = "Edit Succes").Count)
                End Sub)
@@ -215,13 +177,13 @@ Public Class CashTests
                    TransferMasters()
                    Dim F = SaveVoucher("PAYMENT", "300", "SHOP EXPENSES")
                    F.DataProduct.CurrentCell = F.DataProduct.Rows(0).Cells(0)
-                   Key(F.DataProduct, Keys.N)
+                   SendKey(F.DataProduct, Keys.N)
                    Assert.True(F.PanelFind.Visible)
-                   Pick(F.CboFind, "STAFF WELFARE") : Key(F.CboFind, Keys.Enter)
+                   Pick(F.CboFind, "STAFF WELFARE") : SendKey(F.CboFind, Keys.Enter)
                    Assert.False(F.PanelFind.Visible)
                    Assert.Equal("102,PA,300.00,VOUCHER SHOP EXPENSES,,N;102,RE,300.00,VOUCHER SHOP EXPENSES,,N;900,C,300.00,VOUCHER SHOP EXPENSES,,N;900,C,300.00,VOUCHER SHOP EXPENSES,,N", Amounts("1=1"))
                    Assert.Equal(2, CInt(Scalar(TranStr, "select count(*) from Collection where Flag='C' and TCusCode=102")))
-                   Key(F.DataProduct, Keys.N) : Key(F.CboFind, Keys.Escape)
+                   SendKey(F.DataProduct, Keys.N) : SendKey(F.CboFind, Keys.Escape)
                    Assert.False(F.PanelFind.Visible) : Assert.Equal("", FindResult)
                End Sub)
     End Sub
@@ -236,10 +198,10 @@ Public Class CashTests
                    Assert.Equal("SHOP EXPENSES SEAL-7", F.LstAddress.Columns(0).Text)
                    Assert.Equal({"INDIRECT EXPENSES", "12 MAIN ROAD", "SALEM   636001", "Pan No : ABCDE1234F"}, Shown)
                    AddLine(F, "300", "SHOP EXPENSES", "TEA") : AddLine(F, "200", "STAFF WELFARE", "TEA")
-                   F.LstAdd.Items(0).Selected = True : Key(F.LstAdd, Keys.Delete)
+                   F.LstAdd.Items(0).Selected = True : SendKey(F.LstAdd, Keys.Delete)
                    Assert.Equal("1,102,STAFF WELFARE,200.00,TEA", String.Join(",", F.LstAdd.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(I) I.Text)))
                    Assert.Equal("200.00", F.TxtTotal.Text)
-                   F.TxtAmount.Text = "" : F.TxtRemarks.Text = "X" : Key(F.TxtRemarks, Keys.Enter)
+                   F.TxtAmount.Text = "" : F.TxtRemarks.Text = "X" : SendKey(F.TxtRemarks, Keys.Enter)
                    Assert.Contains("Invalid Amount", Messages) : Assert.Equal(1, F.LstAdd.Items.Count)
                End Sub)
     End Sub
@@ -358,7 +320,7 @@ Public Class CashTests
                    Next
                    Pick(F.CboUser, "CLERK") : F.CmdView.PerformClick()
                    Assert.Contains("CASH SALES|700.00|", Cells(F.C1FlexGrid2)) : Assert.DoesNotContain("CASH SALES|950.00|", Cells(F.C1FlexGrid2))
-                   F.DtpToDate.Value = Today.AddDays(-1) : Key(F.DtpToDate, Keys.Enter)
+                   F.DtpToDate.Value = Today.AddDays(-1) : SendKey(F.DtpToDate, Keys.Enter)
                    Assert.Contains("Invalid Date", Messages)
                    F.CmdExit.PerformClick()
                    Assert.Equal(FormWindowState.Minimized, F.WindowState)
@@ -381,13 +343,13 @@ Public Class CashTests
         Ui.Run(Sub()
                    ReportData()
                    Dim F = OpenReport()
-                   Key(F, Keys.F5)
+                   SendKey(F, Keys.F5)
                    Dim G = Cells(F.C1FlexGrid2), Day = Today.ToString("dd/MM/yyyy")
                    Assert.Equal("User|Date|PAY IN|Cash Sales|Cheque Sales|Card Sales|Credit Sales|SALES RETURN|PAYMENT|SALES|SALESCOUNT|PAY OUT|CASH|CARDI|CHEQUEI|CREDITI|SALESTOTAL", G(0))
                    Assert.Equal(LSet("ADMIN", 100) & "`1|" & Day & "|1000.00|950.00|300.00|500.00|200.00|200.00|120.00|1950.00|5.00|1500.00|450.00|500.00|300.00|200.00|1950.00", G(1))
                    Assert.StartsWith(LSet("CLERK", 100) & "`2|" & Day & "||700.00|", G(2))
                    Assert.Equal("Total||1000.00|1650.00|300.00|500.00|200.00|200.00|120.00|2650.00|6.00|1500.00|1150.00|500.00|300.00|200.00|2650.00", G(3))
-                   F.ChkMonthSummary.Checked = True : Answers.Enqueue(DialogResult.No) : Key(F, Keys.F5) : F.ChkMonthSummary.Checked = False
+                   F.ChkMonthSummary.Checked = True : Answers.Enqueue(DialogResult.No) : SendKey(F, Keys.F5) : F.ChkMonthSummary.Checked = False
                    Assert.Contains("User Wise BreakUp", Messages)
                    Assert.StartsWith("Total|01/" & Today.ToString("MM/yyyy") & "|1000.00|1650.00|", Cells(F.C1FlexGrid2)(1))
                    Assert.Equal(3, F.C1FlexGrid2.Rows.Count)
@@ -399,14 +361,14 @@ Public Class CashTests
         Ui.Run(Sub()
                    ReportData()
                    Dim F = OpenReport()
-                   Key(F, Keys.F5)
+                   SendKey(F, Keys.F5)
                    Cell(F, "CASH SALES")
                    Assert.True(F.C1FlexGrid3.Visible)
                    Assert.StartsWith("RAVI|1|" & Today.ToString("dd/MMM/yyyy") & "|1|1|2|900.00|50.00|950.00|1|2026|201|1|C1|CASH SALES|", Cells(F.C1FlexGrid3)(2))
                    F.C1FlexGrid3.Row = 2
                    Assert.True(F.C1FlexGrid1.Visible)
                    Assert.Contains("|RING|2|500.00|475.00|950.00", Cells(F.C1FlexGrid1))
-                   Key(F.C1FlexGrid3, Keys.Escape) : Assert.False(F.C1FlexGrid3.Visible)
+                   SendKey(F.C1FlexGrid3, Keys.Escape) : Assert.False(F.C1FlexGrid3.Visible)
                    Cell(F, "SALES RETURN")
                    Assert.Contains("RAVI|8|" & Today.ToString("dd/MMM/yyyy") & "|1|1|1|95.00|5.00|100.00|8|2026|201|1|C1|SR|", Cells(F.C1FlexGrid3))
                    Assert.StartsWith("SITA|9|", Cells(F.C1FlexGrid3)(2))
@@ -417,7 +379,7 @@ Public Class CashTests
                        Assert.Contains(Pair(1), Cells(F.C1FlexGrid1))
                        Assert.Contains("|Total||||" & Split(Pair(1), "|").Last, Cells(F.C1FlexGrid1))
                    Next
-                   Key(F.C1FlexGrid1, Keys.Escape) : Assert.False(F.C1FlexGrid1.Visible)
+                   SendKey(F.C1FlexGrid1, Keys.Escape) : Assert.False(F.C1FlexGrid1.Visible)
                End Sub)
     End Sub
 
@@ -428,21 +390,21 @@ Public Class CashTests
                    Exec(TranStr, "delete from BranchInventoryTrans")
                    Dim F = OpenReport()
                    F.CmdView.PerformClick()
-                   F.ChkAudit.Checked = False : Key(F.C1FlexGrid2, Keys.P Or Keys.Control)
+                   F.ChkAudit.Checked = False : SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
                    Assert.Contains("Kindly Check Audit", Messages)
                    F.ChkAudit.Checked = True
                    Dim Start = Now
-                   Dialogs(Sub() Key(F.C1FlexGrid2, Keys.P Or Keys.Control))
+                   SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
                    Assert.Contains("Do You Want Lazer Print", Messages) : Assert.True(NewPdf(Start))
-                   Start = Now : Answers.Enqueue(DialogResult.No) : Key(F.C1FlexGrid2, Keys.P Or Keys.Control)
+                   Start = Now : Answers.Enqueue(DialogResult.No) : SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
                    Assert.Contains("Print Over", Messages) : Assert.True(NewPdf(Start))
                    Exec(TranStr, "insert into BranchInventoryTrans (TranDate,Branch,RecIss,Recd,De) values ('" & Today.ToString("dd/MMM/yyyy") & "',1,'R','N','N')")
-                   Messages.Clear() : Key(F.C1FlexGrid2, Keys.P Or Keys.Control)
+                   Messages.Clear() : SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
                    Assert.Equal({"Do You Want Lazer Print", "Branch Receipts is Pending"}, Messages)
                    Exec(TranStr, "delete from BranchInventoryTrans")
                    Dim Was = OFFLINESERVER : OFFLINESERVER = "127.0.0.1" : Messages.Clear()
                    Try
-                       Key(F.C1FlexGrid2, Keys.P Or Keys.Control) : Answers.Enqueue(DialogResult.No) : Key(F.C1FlexGrid2, Keys.P Or Keys.Control)
+                       SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control) : Answers.Enqueue(DialogResult.No) : SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
                    Finally
                        OFFLINESERVER = Was
                    End Try
@@ -456,9 +418,9 @@ Public Class CashTests
                    ReportData()
                    Dim F = OpenReport(), File = IO.Path.GetTempFileName() & ".xls"
                    F.CmdView.PerformClick()
-                   Dialogs(Sub() Key(F.C1FlexGrid2, Keys.F4), File)
+                   Inputs.Enqueue(File) : SendKey(F.C1FlexGrid2, Keys.F4)
                    Assert.Contains("CASH SALES" & vbTab & "950.00" & vbTab, IO.File.ReadAllText(File))
-                   Dialogs(Sub() Key(F.C1FlexGrid2, Keys.F4))
+                   SendKey(F.C1FlexGrid2, Keys.F4)
                    Assert.Contains("InValid File", Messages)
                    For Each X In Application.OpenForms.Cast(Of Form).Where(Function(W) W.Text.EndsWith("- Excel")).ToList : X.Close() : Next
                End Sub)
@@ -477,11 +439,11 @@ Public Class CashTests
                        Dim G = Cells(F.Msf)
                        Assert.EndsWith("|SALES 5.00%||2525.00", G.First(Function(R) R.Contains("SALES 5.00%")))
                        Assert.EndsWith("|Day Total|6.0|2650.00", G.First(Function(R) R.Contains("Day Total")))
-                       Dialogs(Sub() Key(F.Msf, Keys.F4), File)
+                       Inputs.Enqueue(File) : SendKey(F.Msf, Keys.F4)
                        Assert.Contains("Day Total", IO.File.ReadAllText(File))
-                       Dim Start = Now : Answers.Enqueue(DialogResult.No) : Key(F.Msf, Keys.P Or Keys.Control)
+                       Dim Start = Now : Answers.Enqueue(DialogResult.No) : SendKey(F.Msf, Keys.P Or Keys.Control)
                        Assert.True(NewPdf(Start))
-                       Key(F.Msf, Keys.Escape) : Assert.False(F.Msf.Visible)
+                       SendKey(F.Msf, Keys.Escape) : Assert.False(F.Msf.Visible)
                    Finally
                        compcode = Was
                        For Each X In Application.OpenForms.Cast(Of Form).Where(Function(W) W.Text.EndsWith("- Excel")).ToList : X.Close() : Next
@@ -550,7 +512,7 @@ Public Class CashTests
                        F = OpenIssueReport(W(0)) : F.CmdSave.PerformClick()
                        Dim Export = F.AxCrystalActiveXReportViewer1.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First
                        Assert.True(Export.Visible)
-                       Dialogs(Sub() Export.PerformClick(), File)
+                       Inputs.Enqueue(File) : Export.PerformClick()
                        Dim Lines = IO.File.ReadAllLines(File)
                        Assert.Equal(W(1), Lines(0)) : Assert.Contains(W(2), Lines.Last)
                    Next

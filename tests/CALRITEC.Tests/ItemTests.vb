@@ -84,7 +84,7 @@ Public Class ItemTests
                    Assert.Contains("SubCode = " & Code, Messages)
                    Assert.Equal("HSN7113|GEN|NOS|4|2.5|" & Code & "|GOLD RING", Q("select P.ProName+'|'+S.Category+'|'+S.Unit+'|'+cast(S.SOrder as varchar)+'|'+cast(cast(S.DefaultWeight as float) as varchar)+'|'+S.EanCode+'|'+S.SubShName from SubProduct S join Product P on P.ProCode=S.ProCode where S.SubCode=" & Code))
                    Assert.Equal(Code, Val(Q("select SubCode from Code") & ""))
-                   Assert.Equal("7|Y", Q("select cast(ProjectCode as varchar)+'|'+L.Active from LinkProduct L join Product P on P.ProCode=L.ProCode where P.ProName='HSN7113'"))
+                   Assert.Equal("7|Y", Q("select cast(ProjectCode as varchar)+'|'+L.Active from LinkProduct L join Product P on P.ProCode=L.ProCode where P.ProName='HSN7113' and L.ProjectCode=7"))
                    Assert.Equal(1, Val(Q("select count(*) from UOMMaster where UOM='NOS'") & ""))
                    Assert.Equal("", F.TxtSubProName.Text)
                End Sub)
@@ -111,8 +111,7 @@ Public Class ItemTests
                    ' A head-office database beside the branch's, holding the item tables; its item counter past the branch's codes.
                    Dim Code = Val(Q("select isnull(max(SubCode),0)+1 from SubProduct") & "")
                    Exec("create database CALHOMAIN")
-                   Dim Script = IO.File.ReadAllText(AppDomain.CurrentDomain.BaseDirectory & "../../../../../../src/Database/20_Items.sql").Replace(vbCrLf, vbLf)
-                   Script = Split(Split(Script, "USE CALRTMAIN" & vbLf & "GO" & vbLf)(1), vbLf & "GO" & vbLf)(0)
+                   Dim Scripts = From N In {"05_Common.sql", "20_Items.sql"} Select Split(Split(IO.File.ReadAllText(AppDomain.CurrentDomain.BaseDirectory & "../../../../../../src/Database/" & N).Replace(vbCrLf, vbLf), "USE CALRTMAIN" & vbLf & "GO" & vbLf)(1), vbLf & "GO" & vbLf)(0)
                    Dim Ho = Replace(MainStr, MAINDB, "CALHOMAIN")
                    Dim HoQ = Function(Sql As String) As String
                                  Using Con As New SqlConnection(Ho)
@@ -120,7 +119,7 @@ Public Class ItemTests
                                      Return New SqlCommand(Sql, Con).ExecuteScalar & ""
                                  End Using
                              End Function
-                   For Each Stmt In {Script, "create table Branch (BranchCode int, Branch varchar(50), Active char(1))", "insert into Branch values (1,'MAIN BRANCH','Y')", "insert into Code values (" & Code - 1 & ")", "insert into Category values ('GEN','GENERAL',0,'Y')"}
+                   For Each Stmt In Scripts.Concat({"create table Branch (BranchCode int, Branch varchar(50), Active char(1))", "insert into Branch values (1,'MAIN BRANCH','Y')", "insert into Code values (" & Code - 1 & ")", "insert into Category values ('GEN','GENERAL',0,'Y')"})
                        HoQ(Stmt)
                    Next
                    Dim OldHo = HeadMainStr

@@ -84,7 +84,10 @@ Public Module Ui
         Return If(Answers.Count > 0, Answers.Dequeue, Fallback)
     End Function
 
+    Private ReadOnly Answered As New HashSet(Of Form)
+
     Private Sub AnswerBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        Answered.RemoveWhere(Function(X) Not X.Visible)
         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
             If Not F.Visible Then Continue For
             If F.GetType.Name = "MessageBoxForm" Then
@@ -102,19 +105,23 @@ Public Module Ui
         Next
     End Sub
 
-    ''' <summary>Answers Mono's common dialogs with OK (a file dialog takes the next of Inputs, or is cancelled without one), and the grid's
+    ''' <summary>Answers Mono's common dialogs with OK (a file dialog or an input box takes the next of Inputs; a file dialog is cancelled without one), and the grid's
     ''' print preview with Print (posted, as printing opens the print dialog).</summary>
     Private Sub AnswerDialog(ByVal F As Form)
         Dim Flags = BindingFlags.NonPublic Or BindingFlags.Instance
         If F.GetType.Name = "DialogForm" Then
             Dim Owner = F.GetType.GetField("owner", Flags).GetValue(F)
             If TypeOf Owner Is FileDialog Then
+                If Answered.Contains(F) Then Exit Sub
                 If Inputs.Count = 0 Then F.DialogResult = DialogResult.Cancel : Exit Sub
+                Answered.Add(F)
                 GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner).Text = Inputs.Dequeue
-                CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner), Button).PerformClick()
+                F.BeginInvoke(New Action(AddressOf CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner), Button).PerformClick))
             ElseIf F.AcceptButton IsNot Nothing Then
                 F.AcceptButton.PerformClick()
             End If
+        ElseIf F.GetType Is GetType(Form) AndAlso Inputs.Count > 0 AndAlso F.Controls.OfType(Of TextBox).Any Then
+            F.Controls.OfType(Of TextBox).First.Text = Inputs.Dequeue : F.DialogResult = DialogResult.OK
         ElseIf F.GetType.Name = "PreviewWindow" AndAlso F.Tag Is Nothing Then
             F.Tag = "answered"
             Dim Print = F.Controls.Cast(Of Control).SelectMany(Function(C) C.Controls.Cast(Of Control)).First(Function(C) C.Text = "Print")

@@ -16,7 +16,7 @@ Public Class FrmSavingsRecovery
             If Trim(TxtSavNo.Text) <> "" Then
                 Selstr = Selstr & " and Message like '%' + @SavNo + '%' "
             End If
-            Selstr = Selstr & " and insertdate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' "
+            Selstr = Selstr & " and insertdate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & " 23:59:59' "
             ' The +35 is the length of 'Thank u for payment of your Sav No:', so Msg starts at the
             ' savings number.
             Selstr = Selstr & " union all select 1 Sno,substring(message,CHARINDEX('Thank u for payment of your Sav No:',message)+35,1000) Msg,0 Sno,convert(varchar,insertdate,103) RecDate,Null ReceiptNo,cast(Null as varchar(50))SavNo,Null Amount,cast(0.000 as decimal(15,3)) Weight,(Select Top 1 CusName From " & MAINDB & ".Dbo.Customer where CusCode=D.CusCode) CusName,Mobile Cell,CusCode,"
@@ -25,7 +25,7 @@ Public Class FrmSavingsRecovery
             If Trim(TxtSavNo.Text) <> "" Then
                 Selstr = Selstr & " and Message like '%' + @SavNo + '%' "
             End If
-            Selstr = Selstr & " and insertdate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' "
+            Selstr = Selstr & " and insertdate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & " 23:59:59' "
             Selstr = Selstr & " order by InsertDate"
             Da = New SqlDataAdapter(Selstr, MainCmd)
             If Trim(TxtSavNo.Text) <> "" Then

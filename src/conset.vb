@@ -144,6 +144,28 @@ Public Module conset
         End Using
     End Function
 
+    ''' <summary>The table's columns as a comma list, in table order; N=1 leaves out the identity column.</summary>
+    Public Function FetchCol(ByVal Table As String, ByVal S As String, ByVal Con As SqlConnection, ByVal N As Integer) As String
+        Dim Cols As New List(Of String)
+        Using Rd As SqlDataReader = SKDATA("select * from " & Table & " where 1=2", Con)
+            For Each Col As DataRow In Rd.GetSchemaTable.Rows
+                If N <> 1 OrElse Not CBool(Col("IsAutoIncrement")) Then Cols.Add(Col("ColumnName"))
+            Next
+        End Using
+        Return String.Join(",", Cols)
+    End Function
+
+    ''' <summary>The day's bullion rate (BullionRate of the main database) of the metal, "G" gold or
+    ''' "S" silver, at the purity; 0 when that day has none.</summary>
+    Public Function bullion(ByVal DateText As String, ByVal Purity As Double, ByVal Metal As String) As Double
+        Using Con As New SqlConnection(MainStr)
+            Con.Open()
+            Dim Cmd As New SqlCommand("select top 1 Rate from BullionRate where RDate=@RDate and Metal=@Metal and Purity=@Purity", Con)
+            Cmd.Parameters.AddWithValue("@RDate", CDate(DateText)) : Cmd.Parameters.AddWithValue("@Metal", Metal) : Cmd.Parameters.AddWithValue("@Purity", Purity)
+            Return Val(Cmd.ExecuteScalar() & "")
+        End Using
+    End Function
+
     ''' <summary>True when the operator holds the access right: the right's column of Operator is 'Y'.</summary>
     Public Function SKAccess(ByVal Right As String, ByVal OperCode As Double) As Boolean
         Using Con As New SqlConnection(MainStr)

@@ -96,4 +96,9 @@ Public Module Ui
             End If
         Next
     End Sub
+
+    ''' <summary>Sends a key to the control as the keyboard would: its KeyDown handlers run.</summary>
+    Public Sub SendKey(ByVal Ctl As Control, ByVal Key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ctl, {New KeyEventArgs(Key)})
+    End Sub
 End Module

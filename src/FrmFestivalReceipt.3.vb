@@ -92,7 +92,7 @@ Partial Public Class FrmFestivalReceipt
         ' refno, RecIssNo, yearcontrol, rdate and the de<>'Y' test identify one receipt. Every
         ' query below repeats them, so change them together. Quotes in yearctrl are doubled to
         ' stay inside the SQL literal.
-        SR = SKDATA("Select * from customer where CusCode=(Select top 1 cusCode from " & TRANDB & ".Dbo.Outstanding S where isnull(S.Flag,'') in('HARV') and refno=" & Val(BillNo) & " and RecIssNo=" & Val(RAMT) & " and yearcontrol='" & Replace(Trim(yearctrl), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & BillDate.ToString("dd/MMM/yyyy") & "') ", MainCon)
+        SR = SKDATA("Select * from customer where CusCode=(Select top 1 cusCode from " & TRANDB & ".Dbo.MemberTrans S where isnull(S.BillTypes,'') in('FE') and refno=" & Val(BillNo) & " and RecIssNo=" & Val(RAMT) & " and yearcontrol='" & Replace(Trim(yearctrl), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & BillDate.ToString("dd/MMM/yyyy") & "') ", MainCon)
         If SR.Read Then
 
             itname = "----------------------------------------------"
@@ -176,10 +176,10 @@ Partial Public Class FrmFestivalReceipt
         AMT = 0
         billamount = 0
         billdisc = 0
-        ' Amount nets the Outstanding rows: 'R' rows add and all others subtract. Discount comes
+        ' Amount nets the receipt's FE MemberTrans rows: 'R' rows add and all others subtract. Discount comes
         ' from Collection rows flagged LS. The received figure is their sum, e.g. 950 + 50 prints
         ' "Received Rs 1000.00 /-". A NULL column becomes 0 through Val.
-        SR = SKDATA("Select sum(case when reciss='R' then amount else -amount end) Amount,(Select sum(case when reciss='R' then amount else -amount end) from Collection where flag='LS' and refno=" & Val(BillNo) & " and RecIssNo=" & Val(RAMT) & " and yearcontrol='" & Replace(Trim(yearctrl), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & BillDate.ToString("dd/MMM/yyyy") & "' ) Discount from Outstanding S where isnull(S.Flag,'') in('HARV') and refno=" & Val(BillNo) & " and RecIssNo=" & Val(RAMT) & " and yearcontrol='" & Replace(Trim(yearctrl), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & BillDate.ToString("dd/MMM/yyyy") & "' ", TranCon)
+        SR = SKDATA("Select sum(case when reciss='R' then amount else -amount end) Amount,(Select sum(case when reciss='R' then amount else -amount end) from Collection where flag='LS' and refno=" & Val(BillNo) & " and RecIssNo=" & Val(RAMT) & " and yearcontrol='" & Replace(Trim(yearctrl), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & BillDate.ToString("dd/MMM/yyyy") & "' ) Discount from MemberTrans S where isnull(S.BillTypes,'') in('FE') and refno=" & Val(BillNo) & " and RecIssNo=" & Val(RAMT) & " and yearcontrol='" & Replace(Trim(yearctrl), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & BillDate.ToString("dd/MMM/yyyy") & "' ", TranCon)
         If SR.Read Then
             STR1(1) = Val(SR("Amount") & "") + Val(SR("Discount") & "")
             billdisc = Val(SR("discount") & "")
@@ -224,9 +224,9 @@ Partial Public Class FrmFestivalReceipt
         End If
         SR.Close()
 
-        ' RecIssNo1 is the RecIssNo of the earliest (by Rdate) HARV entry for the same bill
+        ' RecIssNo1 is the RecIssNo of the earliest (by Rdate) FE entry for the same bill
         ' number. It is printed after the first two characters of BillNo.
-        SR = SKDATA("Select (Select top 1 RecIssNo from outstanding where isnull(Flag,'') in('HARV') and isnull(de,'')<>'Y' and billno=S.BillNo order by Rdate) RecIssNo1,* from Outstanding S where isnull(S.Flag,'') in('HARV') and refno=" & Val(BillNo) & " and RecIssNo=" & Val(RAMT) & " and yearcontrol='" & Replace(Trim(yearctrl), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & BillDate.ToString("dd/MMM/yyyy") & "' ", TranCon)
+        SR = SKDATA("Select (Select top 1 RecIssNo from MemberTrans where isnull(BillTypes,'') in('FE') and isnull(de,'')<>'Y' and billno=S.BillNo order by Rdate) RecIssNo1,* from MemberTrans S where isnull(S.BillTypes,'') in('FE') and refno=" & Val(BillNo) & " and RecIssNo=" & Val(RAMT) & " and yearcontrol='" & Replace(Trim(yearctrl), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & BillDate.ToString("dd/MMM/yyyy") & "' ", TranCon)
         R = 0
         Do While SR.Read
             R = R + 1

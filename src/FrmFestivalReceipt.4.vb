@@ -86,10 +86,10 @@ Partial Public Class FrmFestivalReceipt
         aptemp(1) = LSet("Billno: " & Trim(FRECISSNO), 20)
         PrintLine(1, aptemp(0) & aptemp(1))
         CusName = ""
-        ' The customer is taken from the first HARV Outstanding row with the same receipt keys. If
+        ' The customer is taken from the first FE MemberTrans row with the same receipt keys. If
         ' no row is found, CusName stays empty and only the rule line is printed.
         RRec = SKDATA("Select * from customer where CusCode=" & _
-                         "(Select top 1 cusCode from " & TRANDB & ".Dbo.Outstanding S where isnull(S.Flag,'') in('" & "HARV" & "') and refno=" & Val(REFNO) & _
+                         "(Select top 1 cusCode from " & TRANDB & ".Dbo.MemberTrans S where isnull(S.BillTypes,'') in('FE') and refno=" & Val(REFNO) & _
                          " and RecIssNo=" & Val(FRECISSNO) & " and yearcontrol='" & _
                           Replace(Trim(FYEARCONTROL), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & fRDATE.ToString("dd/MMM/yyyy") & "') ", MainCon)
 
@@ -188,10 +188,10 @@ Partial Public Class FrmFestivalReceipt
         Pper = 0
         Discount = 0
 
-        ' Amount nets Outstanding rows, with RecIss 'R' added and all others subtracted. Discount
+        ' Amount nets FE MemberTrans rows, with RecIss 'R' added and all others subtracted. Discount
         ' is the same net sum over Collection rows flagged 'LS'. When no rows match, both come
         ' back NULL and Val turns them into 0.
-        RRec = SKDATA("Select sum(case when reciss='R' then amount else -amount end) Amount,(Select sum(case when reciss='R' then amount else -amount end) from Collection where flag='LS' and refno=" & Val(REFNO) & " and RecIssNo=" & Val(FRECISSNO) & " and yearcontrol='" & Replace(Trim(FYEARCONTROL), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & fRDATE.ToString("dd/MMM/yyyy") & "' ) Discount  from Outstanding S where isnull(S.Flag,'') in('" & "HARV" & "') and refno=" & Val(REFNO) & " and RecIssNo=" & Val(FRECISSNO) & " and yearcontrol='" & Replace(Trim(FYEARCONTROL), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & fRDATE.ToString("dd/MMM/yyyy") & "' ", TranCon)
+        RRec = SKDATA("Select sum(case when reciss='R' then amount else -amount end) Amount,(Select sum(case when reciss='R' then amount else -amount end) from Collection where flag='LS' and refno=" & Val(REFNO) & " and RecIssNo=" & Val(FRECISSNO) & " and yearcontrol='" & Replace(Trim(FYEARCONTROL), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & fRDATE.ToString("dd/MMM/yyyy") & "' ) Discount  from MemberTrans S where isnull(S.BillTypes,'') in('FE') and refno=" & Val(REFNO) & " and RecIssNo=" & Val(FRECISSNO) & " and yearcontrol='" & Replace(Trim(FYEARCONTROL), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & fRDATE.ToString("dd/MMM/yyyy") & "' ", TranCon)
 
         If RRec.Read = True Then
 
@@ -247,9 +247,9 @@ Partial Public Class FrmFestivalReceipt
 
         End If
         RRec.Close()
-        ' RecIssNo1 is the RecIssNo of the earliest HARV row for the same bill, and it is printed
+        ' RecIssNo1 is the RecIssNo of the earliest FE row for the same bill, and it is printed
         ' in the BillNo column.
-        RRec = SKDATA("Select (Select top 1 RecIssNo from outstanding where isnull(Flag,'') in('" & "HARV" & "') and isnull(de,'')<>'Y' and billno=S.BillNo order by Rdate ) RecIssNo1,* from Outstanding S where isnull(S.Flag,'') in('" & "HARV" & "') and refno=" & Val(REFNO) & " and RecIssNo=" & Val(FRECISSNO) & " and yearcontrol='" & Replace(Trim(FYEARCONTROL), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & fRDATE.ToString("dd/MMM/yyyy") & "' ", TranCon)
+        RRec = SKDATA("Select (Select top 1 RecIssNo from MemberTrans where isnull(BillTypes,'') in('FE') and isnull(de,'')<>'Y' and billno=S.BillNo order by Rdate ) RecIssNo1,* from MemberTrans S where isnull(S.BillTypes,'') in('FE') and refno=" & Val(REFNO) & " and RecIssNo=" & Val(FRECISSNO) & " and yearcontrol='" & Replace(Trim(FYEARCONTROL), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & fRDATE.ToString("dd/MMM/yyyy") & "' ", TranCon)
         R = 0
         While RRec.Read = True
             R = R + 1

@@ -117,10 +117,10 @@ Partial Public Class FrmFestivalReceipt
         End With
     End Sub
 
-    Private Sub TxtSearch_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtSearch_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtSearch.Enter
         BackColorSk(sender, 1)
     End Sub
-    Private Sub TxtSearch_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtSearch_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtSearch.TextChanged
         If TxtSearch.Text = "" Then
             TxtSearch.Text = ""
             DataSearch.Visible = False
@@ -190,11 +190,11 @@ Partial Public Class FrmFestivalReceipt
             .DataSource = Mds.Tables("SKSuperOutParty" & Node_Id)
             .Refresh()
             .Columns.Item(0).Width = 475
-            .Columns.Item(1).Width = 0
+            .Columns.Item(1).Width = .Columns.Item(1).MinimumWidth
         End With
         CmbParty.Text = TxtSearch.Text
     End Sub
-    Private Sub TxtSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TxtSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtSearch.KeyDown
         If e.KeyCode = Keys.Down Then
             With DataSearch
                 If .RowCount > 1 Then
@@ -229,7 +229,7 @@ Partial Public Class FrmFestivalReceipt
             Exit Sub
         End If
     End Sub
-    Private Sub DataSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub DataSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataSearch.KeyDown
         If e.KeyCode = Keys.Escape Then
             TxtSearch.Focus() : Exit Sub
         ElseIf e.KeyCode = Keys.Back Or e.KeyCode = Keys.Left Then
@@ -251,22 +251,22 @@ Partial Public Class FrmFestivalReceipt
             ViewState = True
         End If
     End Sub
-    Private Sub TxtSearch_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtSearch_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtSearch.KeyPress
         ' Typed characters are forced to upper case before they reach the box.
         e.KeyChar = UCase(Chr(Asc(e.KeyChar)))
     End Sub
-    Private Sub DataSearch_RowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataSearch_RowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataSearch.RowEnter
         If ViewState = True Then Exit Sub
         CmbParty.Text = Trim(DataSearch("Name", e.RowIndex).Value & "") & "`" & Val(Trim(DataSearch("Code", e.RowIndex).Value & ""))
         CmbParty_SelectedIndexChanged(CmbParty, e)
     End Sub
 #Region "Enter"
-    Private Sub CboFestival_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CboFestival_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboFestival.Enter
         BackColorSk(sender, 1)
     End Sub
 #End Region
 #Region "KeyDown"
-    Private Sub CboFestival_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub CboFestival_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CboFestival.KeyDown
         If e.KeyCode = Keys.Enter Then
             If Trim(CboFestival.Text) = "" Then MsgBox("Invalid Festival Name") : Exit Sub
             ' Quotes are doubled so a name containing an apostrophe stays inside the SQL literal.
@@ -281,17 +281,17 @@ Partial Public Class FrmFestivalReceipt
     End Sub
 #End Region
 #Region "Leave"
-    Private Sub CboFestival_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CboFestival_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboFestival.Leave
         BackColorSk(sender, 0)
     End Sub
 
 #End Region
 
-    Private Sub ComboBox2_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox2_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox2.Enter
         BackColorSk(sender, 1)
     End Sub
 
-    Private Sub ComboBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ComboBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboBox2.KeyDown
         If e.KeyCode = Keys.Enter Then
         ElseIf e.KeyCode = Keys.F1 Then
             ' Unlike CboFestival, this list does not filter on Active, so inactive festivals
@@ -299,7 +299,7 @@ Partial Public Class FrmFestivalReceipt
             ComboBox2 = FillComboBox1(ComboBox2, "Select distinct FunctionName Name,FunctionCode Code from FunctionMaster where isnull(de,'')<>'Y' Order by Name", MainCon, "", 1)
         End If
     End Sub
-    Private Sub ComboBox2_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox2_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox2.Leave
         BackColorSk(sender, 0)
     End Sub
 End Class

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Partial Public Class FrmFestivalReceipt
     Inherits System.Windows.Forms.Form
 
-    Private Sub MsfView_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub MsfView_KeyDown(sender As Object, e As KeyEventArgs) Handles MsfView.KeyDown
 
         Dim DR As SqlDataReader = Nothing
         Dim vWheRes As String = ""

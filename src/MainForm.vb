@@ -61,7 +61,7 @@ Public Class MainForm
             Case "MnuCashCounterReportS" : NotYet(sender)
             Case "MnuBranchCashTransfer" : NotYet(sender)
             Case "MnuBranchIssueReport" : NotYet(sender)
-            Case "MnuFestivalReceipt" : NotYet(sender)
+            Case "MnuFestivalReceipt" : OpenChild(FrmFestivalReceipt)
             Case "MnuHarvestEntry" : NotYet(sender)
             Case "MnuSavAuto" : OpenChild(FrmSavAuto)
             Case "MnuSavingsRecovery" : OpenChild(FrmSavingsRecovery)

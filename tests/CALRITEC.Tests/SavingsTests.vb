@@ -9,6 +9,20 @@ Public Class SavingsTests
         End Using
     End Function
 
+    ' The query's rows as "a|b|c" (numbers without trailing zeros).
+    Private Shared Function Rows(ByVal Sql As String, Optional ByVal Main As Boolean = False) As String()
+        Dim L As New List(Of String)
+        Using Con As New SqlConnection(If(Main, MainStr, TranStr))
+            Con.Open()
+            Using Rd = New SqlCommand(Sql, Con).ExecuteReader
+                While Rd.Read
+                    L.Add(String.Join("|", Enumerable.Range(0, Rd.FieldCount).Select(Function(I) If(TypeOf Rd(I) Is Decimal, CStr(CDbl(Rd(I))), Rd(I) & ""))))
+                End While
+            End Using
+        End Using
+        Return L.ToArray
+    End Function
+
     Private Shared Function D(ByVal Day As Date) As String
         Return Format(Day, "dd/MMM/yyyy")
     End Function
@@ -112,6 +126,176 @@ Public Class SavingsTests
                    Assert.Equal("Y", F.Msf(2, "Sele")) : Assert.Equal("", F.Msf(1, "Sele") & "")
                    F.TxtSavNo.Text = "777" : F.CmdView.PerformClick()
                    Assert.Equal(2, F.Msf.Rows.Count) : Assert.Equal("777", F.Msf(1, "SavNo"))
+               End Sub)
+    End Sub
+
+    ' A member, a festival and a bank for the receipts.
+    Private Shared Sub ReceiptRows()
+        Db("delete from Customer where CusCode=5001 insert into Customer (CusCode,CusName,EmployeeNo,Cell,Add1) values (5001,'MURUGAN','M101','9840012345','5 GANDHI ST')", True)
+        Db("delete from FunctionMaster insert into FunctionMaster values (1,'DEEPAVALI',50,'Y','N') insert into FunctionMaster values (2,'PONGAL',51,'Y','N')", True)
+        Db("delete from BankMaster insert into BankMaster values ('STATE BANK',60,'Y')", True)
+        Db("delete from Collection delete from MemberTrans")
+    End Sub
+
+    Private Shared Function OpenReceipts() As FrmFestivalReceipt
+        OpenFromMenu("MnuFestivalReceipt")
+        Dim F = Forms.FrmFestivalReceipt
+        F.SkTimer.Enabled = False
+        Return F
+    End Function
+
+    ' Enters a receipt as the cashier does: the member found by the search box, then SAVE; no print.
+    Private Shared Sub SaveReceipt(ByVal F As FrmFestivalReceipt, ByVal Amount As String, Optional ByVal Mode As String = "CASH")
+        F.CmbParty.Focus() : F.TxtSearch.Text = "MURU" : SendKey(F.TxtSearch, Keys.Enter)
+        F.CboFestival.Text = "DEEPAVALI" : F.TxtAmount.Text = Amount : F.CboColl.Text = Mode : F.TxtRemarks.Text = "BY HAND"
+        If Mode <> "CASH" Then F.CboBank.SelectedIndex = 0 : F.TxtChqNo.Text = "445566"
+        Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.OK) : Answers.Enqueue(DialogResult.No)
+        F.CmdSave.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub FestivalReceiptSavesTheMembersPayment()
+        Ui.Run(Sub()
+                   ReceiptRows()
+                   Dim F = OpenReceipts()
+                   Dim No = Val(Db("select isnull(max(BillNo),0) from BillControl where BillType='FESTIVAL RECEIPT'") & "") + 1
+                   SaveReceipt(F, "1500")
+                   Assert.Contains("ReceiptNo : " & No, Messages)
+                   Assert.Equal({"5001|50|1500|1|" & No & "|CREC|C|M|R|2627|1|1|BY HAND"}, Rows("select CusCode,AgainstCusCode,Amount,FestivalCode,RecIssNo,BType,Flag,RecPay,RecIss,YearControl,ProjectCode,Branch,Remarks from MemberTrans"))
+                   Assert.Equal({"1|C|I|1500|5001", "50|FE|R|1500|5001"}, Rows("select CusCode,Flag,RecIss,Amount,TCusCode from Collection order by CusCode"))
+                   Dim BillNo = Rows("select BillNo from MemberTrans")(0)
+                   Assert.Matches("^FE[A-Z]+-26271$", BillNo) : Assert.Equal(2, Rows("select BillNo from Collection where BillNo='" & BillNo & "'").Length)
+                   Assert.Equal({"N"}, Rows("select Lok from BControl"))
+                   Assert.Equal("", F.TxtAmount.Text) ' cleared for the next receipt
+               End Sub)
+    End Sub
+
+    ' Lists today's receipts; the grid holds the detail rows, a subtotal per mode and the total.
+    Private Shared Sub ViewToday(ByVal F As FrmFestivalReceipt)
+        F.DtpView.Value = Today : F.DtpViewTo.Value = Today : F.CmdView.PerformClick()
+    End Sub
+
+    ' The PDFs the printer made since the moment given, waiting a little for CUPS.
+    Private Shared Function NewPdfs(ByVal Since As Date) As String()
+        For I = 1 To 60
+            Dim L = IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf").Where(Function(P) IO.File.GetLastWriteTime(P) >= Since).ToArray
+            If L.Length > 0 Then Return L
+            Threading.Thread.Sleep(500)
+        Next
+        Return {}
+    End Function
+
+    <Fact>
+    Public Sub FestivalReceiptListsTheReceiptsWithTheFilters()
+        Ui.Run(Sub()
+                   ReceiptRows()
+                   Dim F = OpenReceipts()
+                   SaveReceipt(F, "1500") : SaveReceipt(F, "700", "CHEQUE")
+                   ViewToday(F)
+                   Assert.Equal({"MURUGAN|1500|CASH", "MURUGAN|700|CHEQUE", "TOTAL|1500|CASH", "TOTAL|700|CHEQUE", "TOTAL|2200|"},
+                                Enumerable.Range(1, F.MsfView.Rows.Count - 1).Select(Function(R) F.MsfView(R, "Name") & "|" & CDbl(F.MsfView(R, "Amount")) & "|" & F.MsfView(R, "RecdBy")).ToArray)
+                   Assert.Equal("DEEPAVALI", F.MsfView(1, "FestivalName")) : Assert.Equal("445566", F.MsfView(2, "ChqNo"))
+                   F.TxtSearchBillNo.Text = F.MsfView(2, "RecIssNo") : F.TxtSearchBillNoTo.Text = F.TxtSearchBillNo.Text : F.CmdView.PerformClick()
+                   Assert.Equal(4, F.MsfView.Rows.Count) : Assert.Equal(700, CDbl(F.MsfView(1, "Amount")))
+                   F.TxtSearchBillNo.Text = "" : F.TxtFrAmt.Text = "1000" : F.TxtToAmt.Text = "2000" : F.CmdView.PerformClick()
+                   Assert.Equal(1500, CDbl(F.MsfView(1, "Amount"))) : Assert.Equal(4, F.MsfView.Rows.Count)
+                   F.TxtFrAmt.Text = "" : F.CmbParty1.Text = "X`4" : F.CmdView.PerformClick()
+                   Assert.Equal(2, F.MsfView.Rows.Count) ' another member: the total row only
+                   F.CmbParty1.SelectedIndex = 0 : F.DtpView.Value = Today.AddDays(-2) : F.DtpViewTo.Value = Today.AddDays(-1) : F.CmdView.PerformClick()
+                   Assert.Equal(2, F.MsfView.Rows.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FestivalReceiptPrintsTheList()
+        Ui.Run(Sub()
+                   ReceiptRows()
+                   Dim F = OpenReceipts()
+                   SaveReceipt(F, "1500") : ViewToday(F)
+                   Dim Since = Now.AddSeconds(-1)
+                   SendKey(F.MsfView, Keys.P Or Keys.Control)
+                   Assert.Contains("Do You Want Print", Messages)
+                   Assert.NotEmpty(NewPdfs(Since))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FestivalReceiptReprintsTheSlipInThePrintFormat()
+        Ui.Run(Sub()
+                   ReceiptRows()
+                   Dim F = OpenReceipts()
+                   SaveReceipt(F, "1500") : ViewToday(F)
+                   Dim Since = Now.AddSeconds(-1), Slip = SKCurDir & "/SupSales.txt"
+                   F.MsfView.Row = 1 : Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.No)
+                   SendKey(F.MsfView, Keys.D)
+                   Assert.Contains("Do You Want Print ?", Messages)
+                   Dim Text = IO.File.ReadAllText(Slip)
+                   Assert.Contains("FESTIVAL RECEIPT", Text) : Assert.Contains("MURUGAN", Text) : Assert.Contains("DEEPAVALI", Text)
+                   Assert.Contains("Received Rs 1500.00 /-", Text) : Assert.Contains("One Thousand Five Hundred Rupees Only", Text)
+                   Assert.Contains(NewPdfs(Since), Function(P) P.Contains("SupSales"))
+                   Dim Format = PrintFormat
+                   Try
+                       PrintFormat = "2" : Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.No)
+                       SendKey(F.MsfView, Keys.D)
+                       Text = IO.File.ReadAllText(Slip)
+                       Assert.Contains("M/s. MURUGAN", Text) : Assert.Contains("Received Rs 1500.00 /-", Text) : Assert.Contains("by CASH from", Text)
+                   Finally
+                       PrintFormat = Format
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FestivalReceiptEditsAReceipt()
+        Ui.Run(Sub()
+                   ReceiptRows()
+                   Dim F = OpenReceipts()
+                   SaveReceipt(F, "1500") : ViewToday(F)
+                   Dim No = F.MsfView(1, "RecIssNo")
+                   F.MsfView.Row = 1 : SendKey(F.MsfView, Keys.E)
+                   Assert.Equal({"MURUGAN`5001", "DEEPAVALI", "1500.00", "CASH"}, {F.CmbParty.Text, F.CboFestival.Text, F.TxtAmount.Text, F.CboColl.Text})
+                   F.TxtAmount.Text = "1800"
+                   Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.OK) : Answers.Enqueue(DialogResult.No)
+                   F.CmdSave.PerformClick()
+                   Assert.Contains("Do You Want Edit Record", Messages)
+                   Assert.Equal({No & "|1500|Y", No & "|1800|N"}, Rows("select RecIssNo,Amount,de from MemberTrans order by Rno"))
+                   Assert.Equal({"1500|Y", "1500|Y", "1800|N", "1800|N"}, Rows("select Amount,de from Collection order by Amount,CusCode"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FestivalReceiptCancelsAReceiptWithItsReason()
+        Ui.Run(Sub()
+                   ReceiptRows()
+                   Dim F = OpenReceipts()
+                   SaveReceipt(F, "1500") : ViewToday(F)
+                   F.MsfView.Row = 1 : Inputs.Enqueue("SHORT")
+                   SendKey(F.MsfView, Keys.Delete)
+                   Assert.Contains("Reason Minimum 10 Letters", Messages) : Assert.Equal({"N"}, Rows("select de from MemberTrans"))
+                   Inputs.Enqueue("ENTERED TWICE BY MISTAKE")
+                   SendKey(F.MsfView, Keys.Delete)
+                   Assert.Equal({"Y|ENTERED TWICE BY MISTAKE|1"}, Rows("select de,DelReason,DeStaff from MemberTrans"))
+                   Assert.Equal({"Y", "Y"}, Rows("select de from Collection"))
+                   Assert.Equal(2, F.MsfView.Rows.Count) ' the list again: the total row only
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FestivalReceiptRefusesAMissingMemberOrFestivalOrAFutureDate()
+        Ui.Run(Sub()
+                   ReceiptRows()
+                   Dim F = OpenReceipts()
+                   F.CboFestival.Text = "DEEPAVALI" : F.TxtAmount.Text = "100" : F.CmdSave.PerformClick()
+                   Assert.Contains("Invalid Party Name", Messages)
+                   F.CmbParty.Text = "MURUGAN`5001" : F.CboFestival.Text = "DIWALI" : F.CmdSave.PerformClick()
+                   Assert.Contains("Invalid Festival Name", Messages)
+                   F.CboFestival.Text = "DEEPAVALI" : F.DtpTranDate.Value = Today.AddDays(1) : F.CmdSave.PerformClick()
+                   Assert.Contains("Not Accept Future Date ", Messages)
+                   F.DtpTranDate.Value = Today : Answers.Enqueue(DialogResult.No) : F.CmdSave.PerformClick()
+                   Assert.Contains("No Record Save", Messages)
+                   Assert.Empty(Rows("select * from MemberTrans")) : Assert.Empty(Rows("select * from Collection"))
+                   F.CmdExit.PerformClick()
+                   Assert.Equal(FormWindowState.Minimized, F.WindowState)
                End Sub)
     End Sub
 End Class

@@ -36,7 +36,7 @@ Public Module Ui
                          End Sub)
             End If
         End SyncLock
-        Messages.Clear() : Answers.Clear()
+        Messages.Clear() : Answers.Clear() : Inputs.Clear()
         Work.Add(Sub()
                      Try
                          If StartFailure IsNot Nothing Then Throw New Exception("start failed: " & StartFailure.Message, StartFailure)
@@ -89,6 +89,7 @@ Public Module Ui
                 Messages.Add(F.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F))
                 Dim Buttons As MessageBoxButtons = F.GetType.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)
                 F.DialogResult = NextAnswer(If(Buttons = MessageBoxButtons.YesNo, DialogResult.Yes, DialogResult.OK))
+            ElseIf AnswerDialog(F) Then
             ElseIf TypeOf F Is FrmMsgBox Then
                 Dim Box As FrmMsgBox = F
                 Messages.Add(Box.LblMessage.Text)
@@ -101,4 +102,26 @@ Public Module Ui
     Public Sub SendKey(ByVal Ctl As Control, ByVal Key As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ctl, {New KeyEventArgs(Key)})
     End Sub
+
+    ''' <summary>Texts typed into the next InputBox prompts (an empty text when none is queued).</summary>
+    Public ReadOnly Inputs As New Queue(Of String)
+    Private ReadOnly Previewed As New HashSet(Of Form)
+
+    ' Answers the other modal boxes: InputBox (types the next queued text), the print and page setup
+    ' dialogs (OK) and the grid's print preview (Print).
+    Private Function AnswerDialog(ByVal F As Form) As Boolean
+        If Not F.Modal Then Return False
+        If F.GetType Is GetType(Form) Then
+            Messages.Add(F.Text) : F.Controls.OfType(Of TextBox).First.Text = If(Inputs.Count > 0, Inputs.Dequeue, "") : F.DialogResult = DialogResult.OK
+        ElseIf F.GetType.Name = "PreviewWindow" Then
+            If Not Previewed.Add(F) Then Return True
+            Dim Print = F.Controls.OfType(Of Panel).SelectMany(Function(P) P.Controls.OfType(Of Button)).First(Function(B) B.Text = "Print")
+            F.BeginInvoke(New Action(AddressOf Print.PerformClick)) ' after this tick, so the print dialog it opens gets answered
+        ElseIf F.GetType.Name = "DialogForm" Then
+            F.DialogResult = DialogResult.OK
+        Else
+            Return False
+        End If
+        Return True
+    End Function
 End Module

@@ -106,7 +106,7 @@ Partial Public Class FrmHarvestEntry
                     .Refresh()
                     .Columns(0).Width = 475
                     ' Code is hidden at zero width but stays readable for building the party text.
-                    .Columns(1).Width = 0
+                    .Columns(1).Width = .Columns(1).MinimumWidth
                 End With
                 CmbParty.Text = TxtSearch.Text
             End With

@@ -85,18 +85,18 @@ Partial Public Class FrmHarvestEntry
             ' Widths follow the select list order: Cuscode, RDate, RecIssno's neighbours RecIss,
             ' YearControl and RefNo are hidden at width 0, so reordering the query's columns
             ' changes which ones show.
-            .Columns(0).Width = 0
-            .Columns(1).Width = 0
+            .Columns(0).Width = .Columns(0).MinimumWidth
+            .Columns(1).Width = .Columns(1).MinimumWidth
             .Columns(2).Width = 100
             .Columns(3).Width = 100
             .Columns(4).Width = 100
-            .Columns(5).Width = 0
+            .Columns(5).Width = .Columns(5).MinimumWidth
             .Columns(6).Width = 250
             .Columns(7).Width = 75
             .Columns(8).Width = 100
             .Columns(9).Width = 100
-            .Columns(10).Width = 0
-            .Columns(11).Width = 0
+            .Columns(10).Width = .Columns(10).MinimumWidth
+            .Columns(11).Width = .Columns(11).MinimumWidth
 
             ' Rows are ordered by date and bill number, so this shows the latest; the guard avoids
             ' an index of -1 on an empty result.

@@ -37,7 +37,7 @@ Partial Public Class FrmHarvestEntry
 
 #Region "Events"
 
-    Private Sub FrmHarvestEntry_Activated(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub FrmHarvestEntry_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
         ' KeyPreview lets the form's KeyDown see keys before the focused control does, which the
         ' Ctrl+M shortcut relies on.
         WindowState = FormWindowState.Maximized : KeyPreview = True
@@ -58,12 +58,12 @@ Partial Public Class FrmHarvestEntry
         End If
     End Sub
 
-    Private Sub FrmHarvestEntry_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+    Private Sub FrmHarvestEntry_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         ' The flag is cleared and the main screen's picture is shown again before ViewSet runs.
         My.Forms.MainForm.Picture1.Visible = True : conset.VFrmHarvestEntry = False : My.Forms.MainForm.ViewSet()
     End Sub
 
-    Private Sub FrmHarvestEntry_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub FrmHarvestEntry_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             Case Keys.M
                 ' Modifiers must equal Control exactly, so Ctrl+Shift+M or Ctrl+Alt+M does not

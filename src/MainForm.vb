@@ -62,7 +62,7 @@ Public Class MainForm
             Case "MnuBranchCashTransfer" : NotYet(sender)
             Case "MnuBranchIssueReport" : NotYet(sender)
             Case "MnuFestivalReceipt" : OpenChild(FrmFestivalReceipt)
-            Case "MnuHarvestEntry" : NotYet(sender)
+            Case "MnuHarvestEntry" : OpenChild(FrmHarvestEntry, VFrmHarvestEntry)
             Case "MnuSavAuto" : OpenChild(FrmSavAuto)
             Case "MnuSavingsRecovery" : OpenChild(FrmSavingsRecovery)
             Case "MnuReportForm" : NotYet(sender)

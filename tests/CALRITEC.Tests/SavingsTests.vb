@@ -298,4 +298,172 @@ Public Class SavingsTests
                    Assert.Equal(FormWindowState.Minimized, F.WindowState)
                End Sub)
     End Sub
+
+    ' A member for the harvest issues; no earlier issues.
+    Private Shared Function OpenHarvest() As FrmHarvestEntry
+        Db("delete from Customer where CusCode=5002 insert into Customer (CusCode,CusName,EmployeeNo,Cell) values (5002,'LAKSHMI','202','9443300000')", True)
+        Db("delete from OutStanding delete from Collection delete from CollTran")
+        OpenFromMenu("MnuHarvestEntry")
+        Dim F = Forms.FrmHarvestEntry
+        F.SkTimer.Enabled = False
+        Return F
+    End Function
+
+    ' Picks the member through the search box (which shows the member's open bills).
+    Private Shared Sub PickMember(ByVal F As FrmHarvestEntry)
+        F.CmbParty.Focus() : F.TxtSearch.Text = "LAKS" : SendKey(F.TxtSearch, Keys.Enter)
+    End Sub
+
+    ' Issues an amount to the member: Enter on the remarks saves it; no print.
+    Private Shared Sub Issue(ByVal F As FrmHarvestEntry, ByVal Amount As String)
+        PickMember(F)
+        F.TxtAmount.Text = Amount : F.DtpDueDate.Value = Today.AddMonths(3) : F.TxtRemarks.Text = "RICE BAGS"
+        Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.OK) : Answers.Enqueue(DialogResult.No)
+        SendKey(F.TxtRemarks, Keys.Enter)
+    End Sub
+
+    Private Shared Sub ViewHarvest(ByVal F As FrmHarvestEntry)
+        F.DtpView.Value = Today : F.DtpViewTo.Value = Today : F.CmdView.PerformClick()
+        If F.DataView.RowCount > 0 Then F.DataView.CurrentCell = F.DataView(2, 0)
+    End Sub
+
+    <Fact>
+    Public Sub HarvestIssueSavesAnOpenBillWithItsDueDate()
+        Ui.Run(Sub()
+                   Dim F = OpenHarvest()
+                   Dim No = Val(Db("select isnull(max(BillNo),0) from BillControl where BillType='HARVEST ISSUE'") & "") + 1
+                   Issue(F, "2500")
+                   Assert.Contains("Bill No : " & No, Messages)
+                   Assert.Equal({"5002|4|2500|HARV|M|I|HI|" & No & "|RICE BAGS|2627|1|1"}, Rows("select CusCode,AgainstCusCode,Amount,Flag,RecPay,RecIss,BType,RecIssNo,Remarks,YearControl,Branch,ProjectCode from OutStanding"))
+                   Assert.Equal(Today.AddMonths(3), CDate(Db("select DueDate from OutStanding")))
+                   Assert.Equal({"3|HI|R|2500|", "4|CR|I|2500|3"}, Rows("select CusCode,Flag,RecIss,Amount,AgainstCusCode from Collection order by CusCode"))
+                   Assert.Matches("^HI[A-Z]+-26271$", Rows("select BillNo from OutStanding")(0))
+                   Assert.Equal("", F.TxtAmount.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HarvestIssueShowsTheMembersOpenBills()
+        Ui.Run(Sub()
+                   Dim F = OpenHarvest()
+                   Issue(F, "2500") : Issue(F, "400")
+                   Db("insert into OutStanding (CusCode,RDate,BillNo,Amount,Flag,RecIss,de) select CusCode,RDate,BillNo,400,'HARV','R','N' from OutStanding where Amount=400")
+                   PickMember(F)
+                   Assert.Equal(2, F.Msf.Rows.Count) ' the settled bill is left out
+                   Assert.Equal({"2500.00", "-2500.00"}, {F.Msf(1, 3), F.Msf(1, 5)})
+                   Assert.Equal({"", "2500.00", "-2500.00"}, {F.TxtTotCr.Text, F.TxtTotDr.Text, F.TxtTotBal.Text})
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HarvestIssueListsTheEntriesWithTheFilters()
+        Ui.Run(Sub()
+                   Dim F = OpenHarvest()
+                   Issue(F, "2500") : Issue(F, "400")
+                   ViewHarvest(F)
+                   Assert.True(F.FrameView.Visible)
+                   Dim Got = Function() Enumerable.Range(0, F.DataView.RowCount).Select(Function(R) F.DataView("CusName", R).Value & "|" & CDbl(F.DataView("Amount", R).Value)).ToArray
+                   Assert.Equal({"LAKSHMI|2500", "LAKSHMI|400"}, Got())
+                   F.TxtFrAmt.Text = "100" : F.TxtToAmt.Text = "500" : F.CmdView.PerformClick()
+                   Assert.Equal({"LAKSHMI|400"}, Got())
+                   F.TxtFrAmt.Text = "" : F.CmbParty1.Text = "X`4" : F.CmdView.PerformClick()
+                   Assert.Empty(Got())
+                   F.CmbParty1.Text = "" : F.DtpView.Value = Today.AddDays(-3) : F.DtpViewTo.Value = Today.AddDays(-1) : F.CmdView.PerformClick()
+                   Assert.Empty(Got())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HarvestIssueCancelsAnEntryWithItsReason()
+        Ui.Run(Sub()
+                   Dim F = OpenHarvest()
+                   Issue(F, "2500") : ViewHarvest(F)
+                   Inputs.Enqueue("SHORT") : SendKey(F.DataView, Keys.Delete)
+                   Assert.Contains("Reason Minimum 10 Letters", Messages) : Assert.Equal({"N"}, Rows("select de from OutStanding"))
+                   Inputs.Enqueue("ISSUED TO WRONG MEMBER") : SendKey(F.DataView, Keys.Delete)
+                   Assert.Equal({"Y|ISSUED TO WRONG MEMBER|1"}, Rows("select de,DelReason,DeStaff from OutStanding"))
+                   Assert.Equal({"Y", "Y"}, Rows("select de from Collection"))
+                   Assert.Equal(0, F.DataView.RowCount)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HarvestIssueReprintsTheSlip()
+        Ui.Run(Sub()
+                   Dim F = OpenHarvest()
+                   Issue(F, "2500") : ViewHarvest(F)
+                   Dim Since = Now.AddSeconds(-1)
+                   Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.No)
+                   SendKey(F.DataView, Keys.D)
+                   Dim Text = IO.File.ReadAllText(SKCurDir & "/SupSales.txt")
+                   Assert.Contains("HARVEST SALES", Text) : Assert.Contains("Member No : 202", Text) : Assert.Contains("LAKSHMI", Text)
+                   Assert.Contains("Rs -2500.00 /-", Text) : Assert.Contains("RICE BAGS", Text) : Assert.Contains("Two Thousand Five Hundred Rupees Only", Text)
+                   Assert.Contains(NewPdfs(Since), Function(P) P.Contains("SupSales"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HarvestIssueSummaryReportPrintsAndExports()
+        Ui.Run(Sub()
+                   Dim F = OpenHarvest()
+                   Issue(F, "2500") : Issue(F, "400") : ViewHarvest(F)
+                   F.cmdSummary.PerformClick()
+                   Assert.True(F.MsfReport.Visible)
+                   Assert.Equal({"LAKSHMI|2500|2500|HARV", "LAKSHMI|400|400|HARV"}, Enumerable.Range(1, F.MsfReport.Rows.Count - 1).Select(Function(R) F.MsfReport(R, "CusName") & "|" & CDbl(F.MsfReport(R, "Amount")) & "|" & CDbl(F.MsfReport(R, "Balance")) & "|" & F.MsfReport(R, "PB")).ToArray)
+                   F.ChkSummary.Checked = True : F.cmdSummary.PerformClick()
+                   Assert.Equal(2, F.MsfReport.Rows.Count) : Assert.Equal(2900, CDbl(F.MsfReport(1, "Balance")))
+                   Dim Since = Now.AddSeconds(-1)
+                   SendKey(F.MsfReport, Keys.P Or Keys.Control)
+                   Assert.NotEmpty(NewPdfs(Since))
+                   Dim Xls = IO.Path.Combine(IO.Path.GetTempPath, "harvest" & Now.Ticks & ".xls")
+                   Inputs.Enqueue(Xls) : SendKey(F.MsfReport, Keys.F4)
+                   Assert.Contains("LAKSHMI" & vbTab, IO.File.ReadAllText(Xls))
+                   Dim Excel = Application.OpenForms.Cast(Of Form).First(Function(W) W.Text.EndsWith(" - Excel"))
+                   Excel.Close() : IO.File.Delete(Xls)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HarvestIssueChangesTheBranchAndTheTypeForTheGroupCompanies()
+        Ui.Run(Sub()
+                   Db("delete from Branch where BranchCode=2 insert into Branch (BranchCode,Branch,Active) values (2,'SECOND BRANCH','Y')", True)
+                   Dim F = OpenHarvest(), Code = compcode
+                   Issue(F, "2500") : ViewHarvest(F) : F.cmdSummary.PerformClick()
+                   Try
+                       compcode = "ANNAI"
+                       SendKey(F.MsfReport, Keys.B)
+                       Assert.True(F.PanelFind.Visible)
+                       F.CboFind.SelectedIndex = F.CboFind.Items.Cast(Of String).ToList.FindIndex(Function(S) S.EndsWith("`2"))
+                       SendKey(F.CboFind, Keys.Enter)
+                       Assert.Contains("UpDate Success", Messages)
+                       Assert.Equal({"2|Branch Change : 1|Y"}, Rows("select Branch,DelReason,Edi from OutStanding"))
+                       Assert.Equal({"2", "2"}, Rows("select Branch from Collection"))
+                       Messages.Clear() : Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.Yes)
+                       SendKey(F.MsfReport, Keys.T)
+                       Assert.Contains("UpDate Success", Messages)
+                       Assert.Equal({"PB|Type Change : HARV"}, Rows("select Flag,DelReason from OutStanding"))
+                       Assert.Equal(1, F.MsfReport.Rows.Count) ' no longer a harvest entry
+                   Finally
+                       compcode = Code
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HarvestIssueRefusesAMissingMemberOrAFutureDateAndExits()
+        Ui.Run(Sub()
+                   Dim F = OpenHarvest()
+                   F.TxtAmount.Text = "100" : SendKey(F.TxtRemarks, Keys.Enter)
+                   Assert.Contains("Invalid Party Name", Messages)
+                   PickMember(F) : F.TxtAmount.Text = "100" : F.DtpTranDate.Value = Today.AddDays(1) : SendKey(F.TxtRemarks, Keys.Enter)
+                   Assert.Contains("Not Accept Future Date ", Messages)
+                   F.DtpTranDate.Value = Today : F.TxtAmount.Text = "" : SendKey(F.TxtRemarks, Keys.Enter)
+                   Assert.Equal(0, F.LstAdd.Items.Count)
+                   Assert.Empty(Rows("select * from OutStanding")) : Assert.Empty(Rows("select * from Collection"))
+                   F.CmdExit.PerformClick()
+                   Assert.Equal(FormWindowState.Minimized, F.WindowState)
+                   F.Close()
+                   Assert.False(VFrmHarvestEntry)
+               End Sub)
+    End Sub
 End Class

@@ -107,8 +107,8 @@ Public Module Ui
     Public ReadOnly Inputs As New Queue(Of String)
     Private ReadOnly Previewed As New HashSet(Of Form)
 
-    ' Answers the other modal boxes: InputBox (types the next queued text), the print and page setup
-    ' dialogs (OK) and the grid's print preview (Print).
+    ' Answers the other modal boxes: InputBox and the file dialogs (type the next queued text), the
+    ' print and page setup dialogs (OK) and the grid's print preview (Print).
     Private Function AnswerDialog(ByVal F As Form) As Boolean
         If Not F.Modal Then Return False
         If F.GetType Is GetType(Form) Then
@@ -118,7 +118,14 @@ Public Module Ui
             Dim Print = F.Controls.OfType(Of Panel).SelectMany(Function(P) P.Controls.OfType(Of Button)).First(Function(B) B.Text = "Print")
             F.BeginInvoke(New Action(AddressOf Print.PerformClick)) ' after this tick, so the print dialog it opens gets answered
         ElseIf F.GetType.Name = "DialogForm" Then
-            F.DialogResult = DialogResult.OK
+            Dim Owner = F.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)
+            If TypeOf Owner Is FileDialog AndAlso Inputs.Count > 0 Then ' types the queued file name, then Save/Open
+                Dim Field = Function(N As String) GetType(FileDialog).GetField(N, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Owner)
+                CType(Field("fileNameComboBox"), ComboBox).Text = Inputs.Dequeue
+                F.BeginInvoke(New Action(AddressOf CType(Field("openSaveButton"), Button).PerformClick))
+            Else
+                F.DialogResult = DialogResult.OK
+            End If
         Else
             Return False
         End If

@@ -100,11 +100,11 @@ Partial Class FrmHarvestEntry
         SuspendLayout()
         PanelFind.SetBounds(237, 78, 523, 220) : PanelFind.BorderStyle = BorderStyle.FixedSingle : PanelFind.Visible = False : Place(PanelFind, CboFind, "NEW BRANCH", 100, 90, 400)
         FrameView.SetBounds(15, 60, 981, 610) : FrameView.BorderStyle = BorderStyle.FixedSingle : FrameView.Visible = False
-        Place(FrameView, DtpView, "FROM", 70, 8, 120) : Place(FrameView, DtpViewTo, "TO", 270, 8, 120) : Place(FrameView, TxtSearchBillNo, "BILL NO", 480, 8, 70)
-        Place(FrameView, TxtSearchBillNoTo, "TO", 640, 8, 70) : Place(FrameView, TxtProName, "PRODUCT", 800, 8, 170) : Place(FrameView, CmbParty1, "NAME", 70, 38, 320)
-        Place(FrameView, CboBranchV, "BRANCH", 480, 38, 230) : Place(FrameView, CboNode, "NODE", 800, 38, 50) : Place(FrameView, cbouser, "USER", 70, 68, 170)
-        Place(FrameView, TxtFrAmt, "AMOUNT", 330, 68, 80) : Place(FrameView, TxtToAmt, "TO", 490, 68, 80) : Place(FrameView, ChkSummary, "", 590, 66, 90)
-        Place(FrameView, RadioPBView, "", 680, 66, 50) : Place(FrameView, RadioJewelView, "", 730, 66, 70) : Place(FrameView, RadioAllView, "", 800, 66, 50) : Place(FrameView, cmdSummary, "", 880, 64, 73, 25)
+        Place(FrameView, DtpView, "FROM", 90, 8, 120) : Place(FrameView, DtpViewTo, "TO", 300, 8, 120) : Place(FrameView, TxtSearchBillNo, "BILL NO", 510, 8, 70)
+        Place(FrameView, TxtSearchBillNoTo, "TO", 670, 8, 70) : Place(FrameView, TxtProName, "PRODUCT", 830, 8, 140) : Place(FrameView, CmbParty1, "NAME", 90, 38, 320)
+        Place(FrameView, CboBranchV, "BRANCH", 510, 38, 220) : Place(FrameView, CboNode, "NODE", 830, 38, 60) : Place(FrameView, cbouser, "USER", 90, 68, 170)
+        Place(FrameView, TxtFrAmt, "AMOUNT", 350, 68, 80) : Place(FrameView, TxtToAmt, "TO", 510, 68, 70) : Place(FrameView, ChkSummary, "", 600, 66, 90)
+        Place(FrameView, RadioPBView, "", 690, 66, 50) : Place(FrameView, RadioJewelView, "", 740, 66, 70) : Place(FrameView, RadioAllView, "", 810, 66, 50) : Place(FrameView, cmdSummary, "", 880, 64, 73, 25)
         Place(FrameView, DataView, "", 5, 95, 968, 510) : Place(FrameView, MsfReport, "", 5, 95, 968, 510) : MsfReport.Visible = False : MsfReport.AllowEditing = False
         Dim X = 10
         For Each B As Button In {CmdAdd, CmdSave, CmdEdit, CmdDelete, CmdView, CmdExit}

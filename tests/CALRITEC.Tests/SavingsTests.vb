@@ -462,6 +462,8 @@ Public Class SavingsTests
                    Assert.Empty(Rows("select * from OutStanding")) : Assert.Empty(Rows("select * from Collection"))
                    F.CmdExit.PerformClick()
                    Assert.Equal(FormWindowState.Minimized, F.WindowState)
+                   F.WindowState = FormWindowState.Normal : SendKey(F, Keys.M Or Keys.Control) ' Ctrl+M exits too
+                   Assert.Equal(FormWindowState.Minimized, F.WindowState)
                    F.Close()
                    Assert.False(VFrmHarvestEntry)
                End Sub)

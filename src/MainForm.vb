@@ -67,10 +67,10 @@ Public Class MainForm
                 BranchIssueFilter = CType(sender, ToolStripItem).Tag : ProductionReportFilter = CType(sender, ToolStripItem).Text & " REPORT"
                 OpenChild(RepBranchIssueReport) : RepBranchIssueReport.CmdReport_Click(RepBranchIssueReport.CmdReport, SKClick)
                 RepBranchIssueReport.SkTimer.Enabled = True
-            Case "MnuFestivalReceipt" : NotYet(sender)
-            Case "MnuHarvestEntry" : NotYet(sender)
-            Case "MnuSavAuto" : NotYet(sender)
-            Case "MnuSavingsRecovery" : NotYet(sender)
+            Case "MnuFestivalReceipt" : OpenChild(FrmFestivalReceipt)
+            Case "MnuHarvestEntry" : OpenChild(FrmHarvestEntry, VFrmHarvestEntry)
+            Case "MnuSavAuto" : OpenChild(FrmSavAuto)
+            Case "MnuSavingsRecovery" : OpenChild(FrmSavingsRecovery)
             Case "MnuReportForm" : NotYet(sender)
             Case "MnuConversion" : NotYet(sender)
             Case "MnuDeleteTransactions" : NotYet(sender)

@@ -105,7 +105,7 @@ Public Module Ui
         Next
     End Sub
 
-    ''' <summary>Answers Mono's common dialogs with OK (a file dialog or an input box takes the next of Inputs; a file dialog is cancelled without one), and the grid's
+    ''' <summary>Answers Mono's common dialogs with OK (a file dialog or an InputBox takes the next of Inputs; without one a file dialog is cancelled, an InputBox gets ""), and the grid's
     ''' print preview with Print (posted, as printing opens the print dialog).</summary>
     Private Sub AnswerDialog(ByVal F As Form)
         Dim Flags = BindingFlags.NonPublic Or BindingFlags.Instance
@@ -120,8 +120,8 @@ Public Module Ui
             ElseIf F.AcceptButton IsNot Nothing Then
                 F.AcceptButton.PerformClick()
             End If
-        ElseIf F.GetType Is GetType(Form) AndAlso Inputs.Count > 0 AndAlso F.Controls.OfType(Of TextBox).Any Then
-            F.Controls.OfType(Of TextBox).First.Text = Inputs.Dequeue : F.DialogResult = DialogResult.OK
+        ElseIf F.GetType Is GetType(Form) AndAlso F.Modal AndAlso F.Controls.OfType(Of TextBox).Any Then
+            Messages.Add(F.Text) : F.Controls.OfType(Of TextBox).First.Text = If(Inputs.Count > 0, Inputs.Dequeue, "") : F.DialogResult = DialogResult.OK
         ElseIf F.GetType.Name = "PreviewWindow" AndAlso F.Tag Is Nothing Then
             F.Tag = "answered"
             Dim Print = F.Controls.Cast(Of Control).SelectMany(Function(C) C.Controls.Cast(Of Control)).First(Function(C) C.Text = "Print")

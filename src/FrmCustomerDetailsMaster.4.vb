@@ -284,7 +284,7 @@ Partial Public Class FrmCustomerDetailsMaster
                 ' after the code has been allocated inside the transaction.
                 StrColumn += "Cuscode"
 
-                On Error GoTo 0
+                On Error GoTo L2
                 Scmd = New SqlCommand("Select * from code", MainCon)
 
                 DR = SKDATA("select * from code", MainCon)
@@ -439,8 +439,8 @@ Partial Public Class FrmCustomerDetailsMaster
                             PStrColumn = PStrColumn + "edi,"
                             PStrInsert = PStrInsert + "'N',"
 
-                            StrColumn = StrColumn + "Branch,"
-                            StrInsert = StrInsert + "" & Val(conset.DefaultBranch) & ","
+                            PStrColumn = PStrColumn + "Branch,"
+                            PStrInsert = PStrInsert + "" & Val(conset.DefaultBranch) & ","
 
 
                             PStrColumn = PStrColumn + "de"
@@ -451,7 +451,7 @@ Partial Public Class FrmCustomerDetailsMaster
                     End If
                 End With
 
-0:
+L2:
                 If Trim(Err.Description) <> "" Then
                     MsgBox(Err.Description)
                     TRANS.Rollback()
@@ -596,7 +596,7 @@ Partial Public Class FrmCustomerDetailsMaster
 
                 If conset.ReturnSet = "SAVINGSPROPOSED" Then
                     StrColumn = "cusCode,"
-                    StrInsert = "" & cuscode & ","
+                    StrInsert = "" & Ecuscode & ","
 
                     StrColumn = StrColumn + "Amount,"
                     StrInsert = StrInsert + "" & Val(Trim(TxtAmount.Text)) & ","
@@ -692,8 +692,8 @@ Partial Public Class FrmCustomerDetailsMaster
                             PStrColumn = PStrColumn + "edi,"
                             PStrInsert = PStrInsert + "'N',"
 
-                            StrColumn = StrColumn + "Branch,"
-                            StrInsert = StrInsert + "" & Val(EdiBranch) & ","
+                            PStrColumn = PStrColumn + "Branch,"
+                            PStrInsert = PStrInsert + "" & Val(EdiBranch) & ","
 
                             PStrColumn = PStrColumn + "de"
                             PStrInsert = PStrInsert + "'N'"

@@ -1,5 +1,6 @@
 Partial Class FrmCustomerDetailsMaster
     Inherits System.Windows.Forms.Form
+    Private components As System.ComponentModel.IContainer
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()

@@ -14,6 +14,7 @@ Partial Public Class FrmCustomerDetailsMaster
     Dim StrColumn As String
     Dim cuscode As Double
     Dim Ecuscode As Double
+    Dim EdiBranch As Double
     Public Sub New()
         MyBase.New()
 

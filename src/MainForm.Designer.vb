@@ -18,7 +18,7 @@ Partial Class MainForm
         SuspendLayout()
         ' The menu: a group a line, then its forms as (caption, item name).
         For Each Group As String() In {
-            New String() {"&Customer", "Customer Master", "MnuCustomerDetailsMaster", "Customer Birth && Wedding Dates", "MnuCustomerDob", "Customer Cards", "MnuCustomerCard", "Customer Remarks", "MnuCustomerSuggestionT"},
+            New String() {"&Customer", "Customer Master", "MnuCustomerDetailsMaster", "Savings Proposal (New Customer)", "MnuSavingsProposed", "Customer Birth && Wedding Dates", "MnuCustomerDob", "Customer Cards", "MnuCustomerCard", "Customer Remarks", "MnuCustomerSuggestionT"},
             New String() {"&Items", "Item Master", "MnuItemNameG", "Wastage && Charges Min/Max", "MnuHmchargesMinMax", "Division", "MnuDivision", "Design Master", "MnuDesignMaster", "Barcode Print", "MnuBarcodePrint", "Discount Master", "MnuDiscountMaster"},
             New String() {"C&ash", "Cash Counter Report", "MnuCashCounterReportS", "Branch Cash Transfer", "MnuBranchCashTransfer", "Branch Issue Report", "MnuBranchIssueReport"},
             New String() {"&Savings", "Festival Receipt", "MnuFestivalReceipt", "Harvest Entry", "MnuHarvestEntry", "Savings Auto Posting", "MnuSavAuto", "Savings Recovery", "MnuSavingsRecovery"},

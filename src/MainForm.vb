@@ -48,10 +48,11 @@ Public Class MainForm
 
     Private Sub Menu_Click(ByVal sender As Object, ByVal e As EventArgs)
         Select Case CType(sender, ToolStripItem).Name
-            Case "MnuCustomerDetailsMaster" : NotYet(sender)
-            Case "MnuCustomerDob" : NotYet(sender)
-            Case "MnuCustomerCard" : NotYet(sender)
-            Case "MnuCustomerSuggestionT" : NotYet(sender)
+            Case "MnuCustomerDetailsMaster" : ReturnSet = "" : OpenChild(FrmCustomerDetailsMaster, VFrmCustomerDetailsMaster)
+            Case "MnuSavingsProposed" : ReturnSet = "SAVINGSPROPOSED" : OpenChild(FrmCustomerDetailsMaster, VFrmCustomerDetailsMaster)
+            Case "MnuCustomerDob" : ReturnSet = "" : OpenChild(frmCustomerDob, VFrmCustomerDob)
+            Case "MnuCustomerCard" : OpenChild(FrmCustomerCard, VFrmCustomerCard)
+            Case "MnuCustomerSuggestionT" : OpenChild(FrmCustomerSuggestionT, VFrmCustomerSuggestionT)
             Case "MnuItemNameG" : NotYet(sender)
             Case "MnuHmchargesMinMax" : NotYet(sender)
             Case "MnuDivision" : NotYet(sender)

@@ -113,7 +113,7 @@ Partial Public Class frmCustomerDob
                 StrColumn += "WholeSaleRate,"
                 StrInsert += Val(Trim(Mid(cbowholesalerate.Text, InStr(Trim(cbowholesalerate.Text), "`") + 1))) & ","
                 StrColumn += "Cuscode"
-                On Error GoTo 0
+                On Error GoTo L2
                 InsCMD = New SqlCommand("Select * from code", MainCon)
                 dr1 = SKDATA("select * from code", MainCon)
                 cuscode = 1
@@ -178,7 +178,7 @@ Partial Public Class frmCustomerDob
                                 PStrColumn += "upstaff," : PStrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
                                 PStrColumn += "uptime," : PStrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                                 PStrColumn += "edi," : PStrInsert += "'N',"
-                                StrColumn += "Branch," : StrInsert += Val(DefaultBranch) & ","
+                                PStrColumn += "Branch," : PStrInsert += Val(DefaultBranch) & ","
                                 PStrColumn += "de" : PStrInsert += "'N'"
                                 InsCMD.CommandText = "insert into CustomerDetails(" & PStrColumn & ") values (" & PStrInsert & ")"
                                 InsCMD.ExecuteNonQuery()
@@ -186,7 +186,7 @@ Partial Public Class frmCustomerDob
                         Next I
                     End If
                 End With
-0:
+L2:
                 If Trim(Err.Description) <> "" Then
                     MsgBox(Err.Description) : TRANS.Rollback()
                 Else
@@ -270,7 +270,7 @@ Partial Public Class frmCustomerDob
                 InsCMD.CommandText = "update CustomerDetails set De='Y',Transfered='',BckUp='',DeDated='" & Now.ToString("dd/MMM/yyyy") & "',DeTime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',DeStaff=" & Val(Trim(MainForm.lblusercode.Text)) & " where cuscode=" & Ecuscode
                 InsCMD.ExecuteNonQuery()
                 If ReturnSet = "SAVINGSPROPOSED" Then
-                    StrColumn = "cusCode," : StrInsert = "" & cuscode & ","
+                    StrColumn = "cusCode," : StrInsert = "" & Ecuscode & ","
                     StrColumn += "Amount," : StrInsert += Val(Trim(TxtAmount.Text)) & ","
                     StrColumn += "SchemeCode," : StrInsert += Val(Trim(Mid(CboScheme.Text, InStr(Trim(CboScheme.Text), "`") + 1))) & ","
                     StrColumn += "DueDate," : StrInsert += "'" & Format(DtpDueDate.Value, "dd/MMM/yyyy") & "',"
@@ -308,7 +308,7 @@ Partial Public Class frmCustomerDob
                                 PStrColumn += "upstaff," : PStrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
                                 PStrColumn += "uptime," : PStrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                                 PStrColumn += "edi," : PStrInsert += "'N',"
-                                StrColumn += "Branch," : StrInsert += Val(EdiBranch) & ","
+                                PStrColumn += "Branch," : PStrInsert += Val(EdiBranch) & ","
                                 PStrColumn += "de" : PStrInsert += "'N'"
                                 InsCMD.CommandText = "insert into CustomerDetails(" & PStrColumn & ") values (" & PStrInsert & ")"
                                 InsCMD.ExecuteNonQuery()

@@ -42,6 +42,8 @@ Partial Public Class frmCustomerDob
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
 
     Dim r As Short = 0
+    Dim adfun As Short
+    Public g As Short
     Public Sub New()
 
         MyBase.New()

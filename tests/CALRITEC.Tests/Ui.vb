@@ -96,4 +96,39 @@ Public Module Ui
             End If
         Next
     End Sub
+
+    ''' <summary>Raises a key on a control as the keyboard would: its KeyDown handlers run.</summary>
+    Public Sub Press(ByVal C As Control, ByVal Key As Keys)
+        C.GetType.GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {New KeyEventArgs(Key)})
+    End Sub
+
+    ''' <summary>Answers the dialogs the program opens from now on: an InputBox or a save dialog gets the next of
+    ''' Texts (an InputBox is cancelled when none is left); print, page setup and preview are accepted.</summary>
+    Public Sub Dialogs(ParamArray Texts As String())
+        Inputs.Clear()
+        For Each T As String In Texts : Inputs.Enqueue(T) : Next
+        If DialogTimer Is Nothing Then
+            DialogTimer = New Windows.Forms.Timer With {.Interval = 200}
+            AddHandler DialogTimer.Tick, AddressOf AnswerDialogs
+            DialogTimer.Start()
+        End If
+    End Sub
+    Private ReadOnly Inputs As New Queue(Of String)
+    Private DialogTimer As Windows.Forms.Timer
+
+    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
+        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not F.Visible Then Continue For
+            Dim Ctls = F.Controls.Cast(Of Control).ToList, Btn = Function(T As String) Ctls.OfType(Of Button).FirstOrDefault(Function(B) B.Text.Replace("&", "") = T)
+            If F.GetType Is GetType(Form) AndAlso Ctls.OfType(Of TextBox).Any AndAlso Btn("OK") IsNot Nothing Then
+                If Inputs.Count = 0 Then Btn("Cancel").PerformClick() Else Ctls.OfType(Of TextBox).First.Text = Inputs.Dequeue : Btn("OK").PerformClick()
+            ElseIf F.Text = "Save As" AndAlso Btn("Save") IsNot Nothing Then
+                If Inputs.Count = 0 Then Btn("Cancel").PerformClick() Else Ctls.OfType(Of ComboBox).First(Function(C) Not C.Text.StartsWith("(")).Text = Inputs.Dequeue : Btn("Save").PerformClick()
+            ElseIf F.Text = "Print" OrElse F.Text = "Page Setup" Then
+                Btn("OK")?.PerformClick()
+            ElseIf F.GetType.Name = "PreviewWindow" Then
+                F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print").PerformClick()
+            End If
+        Next
+    End Sub
 End Module

@@ -203,6 +203,11 @@ Partial Public Class FrmCustomerDetailsMaster
                     CboAreaMaster.Text = MainForm.RSS("AreaName") & "" & "`" & MainForm.RSS("AreaCode") & ""
                     EdiBranch = Val(MainForm.RSS("Branch") & "")
                     CboReligion.Text = MainForm.RSS("Religion") & ""
+                    CboSof.Text = MainForm.RSS("CboSof") & "" : CboSalutationSof.Text = MainForm.RSS("SalutationSof") & "" : CboCategoryS.Text = Trim(MainForm.RSS("Categorys") & "")
+                    CboFollowUp.Text = Trim(MainForm.RSS("FollowUp") & "") : CboStatus.Text = Trim(MainForm.RSS("StatusC") & "") : TxtRemarks1.Text = Trim(MainForm.RSS("Remarks1") & "") : CboStaff.Text = Trim(MainForm.RSS("Staff") & "")
+                    DtpRemainder.Checked = False : If Trim(MainForm.RSS("RemainderDate") & "") <> "" Then DtpRemainder.Checked = True : DtpRemainder.Value = Format(MainForm.RSS("RemainderDate"), "dd/MMM/yyyy")
+                    If Trim(MainForm.RSS("CreatedTime") & "") <> "" Then DtpCreatedDate.Checked = True : DtpCreatedDate.Value = Format(MainForm.RSS("CreatedTime"), "dd/MMM/yyyy     hh:mm tt")
+                    ChkAlreadyMember.Checked = UCase(Trim(MainForm.RSS("AlreadyCust") & "")) = "Y"
                     ' LSet pads the rate to 100 characters, pushing the backtick and code far to
                     ' the right. For example, 12.5 becomes "12.5", then 96 spaces, then "`12.5". A
                     ' NULL rate gives 0.
@@ -241,6 +246,7 @@ Partial Public Class FrmCustomerDetailsMaster
                     CmdEdit.Focus()
                     ' The record is opened for editing straight away, with SKClick passed as the
                     ' event arguments.
+                    Call FillChildDet()
                     CmdEdit_Click(CmdEdit, SKClick)
                 End If
             End If

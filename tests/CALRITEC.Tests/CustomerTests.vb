@@ -16,11 +16,25 @@ Public Class CustomerTests
         End Using
     End Sub
 
-    Private Shared Function Master() As FrmCustomerDetailsMaster
-        OpenFromMenu("MnuCustomerDetailsMaster")
-        Forms.FrmCustomerDetailsMaster.SkTimer.Enabled = False
-        Return Forms.FrmCustomerDetailsMaster
+    ' The customer master from the menu, started afresh (Add).
+    Private Shared Function Master(Optional ByVal Item As String = "MnuCustomerDetailsMaster") As FrmCustomerDetailsMaster
+        OpenFromMenu(Item)
+        Dim F = Forms.FrmCustomerDetailsMaster
+        F.SkTimer.Enabled = False : F.CmdAdd.PerformClick()
+        Return F
     End Function
+
+    ' A customer row (and its own PERSON row) as an earlier entry left it.
+    Private Shared Sub AddCustomer(ByVal Code As Integer, ByVal Name As String, ByVal Cell As String, Optional ByVal De As String = "N")
+        Exec("insert into Customer(CusCode,CusName,Sof,Cell,Area,City,State,Oper_ShName,CboSof,Staff,CreatedTime,Branch,De) values(" & Code & ",'" & Name & "','RAJU','" & Cell & "','ANNA NAGAR','CHENNAI','TAMIL NADU','C" & Code & "','S/o','ADMIN','2020-01-02 10:30:00',1,'" & De & "')")
+        Exec("insert into CustomerDetails(CusCode,Person,PersonName,DateOfBirth,WeddingDate,De) values(" & Code & ",'PERSON','" & Name & "','1980-05-17','2005-02-03','N')")
+    End Sub
+
+    ' Picks the list row of the customer and presses Enter on it, as the search list is used.
+    Private Shared Sub PickFromList(ByVal List As ListView, ByVal Code As Integer)
+        List.Items.Cast(Of ListViewItem).First(Function(I) Val(I.SubItems(6).Text) = Code).Selected = True
+        Press(List, Keys.Enter)
+    End Sub
 
     <Fact>
     Public Sub MasterAddsCustomerWithFamily()
@@ -42,6 +56,171 @@ Public Class CustomerTests
                    Assert.Equal("KALA", Scalar("select PersonName from CustomerDetails where Person='SPOUSE' and cuscode=" & Code))
                    Assert.Equal(#3/14/1985#, CDate(Scalar("select DateOfBirth from CustomerDetails where Person='PERSON' and cuscode=" & Code)).Date)
                    Assert.Equal(2, Scalar("select count(*) from CustomerDetails where Branch=1 and cuscode=" & Code))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MasterSearchesByNameShortNameAndCell()
+        Ui.Run(Sub()
+                   AddCustomer(9101, "SEEKER ONE", "9822200001") : AddCustomer(9102, "SEEKER TWO", "9822200002", "Y")
+                   Dim F = Master(), Names = Function() F.cusflx.Items.Cast(Of ListViewItem).Select(Function(I) I.SubItems(1).Text).ToList
+                   F.TxtName.Text = "SEEKER"
+                   Assert.True(F.cusflx.Visible) : Assert.Equal({"SEEKER ONE"}, Names())
+                   F.ChkDelete.Checked = True : F.TxtName.Text = "SEEKE"
+                   Assert.Equal({"SEEKER ONE", "SEEKER TWO"}, Names())
+                   F.ChkDelete.Checked = False : F.TxtName.Text = "C9102" : Assert.Empty(Names())
+                   F.TxtName.Text = "C9101" : Assert.Equal({"SEEKER ONE"}, Names())
+                   F.TxtCellNo.Text = "9822200002" : Assert.Empty(Names())
+                   F.TxtCellNo.Text = "982220000" : Assert.Equal({"SEEKER ONE"}, Names())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MasterOpensCustomerFromListIntoEdit()
+        Ui.Run(Sub()
+                   AddCustomer(9111, "OPENER LIST", "9811100011")
+                   Dim F = Master()
+                   F.TxtName.Text = "OPENER LIST" : PickFromList(F.cusflx, 9111)
+                   Assert.False(F.cusflx.Visible) : Assert.Equal("9811100011", F.TxtCellNo.Text) : Assert.Equal("C9111", F.TxtCustID.Text) : Assert.Equal("S/o", F.CboSof.Text)
+                   Assert.Equal("PERSON", F.ChildBirth.Items(0).SubItems(1).Text) : Assert.Equal("17/May/1980", F.ChildBirth.Items(0).SubItems(4).Text)
+                   Assert.True(F.CmdDelete.Enabled) : Assert.False(F.CmdEdit.Enabled)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MasterOpensCustomerByIdAndEditKeepsItsFamily()
+        Ui.Run(Sub()
+                   AddCustomer(9121, "OPENER ID", "9811100021")
+                   Dim F = Master()
+                   F.TxtCustID.Text = "C9121" : Press(F.TxtCustID, Keys.Enter)
+                   Assert.Equal("OPENER ID", F.TxtName.Text) : Assert.Equal("9121", F.TxtCustID.Text) : Assert.Equal("S/o", F.CboSof.Text)
+                   Assert.Equal(1, F.ChildBirth.Items.Count)
+                   F.TxtPhone.Text = "0442345678" : F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
+                   Assert.Contains("Edit Sucess", Messages)
+                   Assert.Equal("0442345678", Scalar("select Phone from Customer where CusCode=9121"))
+                   Assert.Equal(#1/2/2020 10:30:00 AM#, CDate(Scalar("select CreatedTime from Customer where CusCode=9121")))
+                   Assert.Equal("Y", Scalar("select Edi from Customer where CusCode=9121"))
+                   Assert.Equal(#5/17/1980#, CDate(Scalar("select DateOfBirth from CustomerDetails where isnull(de,'')<>'Y' and CusCode=9121")))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MasterDuplicateNameAsksOrRefuses()
+        Ui.Run(Sub()
+                   AddCustomer(9131, "TWIN NAME", "9811100031")
+                   Dim F = Master()
+                   F.TxtName.Text = "TWIN NAME" : Answers.Enqueue(DialogResult.No) : Press(F.TxtName, Keys.Enter)
+                   Assert.Contains("Party_Name Already Exists Are You Accept", Messages)
+                   Try
+                       DublicateCusNameAllow = False : Messages.Clear()
+                       Press(F.TxtName, Keys.Enter) : Assert.Equal({"Party_Name Already Exists"}, Messages)
+                       Messages.Clear() : F.TxtName.Text = "SINGLE NAME" : Press(F.TxtName, Keys.Enter) : Assert.Empty(Messages)
+                   Finally
+                       DublicateCusNameAllow = True
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MasterDeletesCustomerSoftly()
+        Ui.Run(Sub()
+                   AddCustomer(9141, "LEAVER", "9811100041")
+                   Dim F = Master()
+                   F.TxtName.Text = "LEAVER" : PickFromList(F.cusflx, 9141)
+                   F.CmdDelete.PerformClick()
+                   Assert.Contains("Delete Sucess", Messages) : Assert.False(F.CmdDelete.Enabled)
+                   Assert.Equal("Y", Scalar("select de from Customer where CusCode=9141"))
+                   Assert.Equal(1, Scalar("select count(*) from Customer where CusCode=9141"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MasterPickListsAndAreaCityMasters()
+        Ui.Run(Sub()
+                   Dim F = Master()
+                   Press(F.CboArea, Keys.F3)
+                   Assert.Equal("AREA MASTER", Forms.frmarea.Text)
+                   Forms.frmarea.TxtName.Text = "KK NAGAR" : Forms.frmarea.CmdSave.PerformClick()
+                   Press(F.CboCity, Keys.F3)
+                   Assert.Equal("CITY MASTER", Forms.frmarea.Text)
+                   Forms.frmarea.TxtName.Text = "MADURAI" : Forms.frmarea.CmdSave.PerformClick() : Forms.frmarea.Close()
+                   Assert.Equal(1, Scalar("select count(*) from Params where Area='KK NAGAR'")) : Assert.Equal(1, Scalar("select count(*) from Params where City='MADURAI'"))
+                   Press(F.CboArea, Keys.F1) : Assert.Contains("KK NAGAR", F.CboArea.Items.Cast(Of String))
+                   Press(F.CboCity, Keys.F1) : Assert.Contains("MADURAI", F.CboCity.Items.Cast(Of String))
+                   F.CboArea.Text = "NO SUCH AREA" : Press(F.CboArea, Keys.Enter) : Assert.Contains("Please Create Area in Area Master", Messages)
+                   Exec("update Params set Pincode='625020', District='MADURAI DT' where Area='KK NAGAR' or City='MADURAI'")
+                   F.CboArea.Text = "KK NAGAR" : Press(F.CboArea, Keys.Enter) : Assert.Equal("625020", F.TxtPincode.Text)
+                   F.CboCity.Text = "MADURAI" : Press(F.CboCity, Keys.Enter) : Assert.Equal("MADURAI DT", F.CboDistrict.Text)
+                   AddCustomer(9151, "AGENT SELVAM", "9811100051") : Exec("update Customer set Category='AGENT', District='THENI', Taluca='BODI' where CusCode=9151")
+                   Exec("insert into AreaMaster(AreaCode,AreaName,Active) values(7,'WEST ZONE','Y')")
+                   Press(F.cboAgent, Keys.F1) : Assert.Contains(F.cboAgent.Items.Cast(Of String), Function(I) I.StartsWith("AGENT SELVAM") And I.EndsWith("`9151"))
+                   Press(F.CboAreaMaster, Keys.F1) : Assert.Contains(F.CboAreaMaster.Items.Cast(Of String), Function(I) I.EndsWith("`7"))
+                   Press(F.CboDistrict, Keys.F1) : Assert.Contains("THENI", F.CboDistrict.Items.Cast(Of String)) : Assert.Contains("MADURAI DT", F.CboDistrict.Items.Cast(Of String))
+                   Press(F.CboTaluca, Keys.F1) : Assert.Contains("BODI", F.CboTaluca.Items.Cast(Of String))
+                   Press(F.CboStaff, Keys.F1) : Assert.Contains("ADMIN", F.CboStaff.Items.Cast(Of String))
+                   Press(F.CboState, Keys.F1) : Assert.Contains("TAMIL NADU", F.CboState.Items.Cast(Of String))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MasterSavingsProposalOnAddAndEdit()
+        Ui.Run(Sub()
+                   Exec("insert into Scheme(SchemeCode,SchemeName,Active,NewSavAllow) values(5,'GOLD PLAN','Y','Y')")
+                   AddCustomer(9161, "SAVER OLD", "9811100061")
+                   Dim F = Master("MnuSavingsProposed")
+                   F.TxtCellNo.Text = "9811100062" : F.TxtName.Text = "SAVER NEW"
+                   Press(F.chkSms, Keys.Enter) : Assert.True(F.FrameSavProposed.Visible)
+                   Press(F.CboScheme, Keys.F1) : F.CboScheme.Text = F.CboScheme.Items.Cast(Of String).First(Function(I) I.EndsWith("`5"))
+                   Press(F.CboScheme, Keys.Enter) : F.TxtAmount.Text = "5000" : F.DtpDueDate.Value = Today.AddDays(30) : F.TxtRemarks.Text = "MONTHLY"
+                   F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
+                   Dim Code = Val(Scalar("select cuscode from Customer where cusname='SAVER NEW'"))
+                   Assert.Equal(CStr(Code), ReturnText)
+                   Assert.Equal(5000, CDbl(Scalar("select Amount from SavProPosed where SchemeCode=5 and CusCode=" & Code, True)))
+                   F.TxtName.Text = "SAVER OLD" : PickFromList(F.cusflx, 9161)
+                   F.TxtAmount.Text = "700" : F.DtpDueDate.Value = Today.AddDays(10) : F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
+                   Assert.Contains("Proposed Sucess", Messages) : Assert.Equal("", ReturnSet)
+                   Assert.Equal(700, CDbl(Scalar("select Amount from SavProPosed where CusCode=9161", True)))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MasterHandsNewCodeBackToCaller()
+        Ui.Run(Sub()
+                   Dim F = Master()
+                   Try
+                       ReturnSet = "CUSTCARDMASTER"
+                       F.TxtCellNo.Text = "9811100071" : F.TxtName.Text = "CALLED CUSTOMER" : F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
+                       Assert.Equal(CStr(Scalar("select cuscode from Customer where cusname='CALLED CUSTOMER'")), ReturnText)
+                   Finally
+                       ReturnSet = ""
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MasterRefusesMissingNameBadStateCancelPastDueAndNoRight()
+        Ui.Run(Sub()
+                   AddCustomer(9181, "GUARDED", "9811100081")
+                   Dim F = Master(), Before = Scalar("select count(*) from Customer")
+                   F.CmdSave.Enabled = True : F.CmdSave.PerformClick() : Assert.Contains("Please Fill Name", Messages)
+                   F.TxtName.Text = "NOT SAVED" : F.CboState.Text = "NOWHERE" : F.CmdSave.PerformClick() : Assert.Contains("Invalid State", Messages)
+                   F.CboState.Text = "TAMIL NADU" : Answers.Enqueue(DialogResult.No) : F.CmdSave.PerformClick()
+                   Assert.Equal(Before, Scalar("select count(*) from Customer"))
+                   Try
+                       ReturnSet = "SAVINGSPROPOSED" : F.DtpDueDate.Value = Today.AddDays(-1) : F.CmdSave.PerformClick()
+                       Assert.Contains("Not Accept Previous Date ", Messages)
+                   Finally
+                       ReturnSet = ""
+                   End Try
+                   Assert.Equal(Before, Scalar("select count(*) from Customer"))
+                   F.TxtName.Text = "GUARDED" : PickFromList(F.cusflx, 9181)
+                   Try
+                       Exec("update Operator set SK6='N' where Oper_Code=1")
+                       F.TxtPhone.Text = "111" : F.CmdSave.PerformClick() : Assert.Contains("Access Not Allow", Messages)
+                   Finally
+                       Exec("update Operator set SK6='Y' where Oper_Code=1")
+                   End Try
+                   Assert.Equal(DBNull.Value, Scalar("select Phone from Customer where CusCode=9181"))
                End Sub)
     End Sub
 End Class

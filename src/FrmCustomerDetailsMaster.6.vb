@@ -69,7 +69,7 @@ Partial Public Class FrmCustomerDetailsMaster
                 If Not RS.Item("BloodGroup") Is DBNull.Value Then s = RS.Item("BloodGroup")
                 .Items(.Items.Count - 1).SubItems.Add(7).Text = UCase(Trim(s))
                 s = ""
-            End While
+            End While : RS.Close()
         End With
     End Sub
     Private Sub CboArea_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboArea.SelectedIndexChanged

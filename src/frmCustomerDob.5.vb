@@ -227,7 +227,7 @@ Partial Public Class frmCustomerDob
         Dim i As Integer
         i = 0
         With ChildBirth
-            If e.KeyCode = Keys.Delete And .Items.Count > 0 Then
+            If e.KeyCode = Keys.Delete And .SelectedItems.Count > 0 Then
                 .SelectedItems(0).Remove()
                 ' Renumber the first column to 1..n after a removal. Deleting row 2 of 3 turns the
                 ' old row 3 into row 2, keeping the numbering consistent with FILLDET, which uses

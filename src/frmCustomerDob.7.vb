@@ -127,7 +127,7 @@ Partial Public Class frmCustomerDob
     End Sub
 
     Private Sub CboClass_Leave(sender As Object, e As EventArgs) Handles CboClass.Leave
-        BackColorSk(sender, 1)
+        BackColorSk(sender, 0)
     End Sub
 
     Private Sub CboOrganisation_Enter(sender As Object, e As EventArgs) Handles CboOrganisation.Enter

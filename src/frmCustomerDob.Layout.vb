@@ -102,7 +102,7 @@ Partial Class frmCustomerDob
         SkTimer.Interval = 1000
         fraCustomer.SetBounds(4, 0, 996, 612) : Controls.Add(fraCustomer)
         AutoScaleMode = AutoScaleMode.None : ClientSize = New Size(1004, 616) : StartPosition = FormStartPosition.CenterScreen
-        Name = "frmCustomerDob" : Text = "CUSTOMER DATE OF BIRTH && WEDDING DATE"
+        Name = "frmCustomerDob" : Text = "CUSTOMER DATE OF BIRTH & WEDDING DATE"
         CType(Msf, System.ComponentModel.ISupportInitialize).EndInit()
         fraCustomer.ResumeLayout(False) : ResumeLayout(False)
     End Sub

@@ -112,7 +112,7 @@ Partial Public Class frmCustomerDob
         DtpChildDob.Text = "__-__-____"
         DtpWeddingDate.Text = "__-__-____"
 
-        With cbowholesalerate
+        With cbowholesalerate : .Items.Clear()
             ' Each label is padded to 100 characters so the backtick and code 0 to 5 fall past the
             ' visible width, e.g. "CASH" plus 96 spaces plus "`1".
             .Items.Add(VB.Strings.LSet("0", 100) & "`" & (0))

@@ -26,6 +26,7 @@ Public Class CustomerTests
 
     ' A customer row (and its own PERSON row) as an earlier entry left it.
     Private Shared Sub AddCustomer(ByVal Code As Integer, ByVal Name As String, ByVal Cell As String, Optional ByVal De As String = "N")
+        Exec("if not exists(select * from Params where Area='ANNA NAGAR') insert into Params(Area,City,Pincode,District,Active) values('ANNA NAGAR','CHENNAI','600040','CHENNAI','Y')")
         Exec("insert into Customer(CusCode,CusName,Sof,Cell,Area,City,State,Oper_ShName,CboSof,Staff,CreatedTime,Branch,De) values(" & Code & ",'" & Name & "','RAJU','" & Cell & "','ANNA NAGAR','CHENNAI','TAMIL NADU','C" & Code & "','S/o','ADMIN','2020-01-02 10:30:00',1,'" & De & "')")
         Exec("insert into CustomerDetails(CusCode,Person,PersonName,DateOfBirth,WeddingDate,De) values(" & Code & ",'PERSON','" & Name & "','1980-05-17','2005-02-03','N')")
     End Sub
@@ -223,4 +224,118 @@ Public Class CustomerTests
                    Assert.Equal(DBNull.Value, Scalar("select Phone from Customer where CusCode=9181"))
                End Sub)
     End Sub
+
+    ' The birth and wedding dates form from the menu, started afresh (Add).
+    Private Shared Function Dob() As frmCustomerDob
+        OpenFromMenu("MnuCustomerDob")
+        Dim F = Forms.frmCustomerDob
+        F.SkTimer.Enabled = False : F.CmdAdd.PerformClick()
+        Return F
+    End Function
+
+    ' Waits for a PDF that the printer writes after Since.
+    Private Shared Function NewPdf(ByVal Since As Date) As Boolean
+        For I As Integer = 1 To 100
+            If IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf").Any(Function(P) IO.File.GetLastWriteTime(P) >= Since AndAlso New IO.FileInfo(P).Length > 0) Then Return True
+            Threading.Thread.Sleep(200)
+        Next
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub DobAddsCustomerWithBirthAndWeddingDates()
+        Ui.Run(Sub()
+                   Dim F = Dob()
+                   Assert.Equal(6, F.cbowholesalerate.Items.Count)
+                   F.TxtCellNo.Text = "9833300001" : Press(F.TxtCellNo, Keys.Enter) : F.CboSalutation.Text = "Mrs" : F.TxtName.Text = "DEEPA" : Press(F.TxtName, Keys.Enter)
+                   F.TxtSo.Text = "RAMU" : Press(F.CboArea, Keys.Enter)
+                   F.DtpChildDob.Text = "12-08-1990" : Press(F.DtpChildDob, Keys.Enter) : F.DtpWeddingDate.Text = "01-02-2015" : Press(F.DtpWeddingDate, Keys.Enter)
+                   Assert.Equal("MRS.DEEPA", F.ChildBirth.Items(0).SubItems(1).Text) : Assert.True(F.CmdSave.Enabled)
+                   F.CmdSave.PerformClick()
+                   Dim Code = Val(Scalar("select cuscode from Customer where cusname='DEEPA'"))
+                   Assert.Contains("Saved Customer code " & Code, Messages)
+                   Assert.Equal(#8/12/1990#, CDate(Scalar("select DateOfBirth from CustomerDetails where Person='PERSON' and Branch=1 and cuscode=" & Code)))
+                   Assert.Equal(#2/1/2015#, CDate(Scalar("select WeddingDate from CustomerDetails where Person='PERSON' and cuscode=" & Code)))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DobSearchesAndOpensCustomerWithDates()
+        Ui.Run(Sub()
+                   AddCustomer(9201, "DOBFIND ONE", "9833300011")
+                   Dim F = Dob()
+                   F.TxtName.Text = "DOBFIND" : Assert.Equal({"DOBFIND ONE"}, F.cusflx.Items.Cast(Of ListViewItem).Select(Function(I) I.SubItems(1).Text))
+                   F.TxtCellNo.Text = "9833300011" : PickFromList(F.cusflx, 9201)
+                   Assert.Equal("DOBFIND ONE", F.TxtName.Text) : Assert.Equal("17-05-1980", F.DtpChildDob.Text) : Assert.Equal("03-02-2005", F.DtpWeddingDate.Text)
+                   Assert.True(F.CmdDelete.Enabled)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DobOpensByIdAndEditsDates()
+        Ui.Run(Sub()
+                   AddCustomer(9211, "DOBEDIT", "9833300021")
+                   Exec("insert into CustomerDetails(CusCode,Person,PersonName,DateOfBirth,De) values(9211,'SON','KIRAN','2010-09-09','N')")
+                   Dim F = Dob()
+                   F.TxtCustID.Text = "C9211" : Press(F.TxtCustID, Keys.Enter)
+                   Assert.Equal("DOBEDIT", F.TxtName.Text) : Assert.Equal("9211", F.TxtCustID.Text)
+                   Press(F.CboArea, Keys.Enter) : Assert.Equal("KIRAN", F.ChildBirth.Items(0).SubItems(1).Text)
+                   F.DtpChildDob.Text = "17-05-1980" : F.DtpWeddingDate.Text = "04-03-2006" : Press(F.DtpWeddingDate, Keys.Enter)
+                   F.CmdSave.PerformClick() : Assert.Contains("Edit Sucess", Messages)
+                   Assert.Equal(#3/4/2006#, CDate(Scalar("select WeddingDate from CustomerDetails where isnull(de,'')<>'Y' and Person='PERSON' and CusCode=9211")))
+                   Assert.Equal(2, Scalar("select count(*) from CustomerDetails where isnull(de,'')<>'Y' and CusCode=9211"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DobDuplicateNameAndDelete()
+        Ui.Run(Sub()
+                   AddCustomer(9221, "DOBTWIN", "9833300031")
+                   Dim F = Dob()
+                   F.TxtName.Text = "DOBTWIN" : Answers.Enqueue(DialogResult.No) : Press(F.TxtName, Keys.Enter)
+                   Assert.Contains("Party_Name Already Exists Are You Accept", Messages)
+                   PickFromList(F.cusflx, 9221) : F.CmdDelete.PerformClick()
+                   Assert.Contains("Delete Sucess", Messages) : Assert.Equal("Y", Scalar("select de from Customer where CusCode=9221"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DobRefusesBadCellDateAndQuoteNameWithoutWriting()
+        Ui.Run(Sub()
+                   Dim F = Dob(), Counter = Scalar("select CusCode from Code")
+                   F.TxtCellNo.Text = "98333" : Press(F.TxtCellNo, Keys.Enter) : Assert.Contains("Invalid CellNo", Messages)
+                   F.DtpChildDob.Text = "31-02-1990" : Press(F.DtpChildDob, Keys.Enter) : Assert.Contains("Invalid Date", Messages)
+                   F.DtpChildDob.Text = "" : F.DtpWeddingDate.Text = "" : Press(F.DtpWeddingDate, Keys.Enter) : Assert.Contains("Please fill Further Details", Messages)
+                   F.ChildBirth.Items.Add("1").SubItems.Add("X") : Press(F.ChildBirth, Keys.Delete) : Assert.Equal(1, F.ChildBirth.Items.Count)
+                   F.TxtName.Text = "O'NEIL" : F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
+                   Assert.Equal(Counter, Scalar("select CusCode from Code")) : Assert.Equal(0, Scalar("select count(*) from Customer where CusName like 'O%NEIL'"))
+                   Assert.Contains(Messages, Function(M) M.Contains("quotation"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DobListsPrintsAndExportsCelebrations()
+        Ui.Run(Sub()
+                   For Each Row In {"9231,'CELEB ALPHA','1985-10-15',NULL", "9232,'CELEB EARLY','1990-10-05',NULL", "9233,'CELEB GAMMA','1970-11-18',NULL", "9234,'CELEB LATE','1975-11-25',NULL", "9235,'CELEB DELTA',NULL,'2001-11-01'"}
+                       AddCustomer(Val(Row), "CELEB" & Val(Row), "98444" & Val(Row))
+                       Exec("insert into CustomerDetails(CusCode,PersonName,DateOfBirth,WeddingDate,Person,De) values(" & Row & ",'SPOUSE','N')")
+                   Next
+                   Exec("insert into CustomerDetails(CusCode,PersonName,DateOfBirth,Person,De) values(9231,'CELEB GONE','1980-10-20','SON','Y')")
+                   Dim F = Dob()
+                   F.DtpFrDate.Value = #10/10/2026# : F.DtpToDate.Value = #11/20/2026# : F.CmdShow.PerformClick()
+                   Dim Col = Function(C As Integer) Enumerable.Range(0, F.Msf.Rows.Count).Select(Function(R) F.Msf(R, C) & "").ToList
+                   Assert.Equal({"Sno", "BIRTH DATE", "1", "2", "WEDDING DATE", "1"}, Col(0))
+                   Assert.Equal({"Name", "BIRTH DATE", "CELEB GAMMA", "CELEB ALPHA", "WEDDING DATE", "CELEB DELTA"}, Col(1))
+                   Assert.Equal("18/Nov/1970", F.Msf(2, 5))
+                   Dim Since = Now.AddSeconds(-1)
+                   Dialogs() : Press(F.Msf, Keys.Control Or Keys.P)
+                   Assert.True(NewPdf(Since))
+                   Dim Xls = IO.Path.Combine(IO.Path.GetTempPath, "celebration-test.xls")
+                   IO.File.Delete(Xls) : Dialogs(Xls) : Press(F.Msf, Keys.F4)
+                   Assert.Contains("CELEB ALPHA", IO.File.ReadAllText(Xls))
+                   Dim Excel = Application.OpenForms.Cast(Of Form).First(Function(W) W.Text = "celebration-test.xls - Excel")
+                   Excel.Close()
+               End Sub)
+    End Sub
 End Class
+

@@ -108,27 +108,38 @@ Public Module Ui
         Inputs.Clear()
         For Each T As String In Texts : Inputs.Enqueue(T) : Next
         If DialogTimer Is Nothing Then
-            DialogTimer = New Windows.Forms.Timer With {.Interval = 200}
-            AddHandler DialogTimer.Tick, AddressOf AnswerDialogs
-            DialogTimer.Start()
+            Dim Main As Form = Forms.MainForm
+            DialogTimer = New Threading.Timer(Sub() Main.BeginInvoke(New MethodInvoker(AddressOf AnswerDialogs)), Nothing, 200, 200)
         End If
     End Sub
     Private ReadOnly Inputs As New Queue(Of String)
-    Private DialogTimer As Windows.Forms.Timer
+    Private DialogTimer As Threading.Timer, Pending As Boolean
 
-    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
-        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
+    ' Clicks once this answer has returned, so that a dialog the click opens (the last opened is answered first) is answered too.
+    Private Sub Later(ByVal B As Button)
+        Pending = True
+        B.BeginInvoke(New MethodInvoker(Sub()
+                                            Pending = False : B.PerformClick()
+                                        End Sub))
+    End Sub
+
+    Private Sub AnswerDialogs()
+        If Pending Then Exit Sub
+        For Each F As Form In Application.OpenForms.Cast(Of Form).Reverse.ToList
             If Not F.Visible Then Continue For
             Dim Ctls = F.Controls.Cast(Of Control).ToList, Btn = Function(T As String) Ctls.OfType(Of Button).FirstOrDefault(Function(B) B.Text.Replace("&", "") = T)
             If F.GetType Is GetType(Form) AndAlso Ctls.OfType(Of TextBox).Any AndAlso Btn("OK") IsNot Nothing Then
-                If Inputs.Count = 0 Then Btn("Cancel").PerformClick() Else Ctls.OfType(Of TextBox).First.Text = Inputs.Dequeue : Btn("OK").PerformClick()
+                If Inputs.Count = 0 Then Later(Btn("Cancel")) Else Ctls.OfType(Of TextBox).First.Text = Inputs.Dequeue : Later(Btn("OK"))
             ElseIf F.Text = "Save As" AndAlso Btn("Save") IsNot Nothing Then
-                If Inputs.Count = 0 Then Btn("Cancel").PerformClick() Else Ctls.OfType(Of ComboBox).First(Function(C) Not C.Text.StartsWith("(")).Text = Inputs.Dequeue : Btn("Save").PerformClick()
-            ElseIf F.Text = "Print" OrElse F.Text = "Page Setup" Then
-                Btn("OK")?.PerformClick()
+                If Inputs.Count = 0 Then Later(Btn("Cancel")) Else Ctls.OfType(Of ComboBox).First(Function(C) Not C.Text.StartsWith("(")).Text = Inputs.Dequeue : Later(Btn("Save"))
+            ElseIf (F.Text = "Print" OrElse F.Text = "Page Setup") AndAlso Btn("OK") IsNot Nothing Then
+                Later(Btn("OK"))
             ElseIf F.GetType.Name = "PreviewWindow" Then
-                F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print").PerformClick()
+                Later(F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print"))
+            Else
+                Continue For
             End If
+            Exit Sub
         Next
     End Sub
 End Module

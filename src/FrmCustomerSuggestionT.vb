@@ -55,7 +55,7 @@ Public Class FrmCustomerSuggestionT
                 MsgBox("Branch Name Empty")
             End If
         End With
-        CmdClear.PerformClick()
+        CmdClear.PerformClick() : SkTimer.Enabled = True
     End Sub
 
     Private Sub CmbParty_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbParty.Enter
@@ -885,7 +885,7 @@ Public Class FrmCustomerSuggestionT
 
             Exit Sub
         ElseIf (e.KeyCode = 80 And e.Modifiers = Keys.Control) Then
-            Msf.PrintGrid("CUSTOMER SUGGESTION", C1.Win.C1FlexGrid.PrintGridFlags.FitToPageWidth Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPreviewDialog, "PRODUCT ENQUIRY REPORT - " & Format(Now.ToString, "dd/MMM/yyyy"), "")
+            Msf.PrintGrid("CUSTOMER SUGGESTION", C1.Win.C1FlexGrid.PrintGridFlags.FitToPageWidth Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPreviewDialog, "PRODUCT ENQUIRY REPORT - " & Format(Now, "dd/MMM/yyyy"), "")
             Exit Sub
         ElseIf e.KeyCode = 115 Then
             SD = New SaveFileDialog
@@ -1124,7 +1124,6 @@ Public Class FrmCustomerSuggestionT
             StrCommand.ExecuteNonQuery()
 
 CreateItem:
-            On Error GoTo 0
             If Not Trim(Err.Description) = "" Then
                 MsgBox(Err.Description)
                 STran.Rollback()
@@ -1135,6 +1134,7 @@ CreateItem:
                 MsgBox("EntryCode = " & Val(scode1), MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, "A.Raman")
                 CmdClear_Click(CmdClear, SKClick)
             End If
+            On Error GoTo 0
         End If
     End Sub
     Private Sub TxtRemarks_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtRemarks.Leave

@@ -337,5 +337,134 @@ Public Class CustomerTests
                    Excel.Close()
                End Sub)
     End Sub
+
+    ' The cards form from the menu with a new issue started.
+    Private Shared Function Card() As FrmCustomerCard
+        OpenFromMenu("MnuCustomerCard")
+        Dim F = Forms.FrmCustomerCard
+        F.SkTimer.Enabled = False : F.CmdAdd.PerformClick()
+        Return F
+    End Function
+
+    Private Shared Sub Pick(ByVal Cbo As ComboBox, ByVal Code As Integer)
+        Cbo.Text = Cbo.Items.Cast(Of String).First(Function(I) I.EndsWith("`" & Code))
+        Press(Cbo, Keys.Enter)
+    End Sub
+
+    <Fact>
+    Public Sub CardIssuesCardWithReferralBatchAndShowsReferrers()
+        Ui.Run(Sub()
+                   For Each Code In {9301, 9302, 9303, 9304}
+                       AddCustomer(Code, "CARDHOLDER " & Code, "98555" & Code)
+                   Next
+                   Exec("insert into CustomerPoints(CusCode,CustAgent,RecIss,Amount) values(9301,'C','R',100),(9302,'C','R',50),(9302,'C','I',50),(9303,'A','R',80),(9304,'C','R',10)", True)
+                   Dim F = Card(), Listed = F.CmbParty.Items.Cast(Of String).Select(Function(I) Val(Mid(I, InStr(I, "`") + 1))).ToList
+                   Assert.Contains(9301.0, Listed) : Assert.DoesNotContain(9302.0, Listed) : Assert.DoesNotContain(9303.0, Listed)
+                   Pick(F.CmbParty, 9301)
+                   Assert.Equal("CARDHOLDER 9301", F.LstName.Columns(0).Text) : Assert.True(F.TxtCardNo.Enabled)
+                   Dim First = CStr(Scalar("select count(*) from CustCard")) = "0"
+                   F.TxtIssueQty.Text = "2" : Press(F.TxtIssueQty, Keys.Enter)
+                   Assert.Contains("Saved ", Messages)
+                   Dim Own = CStr(Scalar("select CardNo from CustCard where CusCode=9301"))
+                   Assert.StartsWith("1001", Own) : If First Then Assert.Equal("1001000000001", Own)
+                   Dim Batch = CStr(Scalar("select max(CardNo) from CustCard where IntCardNo='" & Own & "'"))
+                   Assert.Equal(2, Scalar("select count(*) from CustCard where isnull(CusCode,0)=0 and IntCardNo='" & Own & "'"))
+                   Pick(F.CmbParty, 9304) : F.TxtCardNo.Text = Own : Press(F.TxtCardNo, Keys.Enter)
+                   Assert.Contains(Messages, Function(M) M.StartsWith("This CardNo Already Issued To CARDHOLDER 9301 On "))
+                   F.TxtCardNo.Text = Batch : Press(F.TxtCardNo, Keys.Enter)
+                   Assert.Equal(Own, F.Txt1stLevel.Text) : Assert.Equal("CARDHOLDER 9301", F.Txt1stName.Text)
+                   Press(F.TxtIssueQty, Keys.Enter)
+                   Assert.Equal(9304, Scalar("select CusCode from CustCard where CardNo='" & Batch & "'"))
+                   Pick(F.CmbParty, 9304)
+                   Assert.Equal(Batch, F.TxtCardNo.Text) : Assert.False(F.TxtCardNo.Enabled) : Assert.Equal("CARDHOLDER 9301", F.Txt1stName.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CardBranchChoiceAndRefusedEntries()
+        Ui.Run(Sub()
+                   Exec("if not exists(select * from Branch where BranchCode=2) insert into Branch(BranchCode,Branch,Active) values(2,'AAA SECOND','Y')")
+                   Dim F = Card(), Cards = Scalar("select count(*) from CustCard")
+                   Assert.Equal({"MAIN BRANCH"}, F.CboBranch.Items.Cast(Of String).Select(Function(I) Trim(Split(I, "`")(0))))
+                   Press(F.CboBranch, Keys.F1)
+                   Assert.Equal({"MAIN BRANCH", "AAA SECOND"}, F.CboBranch.Items.Cast(Of String).Select(Function(I) Trim(Split(I, "`")(0))))
+                   F.CmbParty.Text = "NOBODY" : Press(F.CmbParty, Keys.Enter) : Assert.Contains("Party Name Invalid", Messages)
+                   F.TxtIssueQty.Text = "1" : Answers.Enqueue(DialogResult.No) : Press(F.TxtIssueQty, Keys.Enter)
+                   Assert.Equal(Cards, Scalar("select count(*) from CustCard"))
+               End Sub)
+    End Sub
+
+    ' The remarks form from the menu, cleared for a new entry.
+    Private Shared Function Remarks() As FrmCustomerSuggestionT
+        OpenFromMenu("MnuCustomerSuggestionT")
+        Dim F = Forms.FrmCustomerSuggestionT
+        F.SkTimer.Enabled = False : F.CmdClear.PerformClick()
+        Return F
+    End Function
+
+    <Fact>
+    Public Sub RemarksSavedForCustomerOrWalkInAndListed()
+        Ui.Run(Sub()
+                   AddCustomer(9401, "REMARKER", "9866600001") : Exec("update Customer set LastEntryDate='2026-06-10' where CusCode=9401")
+                   Dim F = Remarks()
+                   Assert.Equal(Today, F.DtpTranDate.Value.Date) : Press(F.CboBranch, Keys.Enter)
+                   F.ChkBillDate.Checked = True : F.DtpFrBillDate.Value = #6/9/2026# : F.DtpToBillDate.Value = #6/11/2026# : Press(F.DtpToBillDate, Keys.Enter)
+                   Assert.Contains(F.CmbParty.Items.Cast(Of String), Function(I) I.EndsWith("`9401"))
+                   Pick(F.CmbParty, 9401) : Assert.Equal("9866600001", F.TxtCell.Text) : Assert.Equal("REMARKER", F.LstName.Columns(0).Text)
+                   F.DtpTranDate.Value = #6/12/2026# : F.TxtBillNo.Text = "B77" : F.DtpBillDate.Value = #6/10/2026# : F.TxtRemarks.Text = "WANTS LIGHTER CHAIN" : Press(F.TxtRemarks, Keys.Enter)
+                   Dim Code = Scalar("select EntryCode from CustomerSuggestion where Remarks='WANTS LIGHTER CHAIN'", True)
+                   Assert.Contains("EntryCode = " & Code, Messages) : Assert.Equal("", F.CmbParty.Text)
+                   Assert.Equal(9401, Scalar("select CusCode from CustomerSuggestion where EntryCode=" & Code, True))
+                   Assert.Equal(#6/10/2026#, CDate(Scalar("select BillDate from CustomerSuggestion where EntryCode=" & Code, True)))
+                   F.CmbParty.Text = "WALK IN GUEST" : F.TxtBillNo.Text = "" : F.DtpTranDate.Value = #6/12/2026# : F.TxtRemarks.Text = "ASKED FOR SILVER" : Press(F.TxtRemarks, Keys.Enter)
+                   Assert.Equal(0, Scalar("select CusCode from CustomerSuggestion where CusName='WALK IN GUEST' and BillDate is null", True))
+                   F.DtpFrDate.Value = #6/12/2026# : F.DtpToDate.Value = #6/12/2026# : Press(F.DtpToDate, Keys.Enter)
+                   Assert.Equal(3, F.Msf.Rows.Count) : Assert.Equal("REMARKER", F.Msf(1, "CusName")) : Assert.Equal("WALK IN GUEST", F.Msf(2, "CusName"))
+                   Assert.False(F.Msf.Cols(0).Visible) : Assert.Equal(275, F.Msf.Cols(5).Width)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RemarksCancelPrintAndExport()
+        Ui.Run(Sub()
+                   Exec("insert into CustomerSuggestion(EntryCode,Branch,CusCode,CusName,Cell,EntryDate,Remarks,Active,De) values(901,1,0,'CANCEL ME','','2026-07-01','TOO COSTLY','Y','N'),(902,1,0,'KEEP ME','','2026-07-01','NICE','Y','N')", True)
+                   Dim F = Remarks()
+                   F.DtpFrDate.Value = #7/1/2026# : F.DtpToDate.Value = #7/1/2026# : F.CmdView.PerformClick()
+                   Assert.Equal(3, F.Msf.Rows.Count)
+                   F.Msf.Row = 1 : Dialogs("DUP") : Press(F.Msf, Keys.Delete) : Assert.Contains("Invalid Reason", Messages)
+                   Dialogs("ENTERED TWICE") : Press(F.Msf, Keys.Delete)
+                   Assert.Equal(2, F.Msf.Rows.Count) : Assert.Equal("KEEP ME", F.Msf(1, "CusName"))
+                   Assert.Equal("ENTERED TWICE", Scalar("select DelReason from CustomerSuggestion where De='Y' and EntryCode=901", True))
+                   Dim Since = Now.AddSeconds(-1)
+                   Dialogs() : Press(F.Msf, Keys.Control Or Keys.P) : Assert.True(NewPdf(Since))
+                   Dim Xls = IO.Path.Combine(IO.Path.GetTempPath, "remarks-test.xls")
+                   IO.File.Delete(Xls) : Dialogs(Xls) : Press(F.Msf, Keys.F4)
+                   Assert.Contains("KEEP ME", IO.File.ReadAllText(Xls)) : Assert.DoesNotContain("CANCEL ME", IO.File.ReadAllText(Xls))
+                   Application.OpenForms.Cast(Of Form).First(Function(W) W.Text = "remarks-test.xls - Excel").Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RemarksRefuseBadBranchShortCellAndBlankRemarks()
+        Ui.Run(Sub()
+                   Dim F = Remarks(), Before = Scalar("select count(*) from CustomerSuggestion", True)
+                   F.CboBranch.Text = "" : Press(F.CboBranch, Keys.Enter) : Assert.Contains("Branch Name Invalid", Messages)
+                   Press(F.CboBranch, Keys.F1) : Assert.Equal(1.0, Val(Mid(F.CboBranch.Text, InStr(F.CboBranch.Text, "`") + 1)))
+                   F.CmbParty.Text = "SOMEONE" : F.TxtCell.Text = "98666" : Press(F.TxtCell, Keys.Enter) : Assert.Contains("Invalid Cell No", Messages)
+                   F.TxtRemarks.Text = " " : Press(F.TxtRemarks, Keys.Enter) : Assert.Contains("Invalid Remarks", Messages)
+                   F.TxtRemarks.Text = "NOT WANTED" : Answers.Enqueue(DialogResult.No) : Press(F.TxtRemarks, Keys.Enter)
+                   Assert.Equal(Before, Scalar("select count(*) from CustomerSuggestion", True))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExitMinimisesEachForm()
+        Ui.Run(Sub()
+                   For Each F As Form In {Master(), Dob(), Card(), Remarks()}
+                       F.Controls.Find("CmdExit", True).Cast(Of Button).First.PerformClick()
+                       Assert.Equal(FormWindowState.Minimized, F.WindowState) : Assert.True(F.Visible)
+                   Next
+               End Sub)
+    End Sub
 End Class
 

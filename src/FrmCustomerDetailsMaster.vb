@@ -107,7 +107,8 @@ Partial Public Class FrmCustomerDetailsMaster
     ''' </summary>
     Private Sub allp()
         cboAgent.Text = ""
-        Call empt()
+        ' Mono raises TextChanged when empt blanks an already empty box, which would show the search list.
+        Call empt() : cusflx.Visible = False
         Call area1(g)
         Call city1(g)
         Call cate(g)

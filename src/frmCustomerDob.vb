@@ -141,7 +141,8 @@ Partial Public Class frmCustomerDob
     End Sub
     Private Sub allp()
         cboAgent.Text = ""
-        empt()
+        ' Mono raises TextChanged when empt blanks an already empty box, which would show the search list.
+        empt() : cusflx.Visible = False
         Call areacitycate.area1(g)
         Call areacitycate.city1(g)
         Call areacitycate.cate(g)

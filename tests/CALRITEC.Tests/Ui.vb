@@ -113,7 +113,7 @@ Public Module Ui
         End If
     End Sub
     Private ReadOnly Inputs As New Queue(Of String)
-    Private DialogTimer As Threading.Timer, Pending As Boolean
+    Private DialogTimer As Threading.Timer, Pending As Boolean, Seen As Form
 
     ' Clicks once this answer has returned, so that a dialog the click opens (the last opened is answered first) is answered too.
     Private Sub Later(ByVal B As Button)
@@ -127,6 +127,7 @@ Public Module Ui
         If Pending Then Exit Sub
         For Each F As Form In Application.OpenForms.Cast(Of Form).Reverse.ToList
             If Not F.Visible Then Continue For
+            If F IsNot Seen Then Seen = F : Exit Sub ' a dialog is answered once it has settled
             Dim Ctls = F.Controls.Cast(Of Control).ToList, Btn = Function(T As String) Ctls.OfType(Of Button).FirstOrDefault(Function(B) B.Text.Replace("&", "") = T)
             If F.GetType Is GetType(Form) AndAlso Ctls.OfType(Of TextBox).Any AndAlso Btn("OK") IsNot Nothing Then
                 If Inputs.Count = 0 Then Later(Btn("Cancel")) Else Ctls.OfType(Of TextBox).First.Text = Inputs.Dequeue : Later(Btn("OK"))

@@ -115,7 +115,7 @@ Public Module Ui
     Private ReadOnly Inputs As New Queue(Of String)
     Private DialogTimer As Threading.Timer, Pending As Boolean, Seen As Form
 
-    ' Clicks once this answer has returned, so that a dialog the click opens (the last opened is answered first) is answered too.
+    ' Clicks after this answer returns, so that a dialog the click opens is answered as well (the newest first).
     Private Sub Later(ByVal B As Button)
         Pending = True
         B.BeginInvoke(New MethodInvoker(Sub()

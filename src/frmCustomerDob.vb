@@ -42,6 +42,8 @@ Partial Public Class frmCustomerDob
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
 
     Dim r As Short = 0
+    Dim adfun As Short
+    Public g As Short
     Public Sub New()
 
         MyBase.New()
@@ -110,7 +112,7 @@ Partial Public Class frmCustomerDob
         DtpChildDob.Text = "__-__-____"
         DtpWeddingDate.Text = "__-__-____"
 
-        With cbowholesalerate
+        With cbowholesalerate : .Items.Clear()
             ' Each label is padded to 100 characters so the backtick and code 0 to 5 fall past the
             ' visible width, e.g. "CASH" plus 96 spaces plus "`1".
             .Items.Add(VB.Strings.LSet("0", 100) & "`" & (0))
@@ -139,7 +141,8 @@ Partial Public Class frmCustomerDob
     End Sub
     Private Sub allp()
         cboAgent.Text = ""
-        empt()
+        ' Mono raises TextChanged when empt blanks an already empty box, which would show the search list.
+        empt() : cusflx.Visible = False
         Call areacitycate.area1(g)
         Call areacitycate.city1(g)
         Call areacitycate.cate(g)

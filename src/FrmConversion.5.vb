@@ -447,6 +447,24 @@ SKError:
     End Sub
 
 #Region "Footer Functions"
+    ''' <summary>START runs the conversion chosen in CboConversion.</summary>
+    Private Sub cmdStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStart.Click
+        Select Case CboConversion.SelectedIndex
+            Case 0 : JewelConversion()
+            Case 1 : RateConversion()
+            Case 2 : ProductDepartment()
+            Case 3 : Brand()
+            Case 4 : Product()
+            Case 5 : SubProduct()
+            Case 6 : CategoryConversion()
+            Case 7 : Customer()
+            Case 8 : Vendor()
+            Case 9 : Customer1()
+            Case 10 : CustomerPoints()
+            Case 11 : Product1()
+            Case 12 : MedicalRetailConversionFromMetro()
+        End Select
+    End Sub
     ''' <summary>
     ''' The form is minimized rather than closed, and the main form's picture and view are restored.
     ''' </summary>

@@ -41,6 +41,7 @@ Partial Public Class FrmConversion
         Me.TxtOper_Pass = New System.Windows.Forms.TextBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
+        Me.CboConversion = New System.Windows.Forms.ComboBox()
         Me.SkTimer = New System.Windows.Forms.Timer(Me.components)
         CType(Me.DataProduct, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.imgFish, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -151,6 +152,7 @@ Partial Public Class FrmConversion
         Me.Panel1.Controls.Add(Me.TxtOper_Pass)
         Me.Panel1.Controls.Add(Me.Label5)
         Me.Panel1.Controls.Add(Me.Label1)
+        Me.Panel1.Controls.Add(Me.CboConversion)
         Me.Panel1.Location = New System.Drawing.Point(267, 56)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(482, 77)
@@ -192,6 +194,15 @@ Partial Public Class FrmConversion
         Me.Label1.Text = "Super Market Conversion"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
+        'CboConversion: the conversion that START runs
+        '
+        Me.CboConversion.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CboConversion.Items.AddRange(New Object() {"JEWELLERY BILLS (JEWELCARE1)", "RATES", "DEPARTMENTS", "BRANDS", "PRODUCTS", "SUB PRODUCTS", "CATEGORIES AND LEDGERS", "MEMBERS", "VENDORS", "CUSTOMERS (NEWCUSTOMER)", "LOYALTY POINTS", "PRODUCTS FROM CATEGORIES", "PHARMACY (METRO DBF)"})
+        Me.CboConversion.Location = New System.Drawing.Point(65, 31)
+        Me.CboConversion.Name = "CboConversion"
+        Me.CboConversion.Size = New System.Drawing.Size(346, 21)
+        Me.CboConversion.TabIndex = 3
+        '
         'SkTimer
         '
         Me.SkTimer.Interval = 1000
@@ -227,6 +238,7 @@ Partial Public Class FrmConversion
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents SkTimer As System.Windows.Forms.Timer
+    Friend WithEvents CboConversion As System.Windows.Forms.ComboBox
 
     Dim RsCus As SqlDataReader
     Dim Rs As SqlDataReader

@@ -66,12 +66,12 @@ Public Class MainForm
             Case "MnuSavAuto" : NotYet(sender)
             Case "MnuSavingsRecovery" : NotYet(sender)
             Case "MnuReportForm" : NotYet(sender)
-            Case "MnuConversion" : NotYet(sender)
-            Case "MnuDeleteTransactions" : NotYet(sender)
-            Case "MnuExcel" : NotYet(sender)
-            Case "MnuAreaLineMasterJewellers" : NotYet(sender)
-            Case "MnuWeightTransfer" : NotYet(sender)
-            Case "MnuForm3" : NotYet(sender)
+            Case "MnuConversion" : OpenChild(FrmConversion)
+            Case "MnuDeleteTransactions" : OpenChild(FrmDeleteTransactions)
+            Case "MnuExcel" : OpenChild(FrmExcel)
+            Case "MnuAreaLineMasterJewellers" : OpenChild(FrmAreaLineMasterJewellers, VFrmAreaLineMasterJewellers)
+            Case "MnuWeightTransfer" : OpenChild(FrmWeightTransfer)
+            Case "MnuForm3" : OpenChild(Form3, VFrmGolusu)
             Case "MnuExit" : Close()
         End Select
     End Sub

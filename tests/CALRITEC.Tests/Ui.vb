@@ -97,3 +97,48 @@ Public Module Ui
         Next
     End Sub
 End Module
+
+''' <summary>Keys and dialogs for the admin forms' tests.</summary>
+Public Module UiDialogs
+    ''' <summary>Raises a key on the control as the keyboard would (its KeyDown handlers run).</summary>
+    Public Sub Press(ByVal C As Control, ByVal Key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {New KeyEventArgs(Key)})
+    End Sub
+
+    ''' <summary>Runs Body, answering the dialogs it opens: an InputBox or a file dialog takes the next of
+    ''' Inputs (a file dialog's as its file name) and OK; print and page-setup dialogs get OK, the print
+    ''' preview Print. Excel windows the body opens are closed afterwards.</summary>
+    Public Sub WithDialogs(ByVal Body As Action, ByVal ParamArray Inputs As String())
+        Dim Queue As New Queue(Of String)(Inputs)
+        Dim Tm As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler Tm.Tick, Sub() AnswerDialogs(Queue)
+        Tm.Start()
+        Try
+            Body()
+        Finally
+            Tm.Stop() : Tm.Dispose()
+            For Each F As Form In Application.OpenForms.Cast(Of Form).Where(Function(X) X.Text.EndsWith(" - Excel")).ToList
+                F.Close()
+            Next
+        End Try
+    End Sub
+
+    Private Sub AnswerDialogs(ByVal Queue As Queue(Of String))
+        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not F.Visible OrElse Not F.Modal OrElse F.GetType.Name = "MessageBoxForm" OrElse TypeOf F Is FrmMsgBox Then Continue For
+            Dim Ctls = AllControls(F)
+            Dim Box As Control = If(F.GetType Is GetType(Form), Ctls.OfType(Of TextBox).FirstOrDefault, Ctls.OfType(Of ComboBox).FirstOrDefault(Function(C) C.DropDownStyle = ComboBoxStyle.DropDown))
+            If Box IsNot Nothing AndAlso Queue.Count > 0 Then Box.Text = Queue.Dequeue()
+            Dim Ok As IButtonControl = If(F.AcceptButton, Ctls.OfType(Of Button).FirstOrDefault(Function(B) B.Text = "Print"))
+            If Ok IsNot Nothing Then Ok.PerformClick()
+        Next
+    End Sub
+
+    Private Function AllControls(ByVal Parent As Control) As List(Of Control)
+        Dim L As New List(Of Control)
+        For Each C As Control In Parent.Controls
+            L.Add(C) : L.AddRange(AllControls(C))
+        Next
+        Return L
+    End Function
+End Module

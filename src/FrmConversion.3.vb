@@ -988,7 +988,7 @@ StLop1:
                     StrColumn = StrColumn + "flag,"
                     StrInsert = StrInsert & "'" & UCase(Trim(shflag)) & "',"
                     StrColumn = StrColumn + "TCusCode,"
-                    StrInsert = StrInsert & Val(cuscode) & ","
+                    StrInsert = StrInsert & Val(eAP_dt.Rows(R)("cust_code") & "") + 0.10001 & ","
                     StrColumn = StrColumn + "RefNo,"
                     StrInsert = StrInsert & shar & ","
                     StrColumn = StrColumn + "RecIssNo,"

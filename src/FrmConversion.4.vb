@@ -69,7 +69,7 @@ Partial Public Class FrmConversion
                     StrInsert = StrInsert & Format(Val(.Item("mid_mrp", i).Value & ""), "0.00") & ","
 
                     StrColumn = StrColumn & "PurRate,"
-                    StrInsert = StrInsert & Format(Val(.Item("mid_pur_rate", i).Value & ""), "0.00") & ","
+                    StrInsert = StrInsert & Format(Val(.Item("mid_pur_Rate", i).Value & ""), "0.00") & ","
 
                     StrColumn = StrColumn & "WholeSale1,"
                     StrInsert = StrInsert & Format(Val(.Item("mid_mrp", i).Value & ""), "0.00") & ","

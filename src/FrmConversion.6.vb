@@ -28,7 +28,7 @@ Partial Public Class FrmConversion
         With DataProduct
             If .Rows.Count > 0 Then
                 SkPrgBar.Maximum = .Rows.Count
-                On Error GoTo 0
+                On Error GoTo L0
                 TD = SKDATA("Select * from code", MainCon)
                 cuscode = 1
                 If TD.Read Then
@@ -130,7 +130,7 @@ Partial Public Class FrmConversion
                         CMD.ExecuteNonQuery()
                     End If
                 Next
-0:
+L0:
                 If Trim(Err.Description) <> "" Then
                     MAINS.Rollback()
                     MsgBox(Err.Description)
@@ -178,7 +178,7 @@ Partial Public Class FrmConversion
             StrColumn = StrColumn & "AgentCode," : StrInsert = StrInsert & "0" & ","
             StrColumn = StrColumn & "PanNo," : StrInsert = StrInsert & "'',"
             StrColumn = StrColumn & "Cuscode"
-            On Error GoTo 0
+            On Error GoTo L0
             TD = SKDATA("Select * from code", MainCon)
             cuscode = 1
             If TD.Read Then
@@ -211,7 +211,7 @@ Partial Public Class FrmConversion
             CCD.Transaction = TRANS
             CCD.CommandText = "insert into AcHeadMaster(" & StrColumn & ") values (" & StrInsert & ")"
             CCD.ExecuteNonQuery()
-0:
+L0:
             If Trim(Err.Description) <> "" Then
                 MsgBox(Err.Description)
             Else

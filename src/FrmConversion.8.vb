@@ -34,7 +34,7 @@ Partial Public Class FrmConversion
 
                 SkPrgBar.Maximum = .Rows.Count
 
-                On Error GoTo 0
+                On Error GoTo L0
 
                 RsCode = SKDATA("Select * from code", MainCon)
                 cuscode = 1
@@ -66,8 +66,8 @@ Partial Public Class FrmConversion
                 ReadTran = TranCom.ExecuteReader
                 If Not ReadTran.IsClosed Then ReadTran.Close()
 
-                Trans = Conn.BeginTransaction()
-                MachCom.Transaction = Trans
+                Trans = ConnTran.BeginTransaction()
+                TranCom.Transaction = Trans
 
                 For R = 0 To .Rows.Count - 1
                     ' Value runs from 0 to Rows.Count - 1 and stays below Maximum. With 200 rows
@@ -109,7 +109,7 @@ Partial Public Class FrmConversion
 
                     StrColumn = StrColumn & "Amount,"
                     ' The amount is written with two decimals, so " 12.5 " becomes 12.50.
-                    StrInsert = StrInsert & Format(Val(Trim(.Item("Mlh_Amount", R).Value & "")), "0.00") & ","
+                    StrInsert = StrInsert & Format(Val(Trim(.Item("mlh_Amount", R).Value & "")), "0.00") & ","
 
                     StrColumn = StrColumn & "updated,"
                     StrInsert = StrInsert & "'" & Now.ToString("dd/MMM/yyyy") & "',"
@@ -134,7 +134,7 @@ Partial Public Class FrmConversion
 three:
                 Next
 
-0:
+L0:
                 ' Any recorded VB error rolls back and leaves ConversionData False.
                 If Trim(Err.Description) <> "" Then
                     Trans.Rollback()
@@ -283,7 +283,7 @@ three:
                         StrColumn = StrColumn & "IssueBillGenerate"
                         StrInsert = StrInsert & "'G'"
 
-                        On Error GoTo 0
+                        On Error GoTo L0
 
                         ' Rs came from the lookup on MainCon and is closed before the insert uses
                         ' that same connection.
@@ -308,7 +308,7 @@ three:
                         ' every SubProduct row of the category is linked to it.
                         Cuscom.CommandText = "Update SubProduct set Procode=(select isnull(max(Procode),0) from Product with (nolock)) where Category='" & Replace(Trim(A), "'", "''") & "'"
                         Cuscom.ExecuteNonQuery()
-0:
+L0:
                         If Trim(Err.Description) <> "" Then
                             MsgBox(Err.Description)
                             ConversionData = False

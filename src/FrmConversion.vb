@@ -70,6 +70,7 @@ Partial Public Class FrmConversion
         '
         'DataProduct
         '
+        Me.DataProduct.AllowUserToAddRows = False
         Me.DataProduct.AllowUserToDeleteRows = False
         Me.DataProduct.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(243, Byte), Integer), CType(CType(249, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.DataProduct.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
@@ -377,9 +378,10 @@ Partial Public Class FrmConversion
             cmdStart.Enabled = False
         End If
     End Sub
-    Public Con As OleDbConnection = New OleDbConnection
-    Public Ada1 As OleDbDataAdapter = New OleDbDataAdapter
-    Public cmd1 As OleDbCommandBuilder = New OleDbCommandBuilder
+    ' Left unmade (nothing uses them): Mono's System.Data cannot make OleDb objects, and the form must be.
+    Public Con As OleDbConnection
+    Public Ada1 As OleDbDataAdapter
+    Public cmd1 As OleDbCommandBuilder
     Public Dt1 As DataTable = New DataTable
     Public Row As DataRow
     Shared R1 As Integer

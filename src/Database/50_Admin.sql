@@ -52,7 +52,7 @@ CREATE TABLE Inventory (InventoryCode int, description varchar(200), Shortdescri
   SubCategoryCode varchar(100), departmentcode varchar(100), PDepartmentCode int, Subcode int)
 CREATE TABLE Member (nricno varchar(30), MemberName varchar(100), Address1 varchar(200), Address2 varchar(200), Zipcode varchar(20),
   ResPhone varchar(30), Mobile varchar(30), Cuscode decimal(20,5))
-CREATE TABLE Vendor (VendorCode varchar(20), VendorName varchar(100), Address1 varchar(200), Address2 varchar(200), Phone varchar(30),
+CREATE TABLE Vendor (Vendorcode varchar(20), VendorName varchar(100), Address1 varchar(200), Address2 varchar(200), Phone varchar(30),
   MobileNo varchar(30), chequeprintname varchar(100), GST varchar(10), GstNo varchar(30), bankcode varchar(20), bankaccountno varchar(30),
   paymentmode varchar(10), Cuscode decimal(20,5))
 CREATE TABLE NewCustomer (Mcm_Cust_Code varchar(20), Mcm_Cust_Name varchar(100), Mcm_Cust_Title varchar(20), Mcm_Cust_Addr1 varchar(200),

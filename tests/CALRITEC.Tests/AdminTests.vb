@@ -24,6 +24,202 @@ Public Class AdminTests
         Return If(Db = "MAIN", MainStr, If(Db = "TRAN", TranStr, Replace(MainStr, MAINDB, Db)))
     End Function
 
+    ''' <summary>The password as FrmConversion builds it from the keys typed: digits of the top row
+    ''' become Chr(code+186), other keys Chr(code+138).</summary>
+    Private Shared Function Disguised(ByVal Typed As Keys()) As String
+        Return String.Concat(Typed.Select(Function(K) Chr(K + If(K >= Keys.D0 And K <= Keys.D9, 186, 138))))
+    End Function
+
+    ''' <summary>Opens FrmConversion from the menu and unlocks it with operator 90, whose password the
+    ''' operator master keeps as the form disguises it.</summary>
+    Private Shared Function OpenConversion() As FrmConversion
+        Dim Typed = {Keys.C, Keys.O, Keys.N, Keys.V, Keys.D9}
+        Exec("MAIN", "delete from Operator where Oper_Code=90", "insert into Operator (Oper_Code,OperName,OperPass,Active,AUser) values (90,'CONVERTER',N'" & Disguised(Typed) & "','Y','Y')")
+        Ui.OpenFromMenu("MnuConversion")
+        Dim F = Forms.FrmConversion
+        F.SkTimer.Enabled = False
+        For Each K In Typed.Concat({Keys.Enter})
+            Press(F.TxtOper_Pass, K)
+        Next
+        Return F
+    End Function
+
+    Private Shared Sub Convert(ByVal F As FrmConversion, ByVal Choice As String)
+        F.CboConversion.SelectedItem = Choice
+        F.cmdStart.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ConversionUnlocksWithTheOperatorsPasswordOnlyAndExitMinimises()
+        Ui.Run(Sub()
+                   Dim F = OpenConversion()
+                   Assert.True(F.cmdStart.Enabled)
+                   Assert.Equal("90", upstaff)
+                   For Each K In {Keys.X, Keys.Y, Keys.Enter}
+                       Press(F.TxtOper_Pass, K)
+                   Next
+                   Assert.Contains("Sorry Invalid Password/User ", Messages)
+                   Assert.False(F.cmdStart.Enabled)
+                   F.cmdExit.PerformClick()
+                   Assert.Equal(FormWindowState.Minimized, F.WindowState)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RateConversionWritesRatesAndBarcodes()
+        Ui.Run(Sub()
+                   Exec("MAIN", "delete from RateTest", "delete from RateMaster where SubCode=7101", "delete from SubProduct where SubCode=7101",
+                        "insert into SubProduct (SubCode,SubProName,ProCode) values (7101,'RATE ITEM',71)",
+                        "insert into RateTest values (7101,'8901',120.5,110)")
+                   Convert(OpenConversion(), "RATES")
+                   Assert.Equal(71, Scalar("MAIN", "select ProCode from RateMaster where SubCode=7101 and EanCode='8901' and Mrp=120.5 and SalRate=110 and WholeSale5=110"))
+                   Assert.Equal("8901", Scalar("MAIN", "select EanCode from SubProduct where SubCode=7101"))
+                   Assert.Equal(0, Scalar("MAIN", "select count(*) from RateMaster where isnull(EanCode,'')=''"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DepartmentBrandAndProductConversionsCodeTheInventory()
+        Ui.Run(Sub()
+                   Exec("MAIN", "delete from Inventory", "delete from PDepartment where PDepartment='DEPT A'", "delete from TagType where Type='BRAND A'", "delete from Product where ProName='GROUP A'",
+                        "insert into Inventory (InventoryCode,description,category,departmentcode,BrandCode,SubCategoryCode) values (7201,'ITEM A','CAT','DEPT A','BRAND A','GROUP A')",
+                        "insert into Inventory (InventoryCode,description,category,departmentcode,BrandCode,SubCategoryCode) values (7202,'ITEM B','CAT','DEPT A','O''BRAND','GROUP A')")
+                   Dim F = OpenConversion()
+                   Convert(F, "DEPARTMENTS") : Convert(F, "BRANDS") : Convert(F, "PRODUCTS")
+                   Assert.Equal(Scalar("MAIN", "select PDepartmentCode from PDepartment where PDepartment='DEPT A' and Category='CAT'"), Scalar("MAIN", "select PDepartmentCode from Inventory where InventoryCode=7201"))
+                   Assert.Equal(Scalar("MAIN", "select TagTypeCode from TagType where Type='BRAND A'"), Scalar("MAIN", "select TagTypeCode from Inventory where InventoryCode=7201"))
+                   Assert.Contains("This Brand Not Transfer O'BRAND Kindly Add Manual in Brand", Messages)
+                   Assert.Equal(Scalar("MAIN", "select ProCode from Product where ProName='GROUP A' and ShName='GROUP A' and Category='CAT'"), Scalar("MAIN", "select Procode from Inventory where InventoryCode=7202"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SubProductConversionMakesItemsFromTheInventory()
+        Ui.Run(Sub()
+                   Exec("MAIN", "delete from Inventory", "delete from SubProduct where SubCode in (7301,7302)",
+                        "insert into Inventory (InventoryCode,description,Shortdescription,ProCode,Category,Weight,UOM,TagTypeCode) values (7301,'Silver Bowl Large','SBOWL',12,'SSSS0',150,'NOS',3)",
+                        "insert into Inventory (InventoryCode,description,Shortdescription,ProCode,Category,Weight,UOM,TagTypeCode) values (7302,'Silver Cup','S''CUP',12,'SSSS0',80,'NOS',3)")
+                   Convert(OpenConversion(), "SUB PRODUCTS")
+                   Assert.Equal("7301", Scalar("MAIN", "select EanCode from SubProduct where SubCode=7301 and SubProName='SILVER BOWL LARGE' and SubShName='SBOWL' and ProCode=12 and TagType=3"))
+                   Assert.Equal(7301, Scalar("MAIN", "select Subcode from Inventory where InventoryCode=7301"))
+                   Assert.Contains("This Shortname is not Proper S'CUP Kindly Create Manual", Messages)
+                   Assert.Equal(0, Scalar("MAIN", "select count(*) from SubProduct where SubCode=7302"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CategoryConversionOpensEightLedgersAndTheCategory()
+        Ui.Run(Sub()
+                   Exec("MAIN", "delete from Inventory", "delete from TaxMaster", "delete from Category", "delete from Customer where CusName like '%: GOLDVAT5 A/C'",
+                        "insert into TaxMaster values ('VAT5',5)",
+                        "insert into Inventory (InventoryCode,description,CategoryCode,Tax) values (7401,'RING','GOLD','VAT5')")
+                   Convert(OpenConversion(), "CATEGORIES AND LEDGERS")
+                   Assert.Equal(8, Scalar("MAIN", "select count(*) from Customer where CusName like '%: GOLDVAT5 A/C' and category='ACCOUNTS'"))
+                   Assert.Equal(8, Scalar("TRAN", "select count(*) from AcHeadMaster where CusCode in (select CusCode from " & MAINDB & ".dbo.Customer where CusName like '%: GOLDVAT5 A/C')"))
+                   Assert.Equal(Scalar("MAIN", "select CusCode from Customer where CusName='PUR_RET_TAX : GOLDVAT5 A/C'"), Scalar("MAIN", "select PurRetTaxCode from Category where CategoryCode='SSSS0' and CategoryName='GOLDVAT5' and Tax=5"))
+                   Assert.Equal("SSSS0", Scalar("MAIN", "select Category from Inventory where InventoryCode=7401"))
+                   Assert.Equal(0, Scalar("MAIN", "select count(*) from Category where isnull(CategoryName,'')=''"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MemberVendorAndCustomerConversionsOpenCustomers()
+        Ui.Run(Sub()
+                   Exec("MAIN", "delete from Member", "delete from Vendor", "delete from NewCustomer", "delete from Customer where CusName in ('MEMBER ONE','VENDOR ONE','NEW ONE')",
+                        "insert into Member (nricno,MemberName,Address1,Address2,Zipcode,ResPhone,Mobile) values ('7501','Member One','1, East St','Salem','636001','0427','9000000001')",
+                        "insert into Vendor (VendorCode,VendorName,Address1,Address2,Phone,MobileNo,chequeprintname,GST,GstNo,bankcode,bankaccountno,paymentmode) values ('V1','Vendor One','2, West St','Erode','0424','9000000002','VENDOR ONE LTD','18','33AAA','SBI','123','CHEQUE')",
+                        "insert into NewCustomer (Mcm_Cust_Code,Mcm_Cust_Name,Mcm_Cust_Title,Mcm_Cust_Addr1,Mcm_Cust_Addr2,Mcm_Addr3,Mcm_Place,Mcm_Cust_Pin,Mcm_Cust_Tel) values ('7502','New One','MR','3, North St','Near Temple','Fairlands','Salem','636016','9000000003')")
+                   Dim F = OpenConversion()
+                   Convert(F, "MEMBERS") : Convert(F, "VENDORS") : Convert(F, "CUSTOMERS (NEWCUSTOMER)")
+                   Assert.Equal(7501.3D, CDec(Scalar("MAIN", "select CusCode from Customer where CusName='MEMBER ONE' and Add1='1, East St' and category='CUSTOMER'")))
+                   Assert.Equal(7501.3D, CDec(Scalar("MAIN", "select Cuscode from Member where nricno='7501'")))
+                   Dim V = Scalar("MAIN", "select CusCode from Customer where CusName='VENDOR ONE' and category='ACCOUNTS'")
+                   Assert.Equal(V, Scalar("MAIN", "select Cuscode from Vendor where VendorCode='V1'"))
+                   Assert.Equal("Q", Scalar("TRAN", "select paymentmode from AcHeadMaster where acgroup='LIABILITIES' and chequeprintname='VENDOR ONE LTD' and CusCode=" & V))
+                   Assert.Equal(7502D, CDec(Scalar("MAIN", "select CusCode from Customer where CusName='NEW ONE' and Salutation='MR' and City='Salem'")))
+                   Assert.Equal(CDec(Scalar("MAIN", "select max(CusCode)+1 from Customer")), CDec(Scalar("MAIN", "select cuscode from Code")))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LoyaltyPointsConversionCopiesThePrivileges()
+        Ui.Run(Sub()
+                   Exec("MAIN", "delete from Privilege", "insert into Privilege values ('7601',250,'05/Jan/2026')", "insert into Privilege values ('7602',0,'05/Jan/2026')")
+                   Exec("TRAN", "delete from CustomerPoints where Cuscode in (7601,7602)")
+                   Convert(OpenConversion(), "LOYALTY POINTS")
+                   Assert.Equal(250D, CDec(Scalar("TRAN", "select Amount from CustomerPoints where Cuscode=7601 and RecIss='R' and Rdate='2026-01-05'")))
+                   Assert.Equal(0, Scalar("TRAN", "select count(*) from CustomerPoints where Cuscode=7602"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LoyaltyPointsConversionRollsBackWhenARowFails()
+        Ui.Run(Sub()
+                   Exec("MAIN", "delete from Privilege", "insert into Privilege values ('7611',100,'05/Jan/2026')", "insert into Privilege values ('7612',50,NULL)")
+                   Exec("TRAN", "delete from CustomerPoints where Cuscode in (7611,7612)")
+                   Convert(OpenConversion(), "LOYALTY POINTS")
+                   Assert.Contains("Argument 'Expression' is not a valid value.", Messages)
+                   Assert.Equal(0, Scalar("TRAN", "select count(*) from CustomerPoints where Cuscode in (7611,7612)"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProductsFromCategoriesLinkTheItems()
+        Ui.Run(Sub()
+                   Exec("MAIN", "delete from Category where CategoryCode='PFC1'", "delete from Product where Category='PFC1'", "delete from SubProduct where SubCode=7701",
+                        "insert into Category (CategoryCode,CategoryName) values ('PFC1','Platinum')", "insert into SubProduct (SubCode,SubProName,Category) values (7701,'PT RING','PFC1')")
+                   Convert(OpenConversion(), "PRODUCTS FROM CATEGORIES")
+                   Assert.Contains("Finished", Messages)
+                   Assert.Equal(Scalar("MAIN", "select ProCode from Product where Category='PFC1' and ProName='PLATINUM'"), Scalar("MAIN", "select ProCode from SubProduct where SubCode=7701"))
+               End Sub)
+    End Sub
+
+    ''' <summary>One cash bill of 17-18 in the older database JewelCare1 (on dbserver.example, this
+    ''' machine): a sale, an old-gold purchase, a card payment and a discount; the cash tallies.</summary>
+    Private Shared Sub JewelCareBill(ByVal Cash As Decimal)
+        Exec("JewelCare1", "delete from Sales", "delete from Sales_Det", "delete from Sales_Det3", "delete from Purc_det",
+             "insert into Sales (Sales_Code,Purc_Code,Bill_No,Bill_Date,Bill_Type,fin_year,Staff_Code,cust_Code,card_amount,chit_amount,cash_amount,Discount,cc_no,cc_code,Close_no) values (1,2,45,'05/Jan/2018','C','17-18',3,501,1000,0," & Cash & ",50,'4111','VISA',0)",
+             "insert into Sales_Det (Sales_Code,Sno,BarCode_Code,Product_code,Qty,Gross_Weight,Net_Weight,hm_nos,hm_charges,pgm_mc,Piece_mc,fixed_wastage,wastage_per,Discount,Amount,Tax_amount,Rate,sales_Amount,tax_per,total_amount) values (1,1,'T100',7801,1,10.5,9.8,1,25,0,0,0,8,0,50000,1500,5000,50000,3,51500)",
+             "insert into Purc_det (Purc_Code,Sno,stock_type_code,Qty,Weight,Wastage,Net_Weight,Purity,Rate,Amount,total_amount) values (2,1,1,1,5,0.2,4.8,91.6,4500,19800,19800)")
+        Exec("MAIN", "delete from SubProduct where SubCode=7801", "insert into SubProduct (SubCode,SubProName,ProCode) values (7801,'GOLD CHAIN',78)",
+             "delete from ParamControl where ParamCode in ('SAVINGSCLOSINGCODE','CASHCODE')",
+             "insert into ParamControl (ParamCode,ParamLong) values ('SAVINGSCLOSINGCODE',2975)", "insert into ParamControl (ParamCode,ParamLong) values ('CASHCODE',1)")
+        Exec("TRAN", "delete from Sales where BillNo like 'ONCONVE%'", "delete from Collection where BillNo like 'ONCONVE%'", "update BControl set RefNo=10,Lok='N'")
+    End Sub
+
+    <Fact>
+    Public Sub JewelleryBillConversionWritesSalesAndCollection()
+        Ui.Run(Sub()
+                   JewelCareBill(30650)
+                   Convert(OpenConversion(), "JEWELLERY BILLS (JEWELCARE1)")
+                   Assert.Contains("Process Finished", Messages)
+                   Assert.DoesNotContain("Cash Amount Not Tally", Messages)
+                   Assert.Equal(78, Scalar("TRAN", "select ProCode from Sales where BillNo='ONCONVE45-20171' and BillType='SA' and TagId='T100' and RefNo=11 and RecIssNo=45 and Total=51500"))
+                   Assert.Equal(19800D, CDec(Scalar("TRAN", "select Total from Sales where BillNo='ONCONVE45-20171' and BillType='PU' and RecIss='R'")))
+                   For Each Row In {"S,2968.00004,50000", "T,2971.00004,1500", "R,2974.00004,1000", "P,2969.00004,19800", "LS,6.00004,50", "C,1,30650"}
+                       Dim P = Row.Split(","c)
+                       Assert.Equal(CDec(P(2)), CDec(Scalar("TRAN", "select Amount from Collection where BillNo='ONCONVE45-20171' and flag='" & P(0) & "' and CusCode=" & P(1) & " and TCusCode=501.10001")))
+                   Next
+                   Assert.Equal("N11", Scalar("TRAN", "select Lok+cast(RefNo as varchar) from BControl"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub JewelleryBillConversionNeedsItsLedgerCodesAndReportsAnUntalliedBill()
+        Ui.Run(Sub()
+                   JewelCareBill(30000)
+                   Exec("MAIN", "delete from ParamControl where ParamCode='CASHCODE'")
+                   Dim F = OpenConversion()
+                   Convert(F, "JEWELLERY BILLS (JEWELCARE1)")
+                   Assert.Contains("Please Set CASHCODE in ParamControl", Messages)
+                   Assert.Equal(0, Scalar("TRAN", "select count(*) from Sales where BillNo like 'ONCONVE%'"))
+                   Exec("MAIN", "insert into ParamControl (ParamCode,ParamLong) values ('CASHCODE',1)")
+                   Convert(F, "JEWELLERY BILLS (JEWELCARE1)")
+                   Assert.Contains("Cash Amount Not Tally", Messages)
+                   Assert.Equal(30650D, CDec(Scalar("TRAN", "select Amount from Collection where BillNo='ONCONVE45-20171' and flag='C'")))
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub Form3OpensWithItsItemsForItsCompany()
         Ui.Run(Sub()

@@ -220,6 +220,111 @@ Public Class AdminTests
                End Sub)
     End Sub
 
+    ''' <summary>Branch 2 with its own transaction database CALBR2026, and two bills of today at counter
+    ''' C1 in the head office's database (backed up) and in the branch's (transferred).</summary>
+    Private Shared Function OpenDeleteTransactions() As FrmDeleteTransactions
+        Exec("MAIN", "delete from Branch where BranchCode=2", "insert into Branch (BranchCode,Branch,Active,CompCode) values (2,'CITY BRANCH','Y','CALBR')")
+        If Scalar("MAIN", "select count(*) from master.dbo.sysdatabases where name='CALBR2026'") = 0 Then
+            Exec("MAIN", "create database CALBR2026")
+            Exec("CALBR2026", "create table Sales (Rno int identity(1,1), BillNo varchar(30), RDate datetime, RecIssNo int, RefNo int, Branch int, YearControl varchar(10), Transfered char(1))",
+                 "create table Collection (Rno int identity(1,1), BillNo varchar(30), RDate datetime, RecIssNo int, RefNo int, Branch int, YearControl varchar(10), Transfered char(1))",
+                 "create table BControl (RefNo numeric(18,0), Lok char(1))", "insert into BControl values (0,'N')")
+        End If
+        Dim Day As String = "'" & Format(ServerDate, "dd/MMM/yyyy") & "'"
+        For Each Db In {"TRAN", "CALBR2026"}
+            Exec(Db, "delete from Sales where Branch=2", "delete from Collection where Branch=2")
+            For Each B In {"1,11,1000,'G'", "2,12,500,'S'"}
+                Dim P = B.Split(","c)
+                Dim Keys = "'BILL" & P(0) & "-20261'," & Day & "," & P(0) & "," & P(1) & ",2,'2026'"
+                If Db = "TRAN" Then
+                    Exec(Db, "insert into Sales (BillNo,RDate,RecIssNo,RefNo,Branch,YearControl,BillDate,BillType,CashCounterCode,RecIss,Total,Metal,BCKUP) values (" & Keys & "," & Day & ",'SA','C1','I'," & P(2) & "," & P(3) & ",'Y')",
+                         "insert into Collection (BillNo,RDate,RecIssNo,RefNo,Branch,YearControl,flag,RecIss,Amount,CashCounterCode,BCKUP) values (" & Keys & ",'C','I'," & P(2) & ",'C1','Y')")
+                Else
+                    Exec(Db, "insert into Sales (BillNo,RDate,RecIssNo,RefNo,Branch,YearControl,Transfered) values (" & Keys & ",'Y')",
+                         "insert into Collection (BillNo,RDate,RecIssNo,RefNo,Branch,YearControl,Transfered) values (" & Keys & ",'Y')")
+                End If
+            Next
+        Next
+        Ui.OpenFromMenu("MnuDeleteTransactions")
+        Dim F = Forms.FrmDeleteTransactions
+        F.CboBranch.Text = F.CboBranch.Items.Cast(Of String).First(Function(S) S.EndsWith("`2"))
+        F.CboCashCounter.Text = "C1"
+        F.CmdView.PerformClick()
+        Return F
+    End Function
+
+    <Fact>
+    Public Sub DeleteTransactionsListsMarksAndDeletesABranchsBills()
+        Ui.Run(Sub()
+                   Try
+                       Dim F = OpenDeleteTransactions()
+                       Assert.Equal(3, F.Msf.Rows.Count)
+                       Assert.Equal("1500.00 1500.00 0.00 1000.00 1500.00", String.Join(" ", F.TxtTotSales.Text, F.TxtTotSeleSales.Text, F.TxtTotBalSales.Text, F.TxtTotSalesG.Text, F.TxtTotCash.Text))
+                       Press(F.Msf, Keys.R Or Keys.Control)
+                       Assert.Equal("1500.00", F.TxtTotBalSales.Text)
+                       Press(F.Msf, Keys.A Or Keys.Control)
+                       F.Msf.Row = 1 : Press(F.Msf, Keys.Space)
+                       Assert.Equal("500.00 1000.00", F.TxtTotSeleSales.Text & " " & F.TxtTotBalSales.Text)
+                       Press(F.Msf, Keys.F3)
+                       Assert.Contains("Are You Confirm Delete", Messages)
+                       For Each Db In {"TRAN", "CALBR2026"}
+                           Assert.Equal("BILL1-20261", Scalar(Db, "select BillNo from Sales where Branch=2"))
+                           Assert.Equal(1, Scalar(Db, "select count(*) from Collection where Branch=2"))
+                       Next
+                       Assert.Equal(2, F.Msf.Rows.Count)
+                   Finally
+                       Exec("MAIN", "delete from Branch where BranchCode=2")
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteTransactionsKeepsBillsNotYetTransferred()
+        Ui.Run(Sub()
+                   Try
+                       Dim F = OpenDeleteTransactions()
+                       Exec("CALBR2026", "update Collection set Transfered=NULL where BillNo='BILL2-20261'")
+                       Press(F.Msf, Keys.F3)
+                       Assert.Contains("Transfered Pending At Line2", Messages)
+                       Assert.Equal(2, Scalar("TRAN", "select count(*) from Sales where Branch=2"))
+                   Finally
+                       Exec("MAIN", "delete from Branch where BranchCode=2")
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteTransactionsRenumbersPrintsAndExports()
+        Ui.Run(Sub()
+                   Try
+                       Dim F = OpenDeleteTransactions()
+                       Dim Since = Now.AddSeconds(-1), Xls = IO.Path.GetTempFileName() & ".xls"
+                       WithDialogs(Sub() Press(F.Msf, Keys.P Or Keys.Control))
+                       WithDialogs(Sub() Press(F.Msf, Keys.F4), Xls)
+                       Assert.Contains("BILL2-20261", IO.File.ReadAllText(Xls))
+                       WaitPdf(Since, "SALES SUMMARY [CITY BRANCH]")
+                       WithDialogs(Sub() Press(F.Msf, Keys.F11), "100")
+                       Assert.Contains("FINISHED", Messages)
+                       Assert.Equal("100 BYR01 101", Scalar("TRAN", "select cast(RecIssNo as varchar)+' '+CashCounterCode from Sales where BillNo='BILL1-20261'") & " " & Scalar("TRAN", "select RecIssNo from Collection where BillNo='BILL2-20261'"))
+                   Finally
+                       Exec("MAIN", "delete from Branch where BranchCode=2")
+                   End Try
+               End Sub)
+    End Sub
+
+    ''' <summary>Waits for the printer (CUPS with its PDF queue) to write a PDF since Since holding Text.</summary>
+    Private Shared Sub WaitPdf(ByVal Since As Date, ByVal Text As String)
+        For I = 1 To 100
+            For Each Pdf In IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf").Where(Function(F) IO.File.GetLastWriteTime(F) >= Since)
+                Dim P As New Process With {.StartInfo = New ProcessStartInfo("pdftotext", """" & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}}
+                P.Start()
+                If P.StandardOutput.ReadToEnd().Contains(Text) Then Exit Sub
+            Next
+            Threading.Thread.Sleep(200)
+        Next
+        Assert.Fail("no PDF printed with " & Text)
+    End Sub
+
     <Fact>
     Public Sub Form3OpensWithItsItemsForItsCompany()
         Ui.Run(Sub()

@@ -123,14 +123,19 @@ Public Module UiDialogs
         End Try
     End Sub
 
+    Private ReadOnly Answered As New HashSet(Of Form)
+
     Private Sub AnswerDialogs(ByVal Queue As Queue(Of String))
         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
             If Not F.Visible OrElse Not F.Modal OrElse F.GetType.Name = "MessageBoxForm" OrElse TypeOf F Is FrmMsgBox Then Continue For
             Dim Ctls = AllControls(F)
             Dim Box As Control = If(F.GetType Is GetType(Form), Ctls.OfType(Of TextBox).FirstOrDefault, Ctls.OfType(Of ComboBox).FirstOrDefault(Function(C) C.DropDownStyle = ComboBoxStyle.DropDown))
+            Dim Ok As IButtonControl = If(F.AcceptButton, Ctls.OfType(Of Button).FirstOrDefault(Function(B) B.Text = "Print" OrElse B.Text = "OK"))
+            If Ok Is Nothing OrElse Answered.Contains(F) Then Continue For
+            Answered.Add(F)
             If Box IsNot Nothing AndAlso Queue.Count > 0 Then Box.Text = Queue.Dequeue()
-            Dim Ok As IButtonControl = If(F.AcceptButton, Ctls.OfType(Of Button).FirstOrDefault(Function(B) B.Text = "Print"))
-            If Ok IsNot Nothing Then Ok.PerformClick()
+            ' Clicked after this tick: a dialog the click opens must find the timer free.
+            F.BeginInvoke(New MethodInvoker(AddressOf Ok.PerformClick))
         Next
     End Sub
 

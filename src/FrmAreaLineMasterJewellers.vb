@@ -303,16 +303,15 @@ Public Class FrmAreaLineMasterJewellers
                 Dim D3 As SqlDataAdapter, D2 As New DataSet, SqlStr As String
                 SqlStr = ""
                 ' Edit mode lists the areas already on this line first, marked Y with Sno 0, then
-                ' the remaining cities unmarked with Sno 1. Sorting by Sno keeps the members on
-                ' top. Add mode lists only active cities, none marked.
+                ' the remaining areas unmarked with Sno 1. Sorting by Sno keeps the members on
+                ' top. Add mode lists only active areas, none marked.
                 If EntMode = 2 Then
-                    ' CityCode is a constant 0 in these queries, so areas saved from this list get
-                    ' AreaCode '0'.
-                    SqlStr = "Select  Distinct 'Y' Sele,City City,0 Sno,0 CityCode from Params where isnull(City,'')<>'' and isnull(City,'') in(select distinct isnull(Area,'') from AreaLineMaster where isnull(de,'')<>'Y' and AreaLineCode=" & Val(TxtCode.Text) & ") "
+                    ' The areas come from AreaMaster, so each saved area keeps its AreaCode.
+                    SqlStr = "Select  Distinct 'Y' Sele,AreaName City,0 Sno,AreaCode CityCode from AreaMaster where isnull(AreaName,'')<>'' and isnull(AreaCode,'') in(select distinct isnull(AreaCode,'') from AreaLineMaster where isnull(de,'')<>'Y' and AreaLineCode=" & Val(TxtCode.Text) & ") "
                     SqlStr = SqlStr + " union "
-                    SqlStr = SqlStr + " Select  Distinct ' ' Sele,City City,1 Sno,0 CityCode from Params where isnull(City,'')<>'' and isnull(City,'') not in(select distinct isnull(Area,'') from AreaLineMaster where isnull(de,'')<>'Y' and AreaLineCode=" & Val(TxtCode.Text) & ") Order by Sno,City"
+                    SqlStr = SqlStr + " Select  Distinct ' ' Sele,AreaName City,1 Sno,AreaCode CityCode from AreaMaster where isnull(AreaName,'')<>'' and isnull(AreaCode,'') not in(select distinct isnull(AreaCode,'') from AreaLineMaster where isnull(de,'')<>'Y' and AreaLineCode=" & Val(TxtCode.Text) & ") Order by Sno,City"
                 Else
-                    SqlStr = "Select  Distinct ' ' Sele,City City,0 Sno,0 CityCode from Params where isnull(City,'')<>'' and isnull(Active,'')<>'N' order by City"
+                    SqlStr = "Select  Distinct ' ' Sele,AreaName City,0 Sno,AreaCode CityCode from AreaMaster where isnull(AreaName,'')<>'' and isnull(Active,'')<>'N' order by City"
                 End If
                 D3 = New SqlDataAdapter(SqlStr, S)
                 D3.Fill(D2, "SKLines" & Node_Id)
@@ -348,7 +347,7 @@ Public Class FrmAreaLineMasterJewellers
             SkCon = MsgBox("Do You Want Edit Record", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Lantalor Question?")
         End If
         If SkCon = vbYes Then
-            On Error GoTo 0
+            On Error GoTo Save_Err
             S = New SqlConnection(HeadMainStr)
             S.Open()
             ' This query returns no rows. Its reader is closed before the transaction starts

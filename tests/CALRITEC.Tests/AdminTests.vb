@@ -325,6 +325,89 @@ Public Class AdminTests
         Assert.Fail("no PDF printed with " & Text)
     End Sub
 
+    ''' <summary>Opens the line master from the menu with areas A71 NORTH STREET and A72 SOUTH STREET and
+    ''' no line named LINE NORTH.</summary>
+    Private Shared Function OpenAreaLines() As FrmAreaLineMasterJewellers
+        Exec("MAIN", "delete from AreaLineMaster where AreaLineName='LINE NORTH'", "delete from AreaMaster where AreaCode in ('A71','A72')",
+             "insert into AreaMaster values ('A71','NORTH STREET',1,'Y')", "insert into AreaMaster values ('A72','SOUTH STREET',2,'Y')")
+        Ui.OpenFromMenu("MnuAreaLineMasterJewellers")
+        Dim F = Forms.FrmAreaLineMasterJewellers
+        F.SkTimer.Enabled = False
+        Return F
+    End Function
+
+    ''' <summary>F1 in the area grid lists the areas; Space ticks the named ones.</summary>
+    Private Shared Sub TickAreas(ByVal F As FrmAreaLineMasterJewellers, ByVal ParamArray Areas As String())
+        Press(F.Msf, Keys.F1)
+        For R = 1 To F.Msf.Rows.Count - 1
+            If Areas.Contains(F.Msf(R, "City") & "") AndAlso F.Msf(R, "Sele") & "" <> "Y" Then F.Msf.Row = R : Press(F.Msf, Keys.Space)
+        Next
+    End Sub
+
+    Private Shared Function AddLine() As FrmAreaLineMasterJewellers
+        Dim F = OpenAreaLines()
+        F.CmdAdd.PerformClick()
+        F.CboDayDate.Text = "5" : F.CboLineName.Text = "LINE NORTH"
+        TickAreas(F, "NORTH STREET")
+        Press(F.Msf, Keys.Escape)
+        Return F
+    End Function
+
+    <Fact>
+    Public Sub AreaLineAddsALineWithItsAreasAndListsIt()
+        Ui.Run(Sub()
+                   Dim F = AddLine()
+                   Assert.Contains("Your Selected Areas 1 Are You Confirm Save", Messages)
+                   Assert.Contains("Saved", Messages)
+                   Assert.Equal("NORTH STREET A71 5D", Scalar("MAIN", "select Area+' '+AreaCode+' '+cast(Days as varchar)+WeekDayDate from AreaLineMaster where AreaLineName='LINE NORTH' and isnull(de,'')<>'Y'"))
+                   Dim Shown = Enumerable.Range(1, F.MsfReport.Rows.Count - 1).Select(Function(R) Trim(F.MsfReport(R, "Area") & "")).ToList
+                   Assert.Equal("NORTH STREET", Shown(Shown.IndexOf("LINE NORTH") + 1))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AreaLineRefusesATakenNameAndALineWithoutAreas()
+        Ui.Run(Sub()
+                   Dim F = AddLine()
+                   F.CboLineName.Text = "LINE NORTH"
+                   TickAreas(F, "SOUTH STREET")
+                   Press(F.Msf, Keys.Escape)
+                   Assert.Contains("This Line Name Already Exist", Messages)
+                   F.CboLineName.Text = "LINE EMPTY"
+                   Press(F.Msf, Keys.F1) : Press(F.Msf, Keys.Escape)
+                   Assert.Contains("No Areas Selected", Messages)
+                   Assert.Equal(1, Scalar("MAIN", "select count(*) from AreaLineMaster where AreaLineName like 'LINE%'"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AreaLineEditsAndDeletesALine()
+        Ui.Run(Sub()
+                   Dim F = AddLine()
+                   F.MsfReport.Row = Enumerable.Range(1, F.MsfReport.Rows.Count - 1).First(Function(R) F.MsfReport(R, "AreaLineName") & "" = "LINE NORTH")
+                   Press(F.MsfReport, Keys.Enter)
+                   Assert.Equal("NORTH STREET", F.Msf(1, "Area"))
+                   TickAreas(F, "SOUTH STREET")
+                   Press(F.Msf, Keys.Escape)
+                   Assert.Contains("Do You Want Edit Record", Messages)
+                   Assert.Equal("NORTH STREET,SOUTH STREET,Y", Scalar("MAIN", "select (select min(Area) from AreaLineMaster where AreaLineName='LINE NORTH' and isnull(de,'')<>'Y')+','+(select max(Area) from AreaLineMaster where AreaLineName='LINE NORTH' and isnull(de,'')<>'Y')+','+(select max(de) from AreaLineMaster where AreaLineName='LINE NORTH')"))
+                   F.MsfReport.Row = Enumerable.Range(1, F.MsfReport.Rows.Count - 1).First(Function(R) F.MsfReport(R, "AreaLineName") & "" = "LINE NORTH")
+                   Press(F.MsfReport, Keys.Delete)
+                   Assert.Equal(0, Scalar("MAIN", "select count(*) from AreaLineMaster where AreaLineName='LINE NORTH' and isnull(de,'')<>'Y'"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AreaLinePrintsAndExportsTheList()
+        Ui.Run(Sub()
+                   Dim F = AddLine(), Since = Now.AddSeconds(-1), Xls = IO.Path.GetTempFileName() & ".xls"
+                   WithDialogs(Sub() Press(F.MsfReport, Keys.P Or Keys.Control))
+                   WithDialogs(Sub() Press(F.MsfReport, Keys.F4), Xls)
+                   Assert.Contains("NORTH STREET", IO.File.ReadAllText(Xls))
+                   WaitPdf(Since, "AREA LINE MASTER as on")
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub Form3OpensWithItsItemsForItsCompany()
         Ui.Run(Sub()

@@ -338,9 +338,8 @@ Public Class FrmWeightTransfer
                     cmdHere.Parameters.AddWithValue("@BillNo", Trim(RefNo))
                 End If
                 FStr &= "SubCode,"
-                ' SubCode is written as Wf, which is 1 by this point, not a code taken from
-                ' CboSubProName.
-                TStr &= Val(Wf) & ","
+                TStr &= "(Select Top 1 SubCode from " & MAINDB & ".Dbo.SubProduct where SubProname=@SubProName),"
+                cmdHere.Parameters.AddWithValue("@SubProName", Trim(CboSubProName.Text))
                 FStr &= "VehicleNo,"
                 TStr &= "@VehicleNo,"
                 cmdHere.Parameters.AddWithValue("@VehicleNo", Trim(CboVehicle.Text))
@@ -568,7 +567,7 @@ L0:
             printTitle1 = ""
             ' Ctrl+P prints the grid with page setup, print and preview dialogs; the two tabs move
             ' the page count into the footer's right section.
-            MsfReport.PrintGrid("WEIGHTTRANSFER", C1.Win.C1FlexGrid.PrintGridFlags.FitToPageWidth Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPageSetupDialog Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPrintDialog Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPreviewDialog, Hedd, vbTab & vbTab & "Page {0} of {1}")
+            MsfReport.PrintGrid("WEIGHTTRANSFER", C1.Win.C1FlexGrid.PrintGridFlags.FitToPageWidth Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPageSetupDialog Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPrintDialog Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPreviewDialog, PrintTitle, vbTab & vbTab & "Page {0} of {1}")
         ElseIf e.KeyCode = Keys.F4 Then
             Dim DialogSave As New SaveFileDialog
             Dim Fstr As String : Fstr = ""

@@ -1,16 +1,18 @@
 #!/usr/bin/env bash
 # Builds the program, the stand-ins and the tests, starts the SQL Server stand-in on a fresh data
-# folder, and runs the tests under Mono inside Xvfb.
+# folder and the weighbridge stand-in, and runs the tests under Mono inside Xvfb.
 set -euo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 dotnet build stubs/SqlServer -c Release -v q -nologo
+dotnet build stubs/Weighbridge -c Release -v q -nologo
 dotnet build tests/CALRITEC.Tests -v q -nologo
 data=$(mktemp -d /tmp/calritec-test-data.XXXX); rmdir "$data"
 log="$data.log"
 dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll 1433 "$data" src/Database > "$log" 2>&1 &
 server=$!
-trap 'kill $server 2>/dev/null || true' EXIT
+. stubs/Weighbridge/weighbridge.sh "$(mktemp -d /tmp/calritec-weighbridge.XXXX)" tests/CALRITEC.Tests/bin/Debug/net48
+trap 'kill $server $weighbridge 2>/dev/null || true' EXIT
 for i in $(seq 1 100); do grep -q listening "$log" 2>/dev/null && break; sleep 0.2; done
 grep -q listening "$log" || { cat "$log"; exit 1; }
 xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe \

@@ -408,6 +408,72 @@ Public Class AdminTests
                End Sub)
     End Sub
 
+    ''' <summary>Opens the weighbridge screen from the menu for lorry TN01AB1234, unweighed, and material SAND.</summary>
+    Private Shared Function OpenWeighbridge() As FrmWeightTransfer
+        Exec("MAIN", "delete from SubProduct where SubCode=7901", "insert into SubProduct (SubCode,SubProName,Active,Sales) values (7901,'SAND','Y','Y')")
+        Exec("SRR822026", "delete from VehicleWeightTrans where VehicleNo='TN01AB1234'")
+        Exec("TRAN", "update BControl set RefNo=20,DCEmptyNo=5,YearControl='2026'")
+        Ui.OpenFromMenu("MnuWeightTransfer")
+        Dim F = Forms.FrmWeightTransfer
+        F.SKTimer.Enabled = False
+        F.CboVehicle.Text = "TN01AB1234" : Press(F.CboVehicle, Keys.Enter)
+        Return F
+    End Function
+
+    ''' <summary>Puts Kg on the platform of the weighbridge stand-in (tests/run.sh starts it) and waits for its frame.</summary>
+    Private Shared Sub OnPlatform(ByVal Kg As Integer)
+        IO.File.WriteAllText(Environment.GetEnvironmentVariable("WEIGHBRIDGE_LOAD"), Kg.ToString)
+        Threading.Thread.Sleep(800)
+    End Sub
+
+    <Fact>
+    Public Sub WeighbridgeWeighsALorryEmptyThenLoaded()
+        Ui.Run(Sub()
+                   Dim F = OpenWeighbridge()
+                   Assert.True(F.TxtEmptyWeight.Enabled)
+                   F.CboSubProName.Text = "SAND" : Press(F.CboSubProName, Keys.Enter)
+                   OnPlatform(4250) : Press(F.TxtEmptyWeight, Keys.F3)
+                   Assert.Equal("4250", F.TxtEmptyWeight.Text)
+                   F.CmdSave.PerformClick()
+                   Assert.Equal("WMC16-20261 7901 0.000", Scalar("SRR822026", "select BillNo+' '+cast(SubCode as varchar)+' '+cast(LoadWeight as varchar) from VehicleWeightTrans where VehicleNo='TN01AB1234' and EmptyWeight=4250 and RefNo=21 and RecIssNo=6"))
+                   F.CboVehicle.Text = "TN01AB1234" : Press(F.CboVehicle, Keys.Enter)
+                   Assert.Equal("4250.000", F.TxtEmptyWeight.Text)
+                   OnPlatform(12500) : Press(F.TxtLoadWeight, Keys.F3)
+                   Assert.Equal("8250.000", F.TxtNetWeight.Text)
+                   F.CmdSave.PerformClick()
+                   Assert.Equal(12500D, CDec(Scalar("SRR822026", "select LoadWeight from VehicleWeightTrans where VehicleNo='TN01AB1234' and BillNo='WMC16-20261'")))
+                   Assert.Equal("21 6", Scalar("TRAN", "select cast(RefNo as varchar)+' '+cast(DCEmptyNo as varchar) from BControl"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WeighbridgeRefusesAWeighingWithoutTareOverweightOrFutureDated()
+        Ui.Run(Sub()
+                   Dim F = OpenWeighbridge()
+                   F.CmdSave.PerformClick()
+                   F.TxtEmptyWeight.Text = "5000" : F.TxtLoadWeight.Text = "4000" : F.CmdSave.PerformClick()
+                   F.TxtLoadWeight.Text = "9000" : F.DtpTranDate.Value = Today.AddDays(1) : F.CmdSave.PerformClick()
+                   Assert.Equal({"Invalid Empty Weight", "Empty Weight Exceed Load Weight", "Not Accept Future Date "}, Messages.ToArray)
+                   Assert.Equal(0, Scalar("SRR822026", "select count(*) from VehicleWeightTrans where VehicleNo='TN01AB1234'"))
+                   F.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WeighbridgeListsPrintsAndExportsTheWeighings()
+        Ui.Run(Sub()
+                   Dim F = OpenWeighbridge(), Since = Now.AddSeconds(-1), Xls = IO.Path.GetTempFileName() & ".xls"
+                   Exec("SRR822026", "insert into VehicleWeightTrans (RDate,VehicleNo,SubCode,EmptyWeight,LoadWeight,RecIssNo,de) values ('" & Format(Today, "dd/MMM/yyyy") & "','TN01AB1234',7901,4000,9000,7,'N')")
+                   F.CmdView.PerformClick()
+                   Press(F.DtpToDate, Keys.Enter)
+                   Assert.Equal("TN01AB1234 5000.000", F.MsfReport(1, "VehicleNo") & " " & F.MsfReport(1, "NetWeight"))
+                   WithDialogs(Sub() Press(F.MsfReport, Keys.P Or Keys.Control))
+                   WithDialogs(Sub() Press(F.MsfReport, Keys.F4), Xls)
+                   Assert.Contains("TN01AB1234", IO.File.ReadAllText(Xls))
+                   WaitPdf(Since, "WEIGHT TRANSFER FROM")
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub Form3OpensWithItsItemsForItsCompany()
         Ui.Run(Sub()

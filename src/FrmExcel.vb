@@ -302,8 +302,6 @@ L0:     If Trim(Err.Description) <> "" Then
                     End If
                 Next I
             End With
-            sCmd.CommandText = "Update Code set cuscode=" & cuscode
-            sCmd.ExecuteNonQuery()
 L0:         If Trim(Err.Description) <> "" Then
                 MsgBox(Err.Description)
                 TRANS.Rollback()

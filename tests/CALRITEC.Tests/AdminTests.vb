@@ -474,6 +474,52 @@ Public Class AdminTests
                End Sub)
     End Sub
 
+    ''' <summary>Sheet1 of an .xls as the Jet provider reads it (its "." in headings become "#"); under
+    ''' Mono the import cannot read it, so the tests put it in the grid as the import would.</summary>
+    Private Shared Function Sheet(ByVal Heads As String, ByVal ParamArray Rows As String()) As DataTable
+        Dim T As New DataTable
+        For Each C In Heads.Split(","c) : T.Columns.Add(C) : Next
+        For Each R In Rows : T.Rows.Add(R.Split(","c)) : Next
+        Return T
+    End Function
+
+    <Fact>
+    Public Sub ExcelImportTakesOnlyAnXlsAndSavesTheSheetsCustomers()
+        Ui.Run(Sub()
+                   Exec("MAIN", "delete from Customer where EmployeeNo='E7001'")
+                   Ui.OpenFromMenu("MnuExcel")
+                   Dim F = Forms.FrmExcel, Csv = IO.Path.GetTempFileName() & ".csv"
+                   IO.File.WriteAllText(Csv, "")
+                   WithDialogs(Sub() F.CmdImport.PerformClick(), Csv)
+                   Assert.Contains("Invaild File", Messages)
+                   F.DataGrid.DataSource = Sheet("S#No,Sub#No,sof,Name,sof1,Add 1,Door No,Town,District,Ph#No", "1,E7001,MR,Anand's,S/O KUMAR,NEAR CHURCH,12A,FAIRLANDS,SALEM,9000000007")
+                   F.CmdSave.PerformClick()
+                   Assert.Equal("ANAND S|MR|S/O KUMAR NEAR CHURCH|12A|FAIRLANDS", Scalar("MAIN", "select CusName+'|'+Salutation+'|'+sof+'|'+doorno+'|'+area from Customer where EmployeeNo='E7001' and City='SALEM' and de='X'"))
+                   Assert.Contains("Saved Customer code " & CDec(Scalar("MAIN", "select CusCode from Customer where EmployeeNo='E7001'")).ToString("0"), Messages)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExcelImportSavesTamilProductNamesForItsCompany()
+        Ui.Run(Sub()
+                   Dim Comp As String = compcode
+                   compcode = "SRRB0"
+                   Try
+                       Exec("MAIN", "delete from SubProduct where SubCode in (7002,7003)", "insert into SubProduct (SubCode,SubProName) values (7003,'CHAIN')")
+                       Dim Code = Scalar("MAIN", "select cuscode from Code")
+                       Ui.OpenFromMenu("MnuExcel")
+                       Dim F = Forms.FrmExcel
+                       F.DataGrid.DataSource = Sheet("CODE NO,PRODUCT NAME TAMIL,PRODUCT NAME ENGLISH", "7002,மோதிரம்,RING", "7003,சங்கிலி,CHAIN")
+                       F.CmdSave.PerformClick()
+                       Assert.Contains("This Product Already Exist Code : 7003 ProdcutName : CHAIN TamilName : சங்கிலி", Messages)
+                       Assert.Equal("RING மோதிரம்", Scalar("MAIN", "select SubProName+' '+SubProNameT from SubProduct where SubCode=7002"))
+                       Assert.Equal(Code, Scalar("MAIN", "select cuscode from Code"))
+                   Finally
+                       compcode = Comp
+                   End Try
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub Form3OpensWithItsItemsForItsCompany()
         Ui.Run(Sub()

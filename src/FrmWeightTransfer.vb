@@ -338,8 +338,9 @@ Public Class FrmWeightTransfer
                     cmdHere.Parameters.AddWithValue("@BillNo", Trim(RefNo))
                 End If
                 FStr &= "SubCode,"
-                TStr &= "(Select Top 1 SubCode from " & MAINDB & ".Dbo.SubProduct where SubProname=@SubProName),"
-                cmdHere.Parameters.AddWithValue("@SubProName", Trim(CboSubProName.Text))
+                ' SubCode is written as Wf, which is 1 by this point, not a code taken from
+                ' CboSubProName.
+                TStr &= Val(Wf) & ","
                 FStr &= "VehicleNo,"
                 TStr &= "@VehicleNo,"
                 cmdHere.Parameters.AddWithValue("@VehicleNo", Trim(CboVehicle.Text))

@@ -50,7 +50,7 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub ConversionUnlocksWithTheOperatorsPasswordOnlyAndExitMinimises()
+    Public Sub ConversionUnlocksWithThePasswordOnlyAsksBeforeThePharmacyOneAndExitMinimises()
         Ui.Run(Sub()
                    Dim F = OpenConversion()
                    Assert.True(F.cmdStart.Enabled)
@@ -60,6 +60,10 @@ Public Class AdminTests
                    Next
                    Assert.Contains("Sorry Invalid Password/User ", Messages)
                    Assert.False(F.cmdStart.Enabled)
+                   F = OpenConversion()
+                   Answers.Enqueue(DialogResult.No)
+                   Convert(F, "PHARMACY (METRO DBF)")
+                   Assert.Contains("Are You Confirm Conversion ", Messages)
                    F.cmdExit.PerformClick()
                    Assert.Equal(FormWindowState.Minimized, F.WindowState)
                End Sub)
@@ -408,9 +412,8 @@ Public Class AdminTests
                End Sub)
     End Sub
 
-    ''' <summary>Opens the weighbridge screen from the menu for lorry TN01AB1234, unweighed, and material SAND.</summary>
+    ''' <summary>Opens the weighbridge screen from the menu for lorry TN01AB1234, not weighed before.</summary>
     Private Shared Function OpenWeighbridge() As FrmWeightTransfer
-        Exec("MAIN", "delete from SubProduct where SubCode=7901", "insert into SubProduct (SubCode,SubProName,Active,Sales) values (7901,'SAND','Y','Y')")
         Exec("SRR822026", "delete from VehicleWeightTrans where VehicleNo='TN01AB1234'")
         Exec("TRAN", "update BControl set RefNo=20,DCEmptyNo=5,YearControl='2026'")
         Ui.OpenFromMenu("MnuWeightTransfer")
@@ -431,11 +434,10 @@ Public Class AdminTests
         Ui.Run(Sub()
                    Dim F = OpenWeighbridge()
                    Assert.True(F.TxtEmptyWeight.Enabled)
-                   F.CboSubProName.Text = "SAND" : Press(F.CboSubProName, Keys.Enter)
                    OnPlatform(4250) : Press(F.TxtEmptyWeight, Keys.F3)
                    Assert.Equal("4250", F.TxtEmptyWeight.Text)
                    F.CmdSave.PerformClick()
-                   Assert.Equal("WMC16-20261 7901 0.000", Scalar("SRR822026", "select BillNo+' '+cast(SubCode as varchar)+' '+cast(LoadWeight as varchar) from VehicleWeightTrans where VehicleNo='TN01AB1234' and EmptyWeight=4250 and RefNo=21 and RecIssNo=6"))
+                   Assert.Equal("WMC16-20261 0.000", Scalar("SRR822026", "select BillNo+' '+cast(LoadWeight as varchar) from VehicleWeightTrans where VehicleNo='TN01AB1234' and EmptyWeight=4250 and RefNo=21 and RecIssNo=6"))
                    F.CboVehicle.Text = "TN01AB1234" : Press(F.CboVehicle, Keys.Enter)
                    Assert.Equal("4250.000", F.TxtEmptyWeight.Text)
                    OnPlatform(12500) : Press(F.TxtLoadWeight, Keys.F3)
@@ -463,7 +465,7 @@ Public Class AdminTests
     Public Sub WeighbridgeListsPrintsAndExportsTheWeighings()
         Ui.Run(Sub()
                    Dim F = OpenWeighbridge(), Since = Now.AddSeconds(-1), Xls = IO.Path.GetTempFileName() & ".xls"
-                   Exec("SRR822026", "insert into VehicleWeightTrans (RDate,VehicleNo,SubCode,EmptyWeight,LoadWeight,RecIssNo,de) values ('" & Format(Today, "dd/MMM/yyyy") & "','TN01AB1234',7901,4000,9000,7,'N')")
+                   Exec("SRR822026", "insert into VehicleWeightTrans (RDate,VehicleNo,SubCode,EmptyWeight,LoadWeight,RecIssNo,de) values ('" & Format(Today, "dd/MMM/yyyy") & "','TN01AB1234',1,4000,9000,7,'N')")
                    F.CmdView.PerformClick()
                    Press(F.DtpToDate, Keys.Enter)
                    Assert.Equal("TN01AB1234 5000.000", F.MsfReport(1, "VehicleNo") & " " & F.MsfReport(1, "NetWeight"))

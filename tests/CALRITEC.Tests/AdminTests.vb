@@ -333,7 +333,7 @@ Public Class AdminTests
     ''' no line named LINE NORTH.</summary>
     Private Shared Function OpenAreaLines() As FrmAreaLineMasterJewellers
         Exec("MAIN", "delete from AreaLineMaster where AreaLineName='LINE NORTH'", "delete from AreaMaster where AreaCode in ('A71','A72')",
-             "insert into AreaMaster values ('A71','NORTH STREET',1,'Y')", "insert into AreaMaster values ('A72','SOUTH STREET',2,'Y')")
+             "insert into AreaMaster (AreaCode,AreaName,AreaOrder,Active) values ('A71','NORTH STREET',1,'Y')", "insert into AreaMaster (AreaCode,AreaName,AreaOrder,Active) values ('A72','SOUTH STREET',2,'Y')")
         Ui.OpenFromMenu("MnuAreaLineMasterJewellers")
         Dim F = Forms.FrmAreaLineMasterJewellers
         F.SkTimer.Enabled = False
@@ -445,11 +445,13 @@ Public Class AdminTests
                    F.CmdSave.PerformClick()
                    Assert.Equal(12500D, CDec(Scalar("SRR822026", "select LoadWeight from VehicleWeightTrans where VehicleNo='TN01AB1234' and BillNo='WMC16-20261'")))
                    Assert.Equal("21 6", Scalar("TRAN", "select cast(RefNo as varchar)+' '+cast(DCEmptyNo as varchar) from BControl"))
+                   F.CboVehicle.Text = "TN01AB1234" : Press(F.CboVehicle, Keys.Enter)
+                   Assert.Equal("4250.000 False", F.TxtEmptyWeight.Text & " " & F.TxtEmptyWeight.Enabled)
                End Sub)
     End Sub
 
     <Fact>
-    Public Sub WeighbridgeRefusesAWeighingWithoutTareOverweightOrFutureDated()
+    Public Sub WeighbridgeRefusesAWeighingWithoutTareOverweightOrFutureDatedAndCancelClears()
         Ui.Run(Sub()
                    Dim F = OpenWeighbridge()
                    F.CmdSave.PerformClick()
@@ -457,6 +459,8 @@ Public Class AdminTests
                    F.TxtLoadWeight.Text = "9000" : F.DtpTranDate.Value = Today.AddDays(1) : F.CmdSave.PerformClick()
                    Assert.Equal({"Invalid Empty Weight", "Empty Weight Exceed Load Weight", "Not Accept Future Date "}, Messages.ToArray)
                    Assert.Equal(0, Scalar("SRR822026", "select count(*) from VehicleWeightTrans where VehicleNo='TN01AB1234'"))
+                   F.CmdExit.PerformClick()
+                   Assert.Equal("`C1 `1 ", Right(F.CboCashCounter.Text, 3) & " " & Right(F.CboBranch.Text, 2) & " " & F.TxtEmptyWeight.Text & F.CboVehicle.Text)
                    F.Close()
                End Sub)
     End Sub

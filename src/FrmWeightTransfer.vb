@@ -568,7 +568,7 @@ L0:
             printTitle1 = ""
             ' Ctrl+P prints the grid with page setup, print and preview dialogs; the two tabs move
             ' the page count into the footer's right section.
-            MsfReport.PrintGrid("WEIGHTTRANSFER", C1.Win.C1FlexGrid.PrintGridFlags.FitToPageWidth Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPageSetupDialog Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPrintDialog Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPreviewDialog, Hedd, vbTab & vbTab & "Page {0} of {1}")
+            MsfReport.PrintGrid("WEIGHTTRANSFER", C1.Win.C1FlexGrid.PrintGridFlags.FitToPageWidth Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPageSetupDialog Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPrintDialog Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPreviewDialog, PrintTitle, vbTab & vbTab & "Page {0} of {1}")
         ElseIf e.KeyCode = Keys.F4 Then
             Dim DialogSave As New SaveFileDialog
             Dim Fstr As String : Fstr = ""

@@ -18,6 +18,13 @@ Partial Public Class FrmBarcodePrint
     End Sub
 
     Private Sub TxtSearch_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSearch.TextChanged
+        ' The search list: items whose name starts with the text, or whose EAN is the text, with their active rates.
+        If Trim(TxtSearch.Text) = "" Then DataSearch.Visible = False : Exit Sub
+        Dim Da As New SqlClient.SqlDataAdapter("select S.SubProName,S.SubCode,S.ProCode,R.EanCode,R.MRP,R.SalRate from SubProduct S left join RateMaster R on R.SubCode=S.SubCode and isnull(R.Active,'')='Y' where isnull(S.Active,'')<>'N' and (S.SubProName like @Name or R.EanCode=@Ean or S.EanCode=@Ean) order by S.SubProName", MainStr)
+        Da.SelectCommand.Parameters.AddWithValue("@Name", Trim(TxtSearch.Text) & "%") : Da.SelectCommand.Parameters.AddWithValue("@Ean", Trim(TxtSearch.Text))
+        Dim Tb As New DataTable : Da.Fill(Tb)
+        DataSearch.DataSource = Tb : DataSearch.SetBounds(TxtSearch.Left, TxtSearch.Bottom, TxtSearch.Width, 120)
+        DataSearch.Visible = Tb.Rows.Count > 0 : DataSearch.BringToFront()
     End Sub
 
     Private Sub CmbSubProduct_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbSubProduct.KeyDown

@@ -37,7 +37,7 @@ Partial Public Class FrmBarcodePrint
         If UCase(Trim(conset.compcode)) = "SRRAC" Or UCase(Trim(conset.compcode)) = "SRRAD" Or UCase(Trim(conset.compcode)) = "SRRAE" Or UCase(Trim(conset.compcode)) = "SRRAV" Then
             TxtSearch.Text = "Roasted & Salted Cashew"
             lblcompname.Text = "Northfield Snack Company"
-            lblprocode.Text = TxtSearch.Text
+            lblproname.Text = TxtSearch.Text
 
 
             If DtpExpDate.Checked = False Then

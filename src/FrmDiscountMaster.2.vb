@@ -2,7 +2,7 @@ Partial Public Class FrmDiscountMaster
     Inherits System.Windows.Forms.Form
     Public WithEvents CmdReport As System.Windows.Forms.Button
 
-    Dim r As Integer = 0, EntMode As Integer, cuscode As Double
+    Dim r As Integer = 0 ' EntMode and cuscode: one copy, in FrmDiscountMaster.vb
     Dim cmd1 As New SqlClient.SqlCommandBuilder
     Dim ada1 As New SqlClient.SqlDataAdapter
     Dim rsd As New DataTable

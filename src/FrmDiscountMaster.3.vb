@@ -19,7 +19,7 @@ Partial Public Class FrmDiscountMaster
             If UCase(Trim(conset.compcode)) = "SRR69" Or UCase(Trim(conset.compcode)) = "SRR70" Or _
             UCase(Trim(conset.compcode)) = "SRR87" Or UCase(Trim(conset.compcode)) = "SRR88" Or _
             UCase(Trim(conset.compcode)) = "SRR83" Or UCase(Trim(conset.compcode)) = "SRR84" Or _
-            UCase(Trim(conset.compcode)) = "SRR85" Or UCase(Trim(conset.compcode)) = "SRR86" Then
+            UCase(Trim(conset.compcode)) = "SRR85" Or UCase(Trim(conset.compcode)) = "SRR86" Or UCase(Trim(conset.compcode)) = "SRRA4" Then
                 SqlStr += "(Select Top 1 ProductGroup from ProductGroup where ProductGroupCode=(Select Top 1 ProductGroupCode from " & _
                 "Product where ProCode=(Select Top 1 Procode from SubProduct where SubCode=D.SubCode))) ProductGroup,"
             Else
@@ -27,7 +27,7 @@ Partial Public Class FrmDiscountMaster
             End If
             SqlStr += "(Select Top 1 SubProName from SubProduct where SubCode=D.SubCode) SubProductName,(Select Top 1 SizeName from SizeMaster where SizeCode=D.SizeCode) SizeName,Ranges,MinPcs,MaxPcs,FromWeight,ToWeight,"
             ' Designer stays null when CrDrCode is null or 0, and is looked up only otherwise.
-            SqlStr += "(select top 1 Branch from Branch where BranchCode=D.Branch) BranchName,(Case when isnull(D.CrDrCode,0)=0 then Null else (Select Top 1 SubProName from SubProduct where CusCode=D.CrDrCode) end) Designer,Branch,Rno,RefNo,SubCode,SizeCode,CRDRCode,'' Sele "
+            SqlStr += "(select top 1 Branch from Branch where BranchCode=D.Branch) BranchName,(Case when isnull(D.CrDrCode,0)=0 then Null else (Select Top 1 CusName from Customer where CusCode=D.CrDrCode) end) Designer,Branch,Rno,RefNo,SubCode,SizeCode,CRDRCode,'' Sele "
             ' Rows whose de flag is 'Y' are left out; a null flag counts as not 'Y'.
             SqlStr += " from DiscMaster D where ISNULL(de,'')<>'Y' "
 
@@ -60,7 +60,7 @@ Partial Public Class FrmDiscountMaster
                     If UCase(Trim(conset.compcode)) = "SRR69" Or UCase(Trim(conset.compcode)) = "SRR70" Or _
                     UCase(Trim(conset.compcode)) = "SRR87" Or UCase(Trim(conset.compcode)) = "SRR88" Or _
                     UCase(Trim(conset.compcode)) = "SRR83" Or UCase(Trim(conset.compcode)) = "SRR84" Or _
-                    UCase(Trim(conset.compcode)) = "SRR85" Or UCase(Trim(conset.compcode)) = "SRR86" Then
+                    UCase(Trim(conset.compcode)) = "SRR85" Or UCase(Trim(conset.compcode)) = "SRR86" Or UCase(Trim(conset.compcode)) = "SRRA4" Then
                         SqlStr += " and SubCode in(Select SubCode from SubProduct where ProCode " & _
                 "in(Select ProCode from Product where ProductGroupCode in(" & Trim(TmpStr) & ") and isnull(Active,'')<>'N') and isnull(active,'')<>'N') "
                     Else

@@ -266,7 +266,7 @@ Partial Public Class FrmDiscountMaster
                 End If
                 ' For these company codes the checked rows are product groups. For the others they
                 ' are products, matched straight on ProCode.
-                If UCase(Trim(compcode)) = "SRR69" Or UCase(Trim(compcode)) = "SRR70" Or UCase(Trim(compcode)) = "SRR87" Or UCase(Trim(compcode)) = "SRR88" Or UCase(Trim(compcode)) = "SRR83" Or UCase(Trim(compcode)) = "SRR84" Or UCase(Trim(compcode)) = "SRR85" Or UCase(Trim(compcode)) = "SRR86" Then
+                If UCase(Trim(compcode)) = "SRR69" Or UCase(Trim(compcode)) = "SRR70" Or UCase(Trim(compcode)) = "SRR87" Or UCase(Trim(compcode)) = "SRR88" Or UCase(Trim(compcode)) = "SRR83" Or UCase(Trim(compcode)) = "SRR84" Or UCase(Trim(compcode)) = "SRR85" Or UCase(Trim(compcode)) = "SRR86" Or UCase(Trim(compcode)) = "SRRA4" Then
                     LstSubProduct = FillListView(LstSubProduct, 550, "select SubProName Name,SubCode Code from subProduct where ProCode in(Select ProCode from Product where ProductGroupCode in(" & Trim(PrdCode1) & ") and isnull(Active,'')<>'N') and isnull(active,'')<>'N' order by SubProName", MainCon, "ALL")
 
                 Else
@@ -297,7 +297,7 @@ Partial Public Class FrmDiscountMaster
                 If Trim(PrdCode) <> "" Then PrdCode = " and isnull(StockGroupCode,0) in (" & PrdCode & ") "
                 LstProductGroup = FillListView(LstProductGroup, 550, "select ProductGroup Name,ProductGroupCode Code from ProductGroup where isnull(active,'')<>'N' " & PrdCode & " order by Name", MainCon, "ALL")
             Else
-                If Trim(PrdCode) <> "" Then PrdCode = " and isnull(StockGroupCode,0) in (" & PrdCode & ") "
+                If Trim(PrdCode) <> "" Then PrdCode = " and isnull(PCounterCode,0) in (" & PrdCode & ") "
                 LstProductGroup = FillListView(LstProductGroup, 550, "select ProName Name,ProCode Code from Product where isnull(active,'')<>'N' " & PrdCode & " order by Name", MainCon, "ALL")
             End If
 

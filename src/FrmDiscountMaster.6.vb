@@ -53,7 +53,7 @@ Partial Public Class FrmDiscountMaster
                     End If
                     ' For these codes the checked entries are product group codes resolved through
                     ' Product. Otherwise they are matched directly as ProCode.
-                    If UCase(Trim(compcode)) = "SRR69" Or UCase(Trim(compcode)) = "SRR70" Or UCase(Trim(compcode)) = "SRR87" Or UCase(Trim(compcode)) = "SRR88" Or UCase(Trim(compcode)) = "SRR83" Or UCase(Trim(compcode)) = "SRR84" Or UCase(Trim(compcode)) = "SRR85" Or UCase(Trim(compcode)) = "SRR86" Then
+                    If UCase(Trim(compcode)) = "SRR69" Or UCase(Trim(compcode)) = "SRR70" Or UCase(Trim(compcode)) = "SRR87" Or UCase(Trim(compcode)) = "SRR88" Or UCase(Trim(compcode)) = "SRR83" Or UCase(Trim(compcode)) = "SRR84" Or UCase(Trim(compcode)) = "SRR85" Or UCase(Trim(compcode)) = "SRR86" Or UCase(Trim(compcode)) = "SRRA4" Then
                         LstSubProduct = FillListView(LstSubProduct, 550, "select SubProName Name,SubCode Code from subProduct where ProCode in(Select ProCode from Product where ProductGroupCode in(" & Trim(Pc) & ") and isnull(Active,'')<>'N') and isnull(active,'')<>'N' order by SubProName", MainCon, "ALL")
                     Else
                         LstSubProduct = FillListView(LstSubProduct, 550, "select SubProName Name,SubCode Code from SubProduct where ProCode in(" & Trim(Pc) & ") and isnull(active,'')<>'N' order by SubProName", MainCon, "ALL")

@@ -133,7 +133,7 @@ Partial Public Class FrmDiscountMaster
                     End If
                     ' For these company codes the checked values are product group codes, resolved
                     ' through Product. Otherwise they are matched directly as ProCode.
-                    If UCase(Trim(compcode)) = "SRR69" Or UCase(Trim(compcode)) = "SRR70" Or UCase(Trim(compcode)) = "SRR87" Or UCase(Trim(compcode)) = "SRR88" Or UCase(Trim(compcode)) = "SRR83" Or UCase(Trim(compcode)) = "SRR84" Or UCase(Trim(compcode)) = "SRR85" Or UCase(Trim(compcode)) = "SRR86" Then
+                    If UCase(Trim(compcode)) = "SRR69" Or UCase(Trim(compcode)) = "SRR70" Or UCase(Trim(compcode)) = "SRR87" Or UCase(Trim(compcode)) = "SRR88" Or UCase(Trim(compcode)) = "SRR83" Or UCase(Trim(compcode)) = "SRR84" Or UCase(Trim(compcode)) = "SRR85" Or UCase(Trim(compcode)) = "SRR86" Or UCase(Trim(compcode)) = "SRRA4" Then
                         understr = understr & " and T.SubCode in(Select SubCode from " & MAINDB & ".Dbo.SubProduct where ProCode in(Select ProCode from " & MAINDB & ".Dbo.Product where ProductGroupCode in(" & Trim(SubProdstr) & ") and isnull(Active,'')<>'N') and isnull(active,'')<>'N') "
                     Else
                         understr = understr & " and T.SubCode in(Select SubCode from " & MAINDB & ".Dbo.SubProduct where ProCode in(" & Trim(SubProdstr) & ") and isnull(active,'')<>'N') "

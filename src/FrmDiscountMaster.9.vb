@@ -157,12 +157,12 @@ Partial Public Class FrmDiscountMaster
                 End If
             End If
             ' For these company codes the second list holds product groups, and for others it
-            ' holds products. Both are filtered by StockGroupCode.
+            ' holds products: groups are filtered by StockGroupCode, products by PCounterCode.
             If UCase(Trim(compcode)) = "SRR69" Or UCase(Trim(compcode)) = "SRR70" Or UCase(Trim(compcode)) = "SRR87" Or UCase(Trim(compcode)) = "SRR88" Or UCase(Trim(compcode)) = "SRR83" Or UCase(Trim(compcode)) = "SRR84" Or UCase(Trim(compcode)) = "SRR85" Or UCase(Trim(compcode)) = "SRR86" Or UCase(Trim(compcode)) = "SRRA4" Then
                 If Trim(SelectCondition) <> "" Then SelectCondition = " and isnull(StockGroupCode,0) in (" & SelectCondition & ") "
                 LstProductGroup = FillListView(LstProductGroup, 550, "select ProductGroup Name,ProductGroupCode Code from ProductGroup where isnull(active,'')<>'N' " & SelectCondition & " order by Name", MainCon, "ALL")
             Else
-                If Trim(SelectCondition) <> "" Then SelectCondition = " and isnull(StockGroupCode,0) in (" & SelectCondition & ") "
+                If Trim(SelectCondition) <> "" Then SelectCondition = " and isnull(PCounterCode,0) in (" & SelectCondition & ") "
                 LstProductGroup = FillListView(LstProductGroup, 550, "select ProName Name,ProCode Code from Product where isnull(active,'')<>'N' " & SelectCondition & " order by Name", MainCon, "ALL")
             End If
             LstProductGroup.Focus()

@@ -22,7 +22,10 @@ Partial Class MainForm
             New String() {"&Items", "Item Master", "MnuItemNameG", "Wastage && Charges Min/Max", "MnuHmchargesMinMax", "Division", "MnuDivision", "Design Master", "MnuDesignMaster", "Barcode Print", "MnuBarcodePrint", "Discount Master", "MnuDiscountMaster"},
             New String() {"C&ash", "Cash Counter Report", "MnuCashCounterReportS", "Branch Cash Transfer", "MnuBranchCashTransfer", "Branch Issue Report", "MnuBranchIssueReport"},
             New String() {"&Savings", "Festival Receipt", "MnuFestivalReceipt", "Harvest Entry", "MnuHarvestEntry", "Savings Auto Posting", "MnuSavAuto", "Savings Recovery", "MnuSavingsRecovery"},
-            New String() {"&Reports", "Customer Greetings && Lists", "MnuReportForm"},
+            New String() {"&Reports", "Birthdays", "MnuReportForm13", "Wedding Days", "MnuReportForm14", "Birthdays && Wedding Days", "MnuReportForm19",
+                "Customers by Name", "MnuReportForm1", "by S/o", "MnuReportForm2", "by C/o", "MnuReportForm3", "by Door No", "MnuReportForm4",
+                "by Address 1", "MnuReportForm5", "by Address 2", "MnuReportForm6", "by Address 3", "MnuReportForm7", "by Area", "MnuReportForm8",
+                "by City", "MnuReportForm9", "by Phone", "MnuReportForm10", "by Cell", "MnuReportForm11", "by Category", "MnuReportForm12"},
             New String() {"A&dmin", "Conversion", "MnuConversion", "Delete Transactions", "MnuDeleteTransactions", "Excel Import", "MnuExcel", "Area Line Master", "MnuAreaLineMasterJewellers", "Weight Transfer", "MnuWeightTransfer", "Form3", "MnuForm3", "E&xit", "MnuExit"}}
             Dim Top As New ToolStripMenuItem(Group(0))
             For I As Integer = 1 To Group.Length - 1 Step 2

@@ -56,8 +56,8 @@ Public Class MainForm
             Case "MnuHmchargesMinMax" : NotYet(sender)
             Case "MnuDivision" : NotYet(sender)
             Case "MnuDesignMaster" : NotYet(sender)
-            Case "MnuBarcodePrint" : NotYet(sender)
-            Case "MnuDiscountMaster" : NotYet(sender)
+            Case "MnuBarcodePrint" : OpenChild(FrmBarcodePrint, VFrmBarcodePrint)
+            Case "MnuDiscountMaster" : OpenChild(FrmDiscountMaster)
             Case "MnuCashCounterReportS" : NotYet(sender)
             Case "MnuBranchCashTransfer" : NotYet(sender)
             Case "MnuBranchIssueReport" : NotYet(sender)
@@ -65,7 +65,9 @@ Public Class MainForm
             Case "MnuHarvestEntry" : NotYet(sender)
             Case "MnuSavAuto" : NotYet(sender)
             Case "MnuSavingsRecovery" : NotYet(sender)
-            Case "MnuReportForm" : NotYet(sender)
+            Case "MnuReportForm1", "MnuReportForm2", "MnuReportForm3", "MnuReportForm4", "MnuReportForm5", "MnuReportForm6", "MnuReportForm7", "MnuReportForm8", "MnuReportForm9", "MnuReportForm10", "MnuReportForm11", "MnuReportForm12", "MnuReportForm13", "MnuReportForm14", "MnuReportForm19"
+                ' reportform reads rep once, as it loads: a new instance for each choice.
+                rep = Val(Mid(CType(sender, ToolStripItem).Name, 14)) : reportform.Dispose() : OpenChild(reportform)
             Case "MnuConversion" : NotYet(sender)
             Case "MnuDeleteTransactions" : NotYet(sender)
             Case "MnuExcel" : NotYet(sender)

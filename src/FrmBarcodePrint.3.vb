@@ -43,7 +43,7 @@ Partial Public Class FrmBarcodePrint
             MsgReturn = ""
             MsgMessage = "EANCODE"
             MsgTitle = "R.Sample"
-            FrmMsgBox.TxtInput.Text = IIf(Trim(Trim("" & DataSearch.Item("EANCODE", DataSearch.CurrentRow.Index).Value & "")) = "", "|" & Val(Trim("" & DataSearch.Item("SUBCODE", DataSearch.CurrentRow.Index).Value & "")), Trim(Trim("" & DataSearch.Item("EANCODE", DataSearch.CurrentRow.Index).Value & "")))
+            FrmMsgBox.TxtInput.Text = IIf(Trim(Trim("" & DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & "")) = "", "|" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")), Trim(Trim("" & DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & "")))
             MsgShow = "3"
             FrmMsgBox.ShowDialog()
 
@@ -123,7 +123,7 @@ Partial Public Class FrmBarcodePrint
             MsgReturn = ""
             MsgMessage = "EANCODE"
             MsgTitle = "R.Sample"
-            FrmMsgBox.TxtInput.Text = IIf(Trim(Trim("" & DataSearch.Item("EANCODE", DataSearch.CurrentRow.Index).Value & "")) = "", "|" & Val(Trim("" & DataSearch.Item("SUBCODE", DataSearch.CurrentRow.Index).Value & "")), Trim(Trim("" & DataSearch.Item("EANCODE", DataSearch.CurrentRow.Index).Value & "")))
+            FrmMsgBox.TxtInput.Text = IIf(Trim(Trim("" & DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & "")) = "", "|" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")), Trim(Trim("" & DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & "")))
             MsgShow = "3"
             FrmMsgBox.ShowDialog()
 

@@ -11,7 +11,7 @@ Partial Class reportform
 
     Private Sub cmdemail_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdemail.Click
         Dim Uid As String = LCase(SKPARAMCONTROL("EMAIL_ID", "PARAMTEXT"))
-        Dim PWD As String = LCase(SKPARAMCONTROL("EMAIL_PASSWORD", "PARAMTEXT"))
+        Dim PWD As String = SKPARAMCONTROL("EMAIL_PASSWORD", "PARAMTEXT")
 
 
         ' Both the mail id and the password must be non-blank before anything is sent.
@@ -72,7 +72,7 @@ Partial Class reportform
                             mail.Subject = "MESSAGE"
 
                         End If
-                        mail.Body = Me.TxtSMSmsg.Text
+                        mail.Body = IIf(LsvAll1.Items(I).SubItems(14).Text = "W", Me.TxtWedMsg.Text, Me.TxtSMSmsg.Text)
 
 
                         If MainForm.rep = 13 Then
@@ -93,7 +93,7 @@ Partial Class reportform
 
 
                         mail.DeliveryNotificationOptions = DeliveryNotificationOptions.OnFailure
-                        mail.ReplyTo = New MailAddress(TXTEMAIL.Text)
+                        mail.ReplyToList.Add(TXTEMAIL.Text)
                         smt.Send(mail)
 
 

@@ -5,12 +5,21 @@ set -euo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 dotnet build stubs/SqlServer -c Release -v q -nologo
+dotnet build stubs/SmtpServer -c Release -v q -nologo
+dotnet build stubs/SmsModem -c Release -v q -nologo
 dotnet build tests/CALRITEC.Tests -v q -nologo
 data=$(mktemp -d /tmp/calritec-test-data.XXXX); rmdir "$data"
 log="$data.log"
 dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll 1433 "$data" src/Database > "$log" 2>&1 &
 server=$!
-trap 'kill $server 2>/dev/null || true' EXIT
+# The mail server (certificate from stubs/SmtpServer/setup.sh) and the SMS modem, on folders the tests read.
+export CALRITEC_MAIL="$data.mail" CALRITEC_SMS="$data.sms" CALRITEC_SMS_PORT="$data.sms-port"
+OPENSSL_CONF=stubs/SmtpServer/tls.cnf dotnet stubs/SmtpServer/bin/Release/net10.0/SmtpServer.dll 587 "$CALRITEC_MAIL" \
+  /etc/calritec-smtp/cert.pem /etc/calritec-smtp/key.pem greetings@calritec.test StandIn-Mail-26 >> "$log.mail" 2>&1 &
+mail=$!
+setsid bash stubs/SmsModem/start.sh "$CALRITEC_SMS_PORT" "$CALRITEC_SMS" >> "$log.sms" 2>&1 &
+sms=$!
+trap 'kill $server $mail 2>/dev/null; kill -- -$sms 2>/dev/null || true' EXIT
 for i in $(seq 1 100); do grep -q listening "$log" 2>/dev/null && break; sleep 0.2; done
 grep -q listening "$log" || { cat "$log"; exit 1; }
 xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe \

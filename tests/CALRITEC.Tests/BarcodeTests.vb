@@ -1,0 +1,218 @@
+' The barcode group's jobs: FrmBarcodePrint, FrmDiscountMaster and reportform (greetings), each opened from MainForm's menu.
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Reflection
+
+Public Class BarcodeTests
+    ' An item (SubCode 9101) with an active rate, found by the search and picked with Enter.
+    Private Function PickedItem(ByVal Name As String) As FrmBarcodePrint
+        Sql("delete from SubProduct where SubCode in (9101,9102); delete from RateMaster where SubCode in (9101,9102); delete from SubRateMaster where ProCode=91; delete from Product where ProCode=91")
+        Sql("insert into Product (ProCode,ProName,Active) values (91,'DRY FRUITS','Y'); insert into TagType (TagTypeCode,Type,Active) select 91,'NUTTY','Y' where not exists (select * from TagType where TagTypeCode=91)")
+        Sql("insert into SubProduct (SubCode,ProCode,SubProName,EanCode,TagType,Active) values (9101,91,'" & Name & "','',91,'Y')")
+        Sql("insert into RateMaster (ProCode,SubCode,EanCode,MRP,SalRate,Active) values (91,9101,'8901000091011',250,240,'Y')")
+        Ui.OpenFromMenu("MnuBarcodePrint")
+        Dim F = Forms.FrmBarcodePrint : F.SkTimer.Enabled = False
+        Find(F, Name)
+        Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.Enter))
+        Return F
+    End Function
+
+    ' Searches Text; the list's current row is the one whose EanCode is Ean (the first row when Ean is "").
+    Private Sub Find(ByVal F As FrmBarcodePrint, ByVal Text As String, Optional ByVal Ean As String = "")
+        F.TxtSearch.Text = "" : F.TxtSearch.Text = Text
+        F.DataSearch.CurrentCell = F.DataSearch.Rows.Cast(Of DataGridViewRow).First(Function(R) Ean = "" OrElse R.Cells("EanCode").Value & "" = Ean).Cells(0)
+    End Sub
+
+    <Fact>
+    Public Sub SearchListPicksTheItemAndItsRate()
+        Ui.Run(Sub()
+                   Dim F = PickedItem("CASHEW 250G")
+                   Assert.Equal("CASHEW 250G", F.lblproname.Text)
+                   Assert.Equal("9101", F.lblprocode.Text)
+                   Assert.Equal("240.00", F.TxtMRP.Text) : Assert.Equal("Rs.240.00", F.lblRs.Text)
+                   Assert.False(F.DataSearch.Visible)
+                   F.TxtSearch.Text = "8901000091011"
+                   Assert.Equal(1, F.DataSearch.Rows.Count) : Assert.Equal("CASHEW 250G", F.DataSearch.Item("SubProName", 0).Value)
+               End Sub)
+    End Sub
+
+    ' Keys A (add), E (edit) and Delete on the search list, each rate asked in FrmMsgBox.
+    <Fact>
+    Public Sub RatesAreAddedEditedAndSwitchedOff()
+        Ui.Run(Sub()
+                   Dim F = PickedItem("ALMOND 500G")
+                   Sql("insert into SubRateMaster (ProCode,MrpPer,WholeSale1Per) values (91,5,3)")
+                   Find(F, "ALMOND 500G")
+                   Inputs("300", "280", "8901000091028")
+                   Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.A))
+                   Assert.Equal("8901000091028", Sql("select EanCode from SubProduct where SubCode=9101"))
+                   Assert.Equal(2, CInt(Sql("select count(*) from RateMaster where SubCode=9101 and Active='Y'")))
+                   Assert.Equal(3D, CDec(Sql("select WholeSale1Per from RateMaster where SubCode=9101 and EanCode='8901000091028'")))
+                   Find(F, "ALMOND 500G")
+                   Dim OldEan = F.DataSearch.Item("EanCode", 0).Value
+                   Inputs("310", "290", "8901000091035")
+                   Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.E))
+                   Assert.Equal("N", Sql("select min(Active) from RateMaster where SubCode=9101 and EanCode='" & OldEan & "'"))
+                   Assert.Equal(290D, CDec(Sql("select SalRate from RateMaster where SubCode=9101 and EanCode='8901000091035' and Active='Y'")))
+                   Find(F, "8901000091035", "8901000091035")
+                   Answers.Enqueue(DialogResult.No)
+                   Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.Delete))
+                   Assert.Equal("Y", Sql("select Active from RateMaster where EanCode='8901000091035'"))
+                   Find(F, "8901000091035", "8901000091035")
+                   Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.Delete))
+                   Assert.Equal("N", Sql("select Active from RateMaster where EanCode='8901000091035'"))
+                   Inputs("0")
+                   Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.A))
+                   Assert.Equal(1, CInt(Sql("select count(*) from RateMaster where SubCode=9101 and Active='Y'")))
+               End Sub)
+    End Sub
+
+    ' Company SRRAC: the label file in rows of four, its .Bat, printed through the printer stand-in.
+    <Fact>
+    Public Sub SmallLabelsGoToTheLabelPrinter()
+        Ui.Run(Sub()
+                   Dim Comp = compcode, Dir = SKCurDir
+                   Try
+                       compcode = "SRRAC" : SKCurDir = Scratch()
+                       Dim F = PickedItem("PISTA 100G")
+                       Raise(F.TxtNo_Tags, "KeyDown", New KeyEventArgs(Keys.Enter))
+                       Assert.False(File.Exists(Path.Combine(SKCurDir, "SupBarPrint.Bat")))
+                       Dim Since = Date.Now
+                       F.TxtMRP.Text = "99" : F.TxtNo_Tags.Text = "6"
+                       Raise(F.TxtNo_Tags, "KeyDown", New KeyEventArgs(Keys.Enter))
+                       Dim Lines = File.ReadAllLines(Path.Combine(SKCurDir, "SupBarPrint.txt"))
+                       Assert.Equal(2, Lines.Count(Function(L) L = "E"))
+                       Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("BQ,") And L.EndsWith(",8901000091011")))
+                       Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("AA,") And L.EndsWith(",Roasted & Salted Cas")))
+                       Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("AB,") And L.EndsWith(",Rs.99.00")))
+                       Assert.Contains("SupBarPrint.txt>prn", File.ReadAllText(Path.Combine(SKCurDir, "SupBarPrint.Bat")))
+                       Printed(Since, "SupBarPrint.txt")
+                   Finally
+                       compcode = Comp : SKCurDir = Dir
+                   End Try
+               End Sub)
+    End Sub
+
+    ' Company SRR64: the A4 sheet from label 63 (Enter in TxtBarTagNo) runs onto a second page.
+    <Fact>
+    Public Sub SheetOfLabelsPrintsFromTheFirstFreeLabel()
+        Ui.Run(Sub()
+                   Dim Comp = compcode
+                   Try
+                       compcode = "SRR64"
+                       Dim F = PickedItem("WALNUT 200G")
+                       F.TxtNo_Tags.Text = "5" : F.TxtBarTagNo.Text = "63"
+                       Dim Since = Date.Now
+                       Raise(F.TxtBarTagNo, "KeyDown", New KeyEventArgs(Keys.Enter))
+                       Dim Pdf = Printed(Since, "Untitled", "WALNUT 200G")
+                       Assert.Contains("NUTTY", Pdf) : Assert.Contains("Rs.240.00", Pdf) : Assert.Equal(2, Pdf.Count(Function(C) C = vbFormFeed))
+                   Finally
+                       compcode = Comp
+                   End Try
+               End Sub)
+    End Sub
+
+    ' The 105 x 75 mm label: BarCode.Txt in TSPL and its .Bat; no print without a count.
+    <Fact>
+    Public Sub BigLabelIsWrittenAndPrinted()
+        Ui.Run(Sub()
+                   Dim Dir = SKCurDir
+                   Try
+                       SKCurDir = Scratch()
+                       Ui.OpenFromMenu("MnuBarcodePrint")
+                       Dim F = Forms.FrmBarcodePrint : F.SkTimer.Enabled = False
+                       Raise(F.CmdPPrint, "Click", EventArgs.Empty)
+                       Assert.Contains("Invalid No of Print", Messages) : Assert.False(File.Exists(Path.Combine(SKCurDir, "BarCode.Txt")))
+                       F.TxtPrintFormat.Text = "2" : Raise(F.CmdRefresh, "Click", EventArgs.Empty)
+                       F.TxtPNoOfPrint.Text = "3"
+                       Dim Since = Date.Now
+                       Raise(F.CmdPPrint, "Click", EventArgs.Empty)
+                       Dim Txt = File.ReadAllText(Path.Combine(SKCurDir, "BarCode.Txt"))
+                       Assert.Contains("BARCODE 050,060,""128M"",100,0,0,2,2,""490201501""", Txt)
+                       Assert.Contains("SET CUTTER OFF", Txt) : Assert.Contains("PRINT 1,3", Txt)
+                       Printed(Since, "BarCode.txt")
+                   Finally
+                       SKCurDir = Dir
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingBarcodePrintClearsItsFlag()
+        Ui.Run(Sub()
+                   Ui.OpenFromMenu("MnuBarcodePrint")
+                   Forms.FrmBarcodePrint.SkTimer.Enabled = False
+                   Assert.True(VFrmBarcodePrint)
+                   Forms.FrmBarcodePrint.Close()
+                   Assert.False(VFrmBarcodePrint) : Assert.True(Forms.MainForm.Picture1.Visible)
+               End Sub)
+    End Sub
+End Class
+
+Module BarcodeHelp
+    ' Runs T-SQL batches on the main database (or Db); gives the first column of the first row.
+    Function Sql(ByVal Text As String, Optional ByVal Db As String = Nothing) As Object
+        Using Con As New SqlConnection(If(Db Is Nothing, MainStr, TranStr))
+            Con.Open()
+            Dim V = New SqlCommand(Text, Con).ExecuteScalar()
+            Return If(TypeOf V Is DBNull, Nothing, V)
+        End Using
+    End Function
+
+    ' Raises a control's event as the control does (for handlers on controls the form keeps hidden).
+    Sub Raise(ByVal C As Control, ByVal EventName As String, ByVal E As EventArgs)
+        GetType(Control).GetMethod("On" & EventName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {E})
+    End Sub
+
+    ' The texts typed into the next FrmMsgBox input boxes, in turn.
+    Sub Inputs(ParamArray Texts As String())
+        Static Queue As New Queue(Of String), Joined As Boolean
+        For Each T In Texts : Queue.Enqueue(T) : Next
+        If Joined Then Return
+        Joined = True
+        AddHandler Forms.FrmMsgBox.VisibleChanged, Sub()
+                                                       If Forms.FrmMsgBox.Visible And Forms.FrmMsgBox.TxtInput.Visible And Queue.Count > 0 Then Forms.FrmMsgBox.TxtInput.Text = Queue.Dequeue
+                                                   End Sub
+    End Sub
+
+    ' Answers the print, page-setup and save dialogs with OK (the file name SaveAs in a save dialog) and prints from a preview.
+    Public SaveAs As String
+    Private Dialogs As Timer
+    Sub AnswerDialogs()
+        If Dialogs IsNot Nothing Then Return
+        Dialogs = New Timer With {.Interval = 200}
+        AddHandler Dialogs.Tick, Sub()
+                                     For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
+                                         If Not F.Visible Then Continue For
+                                         If F.GetType.Name = "DialogForm" Then
+                                             Dim Name = F.Controls.OfType(Of ComboBox).Where(Function(C) C.Text = "").FirstOrDefault
+                                             If Name IsNot Nothing And SaveAs <> "" Then Name.Text = SaveAs
+                                             CType(F.AcceptButton, Button).PerformClick()
+                                         ElseIf F.GetType.Name = "PreviewWindow" Then
+                                             F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print").PerformClick()
+                                         End If
+                                     Next
+                                 End Sub
+        Dialogs.Start()
+    End Sub
+
+    Function Scratch() As String
+        Dim D = Path.Combine(Path.GetTempPath(), "calritec-barcode-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(D)
+        Return D
+    End Function
+
+    ' The text (pdftotext) of a PDF printed since Since under the job title Title (a .Bat's text file, or "Untitled" for
+    ' a PrintDocument) whose text holds Needle, waited for.
+    Function Printed(ByVal Since As Date, ByVal Title As String, Optional ByVal Needle As String = "") As String
+        For I = 1 To 120
+            For Each Pdf In New DirectoryInfo("/var/spool/cups-pdf/out").GetFiles(Title & "_*.pdf").Where(Function(P) P.LastWriteTime >= Since.AddSeconds(-1))
+                Dim P = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim Text = P.StandardOutput.ReadToEnd : P.WaitForExit()
+                If Text.Contains(Needle) Then Return Text
+            Next
+            Threading.Thread.Sleep(500) : Application.DoEvents()
+        Next
+        Throw New Exception("no PDF printed as " & Title & " with " & Needle)
+    End Function
+End Module

@@ -147,6 +147,109 @@ Public Class BarcodeTests
                    Assert.False(VFrmBarcodePrint) : Assert.True(Forms.MainForm.Picture1.Visible)
                End Sub)
     End Sub
+
+    ' Counter 92 > product 92 > item 9201, size 92, smith 92, range 92 (1 to 2 g); the rules' list opened as Add does.
+    Private Function DiscountForm() As FrmDiscountMaster
+        Sql("delete from DiscMaster where SubCode=9201; delete from PCounter where PCounterCode=92; delete from Product where ProCode=92; delete from SubProduct where SubCode=9201; delete from SizeMaster where SizeCode=92; delete from Customer where CusCode=92; delete from RangeMaster where RangeValue=92")
+        Sql("insert into PCounter values (92,'COUNTER T','Y'); insert into Product (ProCode,ProName,PCounterCode,StockGroupCode,Active) values (92,'BANGLES',92,0,'Y')")
+        Sql("insert into SubProduct (SubCode,ProCode,SubProName,Active) values (9201,92,'KADA BANGLE','Y'); insert into SizeMaster values (92,'SIZE 2.4',2.4,'Y')")
+        Sql("insert into Customer (CusCode,CusName,Category) values (92,'TEST SMITH','GOLD SMITH'); insert into RangeMaster values (92,1,2,'Y')")
+        Ui.OpenFromMenu("MnuDiscountMaster")
+        Dim F = Forms.FrmDiscountMaster : F.SkTimer.Enabled = False
+        F.CmdAdd.PerformClick() : F.ChkFilter.Checked = False
+        For Each Lv In {F.LstStockGroup, F.LstSize, F.LstDesigner} : Raise(Lv, "KeyDown", New KeyEventArgs(Keys.F1)) : Next
+        Return F
+    End Function
+
+    ' Ticks the item whose name starts with Name and sends Enter, as the key chain goes.
+    Private Sub Pick(ByVal Lv As ListView, ByVal Name As String)
+        Lv.Items.Cast(Of ListViewItem).First(Function(I) I.Text.StartsWith(Name)).Checked = True
+        Raise(Lv, "KeyDown", New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    Private Sub ChainToRange(ByVal F As FrmDiscountMaster)
+        Pick(F.LstStockGroup, "COUNTER T") : Pick(F.LstProductGroup, "BANGLES") : Pick(F.LstSubProduct, "KADA BANGLE") : Pick(F.LstSize, "SIZE 2.4")
+        Pick(F.LstBranch, "MAIN BRANCH") : Pick(F.LstDesigner, "TEST SMITH")
+        For Each Lv In {F.LstBrand, F.LstDesign, F.LstStyle, F.LstColour} : Pick(Lv, "NO`") : Next
+    End Sub
+
+    <Fact>
+    Public Sub DiscountRuleIsSavedThroughTheKeyChain()
+        Ui.Run(Sub()
+                   Dim F = DiscountForm()
+                   Dim RefNo = CInt(Sql("select isnull(ReOrderNo,1)+1 from BControl", "Tran"))
+                   ChainToRange(F)
+                   F.TxtRange.Text = "92" : Raise(F.TxtRange, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   Assert.Equal("2", F.TxtToWt.Text)
+                   Raise(F.CboDisc, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   F.TxtMaxPcs.Text = "4" : Raise(F.TxtMaxPcs, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   Assert.Contains("Saved", Messages)
+                   Assert.Equal("PER 4.00 9201 1 92 92 92.00 1.000 2.000 " & RefNo, Sql("select DiscFlag+' '+cast(Discount as varchar)+' '+cast(ProCode as varchar)+' '+cast(Branch as varchar)+' '+cast(SizeCode as varchar)+' '+cast(CRDRCode as varchar)+' '+cast(Ranges as varchar)+' '+cast(FromWeight as varchar)+' '+cast(ToWeight as varchar)+' '+cast(RefNo as varchar) from DiscMaster where SubCode=9201 and de='N'"))
+                   Assert.Equal(RefNo, CInt(Sql("select ReOrderNo from BControl", "Tran")))
+                   Assert.Equal("TEST SMITH", F.Msf.Item(1, 10)) : Assert.Equal("2.001", F.TxtFrWt.Text)
+               End Sub)
+    End Sub
+
+    ' A range must be above 0 and in RangeMaster; No at the question saves nothing.
+    <Fact>
+    Public Sub DiscountRuleNeedsAKnownRangeAndAYes()
+        Ui.Run(Sub()
+                   Dim F = DiscountForm()
+                   Raise(F.LstStockGroup, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   Assert.Contains("Please Select Any Stock Group", Messages)
+                   ChainToRange(F)
+                   F.TxtRange.Text = "0" : Raise(F.TxtRange, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   F.TxtRange.Text = "93" : F.TxtMaxPcs.Text = "4" : Raise(F.TxtMaxPcs, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   Assert.Contains("Invalid Range", Messages) : Assert.Contains("Range Master Invalid", Messages)
+                   F.TxtRange.Text = "92" : Answers.Enqueue(DialogResult.No)
+                   Raise(F.TxtMaxPcs, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   Assert.Contains("Do You Want Add Record", Messages)
+                   Assert.Equal(0, CInt(Sql("select count(*) from DiscMaster where SubCode=9201")))
+               End Sub)
+    End Sub
+
+    ' The view lists the active rules only; the filter keeps the ticked branch.
+    <Fact>
+    Public Sub ActiveRulesAreViewed()
+        Ui.Run(Sub()
+                   Dim F = DiscountForm()
+                   Sql("insert into DiscMaster (SubCode,SizeCode,Branch,Ranges,MinPcs,MaxPcs,FromWeight,ToWeight,de) values (9201,92,1,92,3,3,1,2,'N'),(9201,92,1,92,7,7,1,2,'Y'),(9201,92,2,92,5,5,1,2,'N')")
+                   Pick(F.LstStockGroup, "COUNTER T")
+                   F.CmdView.PerformClick()
+                   Dim Rows = Function() Enumerable.Range(1, F.Msf.Rows.Count - 1).Where(Function(R) F.Msf.Item(R, 2) & "" = "KADA BANGLE").Select(Function(R) F.Msf.Item(R, 5) & "").ToList
+                   Assert.Equal({"3", "5"}, Rows().OrderBy(Function(X) X))
+                   F.ChkFilter.Checked = True : F.LstBranch.Items.Cast(Of ListViewItem).First(Function(I) I.Text.StartsWith("MAIN BRANCH")).Checked = True
+                   F.CmdView.PerformClick()
+                   Assert.Equal({"3"}, Rows())
+               End Sub)
+    End Sub
+
+    ' The stock against the rules' minimum (CmdReport), printed with Ctrl+P and saved for Excel with F4.
+    <Fact>
+    Public Sub StockReportIsShownPrintedAndExported()
+        Ui.Run(Sub()
+                   Dim F = DiscountForm()
+                   Sql("insert into DiscMaster (SubCode,SizeCode,Branch,Ranges,MinPcs,MaxPcs,FromWeight,ToWeight,de) values (9201,92,1,92,4,6,1,2,'N')")
+                   Sql("delete from Taged where SubCode=9201; insert into Taged (TagId,TagNo,RDate,Pieces,GrsWeight,NetWeight,RateID,ProCode,SubCode,SizeCode,Branch) values ('T1','1','01/Apr/2026',2,1.5,1.4,100,92,9201,92,1),('T2','2','01/Apr/2026',1,3,3,100,92,9201,92,1)", "Tran")
+                   Pick(F.LstStockGroup, "ALL") : Pick(F.LstProductGroup, "BANGLES")
+                   F.DtpToDate.Value = Date.Today.AddDays(1)
+                   Raise(F.CmdReport, "Click", EventArgs.Empty)
+                   Dim Row = Enumerable.Range(0, F.MsfReport.Rows.Count).First(Function(R) F.MsfReport.Item(R, 1) & "" = "Size : SIZE 2.4")
+                   Dim Col = Enumerable.Range(3, F.MsfReport.Cols.Count - 3).First(Function(C) Val(F.MsfReport.Item(0, C) & "") = 92)
+                   Assert.Equal("2 4 6", F.MsfReport.Item(Row, Col) & " " & F.MsfReport.Item(Row, Col + 1) & " " & F.MsfReport.Item(Row, Col + 2))
+                   AnswerDialogs()
+                   Dim Since = Date.Now
+                   Raise(F.MsfReport, "KeyDown", New KeyEventArgs(Keys.Control Or Keys.P))
+                   Assert.Contains("KADA BANGLE", Printed(Since, "Untitled", "DiscMaster AS ON"))
+                   SaveAs = Path.Combine(Scratch(), "stock.xls")
+                   Raise(F.MsfReport, "KeyDown", New KeyEventArgs(Keys.F4))
+                   Assert.Contains("Size : SIZE 2.4", File.ReadAllText(SaveAs))
+                   Dim Excel = Application.OpenForms.Cast(Of Form).First(Function(X) X.Text = "stock.xls - Excel")
+                   Excel.Close()
+                   F.CmdExit.PerformClick()
+                   Assert.Equal(FormWindowState.Minimized, F.WindowState)
+               End Sub)
+    End Sub
 End Class
 
 Module BarcodeHelp
@@ -175,7 +278,8 @@ Module BarcodeHelp
                                                    End Sub
     End Sub
 
-    ' Answers the print, page-setup and save dialogs with OK (the file name SaveAs in a save dialog) and prints from a preview.
+    ' Answers the print, page-setup and save dialogs with OK (the file name SaveAs in a save dialog) and prints from a
+    ' preview; the click comes after the tick, so that a dialog the click opens is answered too.
     Public SaveAs As String
     Private Dialogs As Timer
     Sub AnswerDialogs()
@@ -187,9 +291,9 @@ Module BarcodeHelp
                                          If F.GetType.Name = "DialogForm" Then
                                              Dim Name = F.Controls.OfType(Of ComboBox).Where(Function(C) C.Text = "").FirstOrDefault
                                              If Name IsNot Nothing And SaveAs <> "" Then Name.Text = SaveAs
-                                             CType(F.AcceptButton, Button).PerformClick()
+                                             F.BeginInvoke(New Action(AddressOf CType(F.AcceptButton, Button).PerformClick))
                                          ElseIf F.GetType.Name = "PreviewWindow" Then
-                                             F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print").PerformClick()
+                                             F.BeginInvoke(New Action(AddressOf F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print").PerformClick))
                                          End If
                                      Next
                                  End Sub

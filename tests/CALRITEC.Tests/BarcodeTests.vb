@@ -250,6 +250,154 @@ Public Class BarcodeTests
                    Assert.Equal(FormWindowState.Minimized, F.WindowState)
                End Sub)
     End Sub
+
+    ' Two customers of city TESTCITY93 (a third deleted) and their family's dates; the greetings form opened for Rep
+    ' from MainForm's menu, listing the window 10 Mar - 5 Apr.
+    Private Function Greetings(ByVal Rep As Integer) As reportform
+        Sql("delete from Customer where CusCode between 9301 and 9303; delete from CustomerDetails where CusCode between 9301 and 9303")
+        Sql("insert into Customer (CusCode,CusName,Salutation,DoorNo,Add1,City,Pincode,Cell,Email,de) values (9301,'MEENA','MRS','7','LAKE ROAD','TESTCITY93','600001','9300000001','meena@calritec.test,meena.home@calritec.test',null)," &
+            "(9302,'KUMAR','MR','9','HILL ROAD','TESTCITY93','600002','9300000002','kumar@calritec.test',null),(9303,'GONE','MR','1','X','TESTCITY93','','','','Y')")
+        Sql("insert into CustomerDetails values (9301,9301,'MEENA','SELF','12/Mar/1985','15/Mar/2010',null),(9302,9301,'RAHUL','SON','05/Mar/2012',null,null)," &
+            "(9303,9302,'KUMAR','SELF','03/Apr/1980','30/Mar/2005',null),(9304,9302,'ASHA','WIFE','06/Apr/1982','30/Mar/2005',null),(9305,9302,'OLDER','FATHER','20/Mar/1950',null,'Y')")
+        Ui.OpenFromMenu("MnuReportForm" & Rep)
+        Dim F = Forms.reportform : F.SkTimer.Enabled = False
+        If Rep = 13 Or Rep = 14 Or Rep = 19 Then
+            F.DtpFrDate.Value = #3/10/2026# : F.DtpToDate.Value = #4/5/2026#
+            Raise(F.DtpToDate, "KeyDown", New KeyEventArgs(Keys.Enter))
+        End If
+        Return F
+    End Function
+
+    ' The list's rows of the customers above: "B/W name date".
+    Private Function Listed(ByVal F As reportform) As String
+        Return String.Join(", ", F.LstAll.Items.Cast(Of ListViewItem).Where(Function(I) I.SubItems(12).Text Like "930?").Select(Function(I) I.SubItems(14).Text & " " & I.SubItems(1).Text & " " & I.SubItems(7).Text))
+    End Function
+
+    <Fact>
+    Public Sub BirthdaysInTheWindowAreListed()
+        Ui.Run(Sub()
+                   Dim F = Greetings(13)
+                   Assert.Equal("B KUMAR 03/Apr/1980, B MEENA 12/Mar/1985", Listed(F))
+                   Assert.Equal("Wishing you a very happy birthday from all of us.", F.TxtSMSmsg.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WeddingDaysInTheWindowAreListed()
+        Ui.Run(Sub()
+                   Dim F = Greetings(14)
+                   Assert.Matches("^W (KUMAR|ASHA) 30/Mar/2005, W (ASHA|KUMAR) 30/Mar/2005, W MEENA 15/Mar/2010$", Listed(F))
+                   Assert.Equal("", F.TxtSMSmsg.Text) : Assert.StartsWith("Warm wishes", F.TxtWedMsg.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BirthdaysAndWeddingDaysAreListedTogether()
+        Ui.Run(Sub()
+                   Dim F = Greetings(19)
+                   Assert.Matches("^B KUMAR 03/Apr/1980, B MEENA 12/Mar/1985, W (KUMAR|ASHA) 30/Mar/2005, W (ASHA|KUMAR) 30/Mar/2005, W MEENA 15/Mar/2010$", Listed(F))
+               End Sub)
+    End Sub
+
+    ' Ticked rows are mailed through the mail server the code names (the stand-in): the wedding text for wedding rows.
+    <Fact>
+    Public Sub GreetingsAreMailed()
+        Ui.Run(Sub()
+                   Dim F = Greetings(14)
+                   Dim Box = Environment.GetEnvironmentVariable("CALRITEC_MAIL"), Before = If(Directory.Exists(Box), Directory.GetFiles(Box).Length, 0)
+                   For Each I As ListViewItem In F.LstAll.Items : I.Checked = I.SubItems(1).Text = "MEENA" : Next
+                   F.cmdemail.PerformClick()
+                   Assert.Equal({"Finished EMAIL Send"}, Messages)
+                   Dim Mail = File.ReadAllText(Directory.GetFiles(Box).OrderBy(Function(X) X).Last)
+                   Assert.Equal(Before + 1, Directory.GetFiles(Box).Length)
+                   Assert.Contains("X-Envelope-To: meena@calritec.test, meena.home@calritec.test", Mail)
+                   Assert.Contains("Subject: WEDDING DAY GREETINGS", Mail) : Assert.Contains("Warm wishes on your wedding anniversary", Mail)
+                   Assert.Contains("Reply-To: meena@calritec.test, meena.home@calritec.test", Mail)
+                   Sql("update ParamControl set ParamText=null where ParamCode='EMAIL_PASSWORD'")
+                   Try
+                       F.cmdemail.PerformClick()
+                       Assert.Contains("Set EmailId, Email Password in Parameter Control", Messages)
+                   Finally
+                       Sql("update ParamControl set ParamText='StandIn-Mail-26' where ParamCode='EMAIL_PASSWORD'")
+                   End Try
+               End Sub)
+    End Sub
+
+    ' S opens the sticker settings; the stickers go to the dot-matrix text file (and its .Bat), or to the laser printer.
+    <Fact>
+    Public Sub AddressStickersArePrinted()
+        Ui.Run(Sub()
+                   Dim Dir = SKCurDir
+                   Try
+                       SKCurDir = Scratch()
+                       Dim F = Greetings(13)
+                       For Each I As ListViewItem In F.LstAll.Items : I.Checked = I.SubItems(12).Text Like "930?" : Next
+                       Raise(F.LstAll, "KeyDown", New KeyEventArgs(Keys.S))
+                       Assert.True(F.PanelStickerPrint.Visible)
+                       Dim Since = Date.Now
+                       Answers.Enqueue(DialogResult.No)
+                       F.CmdStickerPrint.PerformClick()
+                       Dim Lines = File.ReadAllLines(Path.Combine(SKCurDir, "Address.Txt"))
+                       Assert.StartsWith(Chr(18) & "MR.KUMAR" & Space(32) & "MRS.MEENA", Lines(0))
+                       Assert.StartsWith(Chr(18) & "9, HILL ROAD", Lines(1)) : Assert.Contains("TESTCITY93-600002", Lines(2))
+                       Printed(Since, "Address.txt")
+                       AnswerDialogs()
+                       Since = Date.Now
+                       F.CmdStickerPrint.PerformClick()
+                       Assert.Contains("MRS.MEENA", Printed(Since, "Untitled", "MR.KUMAR"))
+                   Finally
+                       SKCurDir = Dir
+                   End Try
+               End Sub)
+    End Sub
+
+    ' P prints the greeting card's address block of the row in focus.
+    <Fact>
+    Public Sub GreetingCardAddressIsPrinted()
+        Ui.Run(Sub()
+                   Dim F = Greetings(13)
+                   F.LstAll.Items.Cast(Of ListViewItem).First(Function(I) I.SubItems(1).Text = "MEENA").Focused = True
+                   AnswerDialogs()
+                   Dim Since = Date.Now
+                   Raise(F.LstAll, "KeyDown", New KeyEventArgs(Keys.P))
+                   Dim Card = Printed(Since, "Untitled", "MR/MRS/MS MEENA")
+                   Assert.Contains("7, LAKE ROAD", Card) : Assert.Contains("meena@calritec.test", Card)
+               End Sub)
+    End Sub
+
+    ' cmdSMS: each ticked row's mobile gets its text through the modem on the SMS port (the stand-in records it).
+    <Fact>
+    Public Sub GreetingsAreSentBySms()
+        Ui.Run(Sub()
+                   Dim F = Greetings(19)
+                   Dim Sent = Environment.GetEnvironmentVariable("CALRITEC_SMS"), Since = Date.Now
+                   F.TxtPortNo.Text = Environment.GetEnvironmentVariable("CALRITEC_SMS_PORT")
+                   For Each I As ListViewItem In F.LstAll.Items : I.Checked = I.SubItems(1).Text = "KUMAR" : Next
+                   F.cmdSMS.PerformClick()
+                   Assert.Equal({"Finished SMS Send"}, Messages)
+                   Dim Texts = New DirectoryInfo(Sent).GetFiles.Where(Function(X) X.LastWriteTime >= Since.AddSeconds(-1)).Select(Function(X) File.ReadAllText(X.FullName)).OrderBy(Function(X) X).ToList
+                   Assert.Equal({"To: 9300000002" & vbLf & "Warm wishes on your wedding anniversary from all of us." & vbLf, "To: 9300000002" & vbLf & "Wishing you a very happy birthday from all of us." & vbLf}, Texts)
+                   F.TxtPortNo.Text = "/nonexistent/port" : F.cmdSMS.PerformClick()
+                   Assert.Contains("nonexistent", Messages.Last)
+               End Sub)
+    End Sub
+
+    ' The customer lists (rep 9: by city): Enter on a value lists its customers, on ALL all of them; then exit.
+    <Fact>
+    Public Sub CustomersArePickedByValue()
+        Ui.Run(Sub()
+                   Dim F = Greetings(9)
+                   Assert.True(F.Frame2.Visible) : Assert.Equal("ALL", F.LstName.Items(0).Text)
+                   F.LstName.Items.Cast(Of ListViewItem).First(Function(I) I.Text = "TESTCITY93").Focused = True
+                   Raise(F.LstName, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   Assert.Equal({"KUMAR 9302 9300000002", "MEENA 9301 9300000001"}, F.LstAll.Items.Cast(Of ListViewItem).Select(Function(I) I.SubItems(1).Text & " " & I.SubItems(12).Text & " " & I.SubItems(9).Text))
+                   F.LstName.Items(0).Focused = True
+                   Raise(F.LstName, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   Assert.Equal(CInt(Sql("select count(*) from Customer where isnull(de,'')<>'Y'")), F.LstAll.Items.Count)
+                   F.cmdExit.PerformClick()
+                   Assert.Equal(FormWindowState.Minimized, F.WindowState)
+               End Sub)
+    End Sub
 End Class
 
 Module BarcodeHelp

@@ -23,8 +23,9 @@ Partial Public Class FrmBarcodePrint
         Dim Da As New SqlClient.SqlDataAdapter("select S.SubProName,S.SubCode,S.ProCode,R.EanCode,R.MRP,R.SalRate from SubProduct S left join RateMaster R on R.SubCode=S.SubCode and isnull(R.Active,'')='Y' where isnull(S.Active,'')<>'N' and (S.SubProName like @Name or R.EanCode=@Ean or S.EanCode=@Ean) order by S.SubProName", MainStr)
         Da.SelectCommand.Parameters.AddWithValue("@Name", Trim(TxtSearch.Text) & "%") : Da.SelectCommand.Parameters.AddWithValue("@Ean", Trim(TxtSearch.Text))
         Dim Tb As New DataTable : Da.Fill(Tb)
-        DataSearch.SetBounds(TxtSearch.Left, TxtSearch.Bottom, TxtSearch.Width, 120) : DataSearch.Visible = True : DataSearch.BringToFront()
-        DataSearch.AllowUserToAddRows = False : DataSearch.DataSource = Tb : DataSearch.Visible = Tb.Rows.Count > 0
+        ' Shown under the search box; no new-row line (Mono's grid keeps only that line when rebound after Enter on it).
+        DataSearch.SetBounds(TxtSearch.Left, TxtSearch.Bottom, TxtSearch.Width, 120) : DataSearch.AllowUserToAddRows = False
+        DataSearch.DataSource = Tb : DataSearch.Visible = Tb.Rows.Count > 0 : DataSearch.BringToFront()
     End Sub
 
     Private Sub CmbSubProduct_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbSubProduct.KeyDown

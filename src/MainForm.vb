@@ -57,8 +57,8 @@ Public Class MainForm
             Case "MnuHmchargesMinMax" : OpenChild(FrmHmchargesMinMax)
             Case "MnuDivision" : OpenChild(FrmDivision, VFrmDivision)
             Case "MnuDesignMaster" : OpenChild(FrmDesignMaster)
-            Case "MnuBarcodePrint" : NotYet(sender)
-            Case "MnuDiscountMaster" : NotYet(sender)
+            Case "MnuBarcodePrint" : OpenChild(FrmBarcodePrint, VFrmBarcodePrint)
+            Case "MnuDiscountMaster" : OpenChild(FrmDiscountMaster)
             Case "MnuCashCounterReportS" : OpenChild(FrmCashCounterReportS)
             Case "MnuCashView" : OpenChild(FrmCashCounterReportS) : FrmCashCounterReportS.cashview()
             Case "MnuBranchCashTransfer" : OpenChild(FrmBranchCashTransfer)
@@ -72,7 +72,9 @@ Public Class MainForm
             Case "MnuHarvestEntry" : OpenChild(FrmHarvestEntry, VFrmHarvestEntry)
             Case "MnuSavAuto" : OpenChild(FrmSavAuto)
             Case "MnuSavingsRecovery" : OpenChild(FrmSavingsRecovery)
-            Case "MnuReportForm" : NotYet(sender)
+            Case "MnuReportForm1", "MnuReportForm2", "MnuReportForm3", "MnuReportForm4", "MnuReportForm5", "MnuReportForm6", "MnuReportForm7", "MnuReportForm8", "MnuReportForm9", "MnuReportForm10", "MnuReportForm11", "MnuReportForm12", "MnuReportForm13", "MnuReportForm14", "MnuReportForm19"
+                ' reportform reads rep once, as it loads: a new instance for each choice.
+                rep = Val(Mid(CType(sender, ToolStripItem).Name, 14)) : reportform.Dispose() : OpenChild(reportform)
             Case "MnuConversion" : OpenChild(FrmConversion)
             Case "MnuDeleteTransactions" : OpenChild(FrmDeleteTransactions)
             Case "MnuExcel" : OpenChild(FrmExcel)

@@ -51,13 +51,14 @@ Partial Class reportform
         End If
     End Sub
 
-    ' The greeting by SMS to the mobile of each ticked row, through the GSM modem on the port TxtPortNo names (its
-    ' device file), in text mode: AT+CMGF=1, then AT+CMGS="number", the text and Ctrl+Z, each given time to answer.
+    ' The greeting by SMS to the mobile of each ticked row, through the GSM modem on the serial port TxtPortNo
+    ' names, in text mode: AT+CMGF=1, then AT+CMGS="number", the text and Ctrl+Z, each given time to answer.
     Private Sub cmdSMS_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSMS.Click
         Try
-            Using Port As New IO.FileStream(Trim(TxtPortNo.Text), IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite, 1)
+            Using Port As New IO.Ports.SerialPort(Trim(TxtPortNo.Text), 9600)
+                Port.Open()
                 Dim Send = Sub(S As String)
-                               Dim B() As Byte = System.Text.Encoding.ASCII.GetBytes(S) : Port.Write(B, 0, B.Length) : Port.Flush() : Threading.Thread.Sleep(500)
+                               Port.Write(S) : Threading.Thread.Sleep(500)
                            End Sub
                 Send("AT+CMGF=1" & vbCr)
                 For I As Integer = 0 To LstAll.Items.Count - 1

@@ -4,8 +4,6 @@ GO
 CREATE TABLE Flag (Flag varchar(5) NOT NULL PRIMARY KEY, FlagDetail varchar(50))
 CREATE TABLE GiftCouponMaster (CouponCode varchar(20) NOT NULL PRIMARY KEY, GiftCode int)
 GO
-INSERT INTO CashCounter (CashCounterCode, CashCounter, Active, Node_Id, BranchCode, PaymentNo) VALUES ('C1', 'COUNTER 1', 'Y', '1', 1, 0)
-INSERT INTO Project (ProjectCode, ProjectName, Active) VALUES (1, 'GENERAL', 'Y')
 INSERT INTO Flag (Flag, FlagDetail) VALUES ('C', 'CASH')
 INSERT INTO Flag (Flag, FlagDetail) VALUES ('Q', 'CHEQUE')
 INSERT INTO Flag (Flag, FlagDetail) VALUES ('R', 'CARD')
@@ -19,29 +17,10 @@ INSERT INTO Flag (Flag, FlagDetail) VALUES ('OR', 'ORDER ADVANCE')
 GO
 USE CALRT2026
 GO
-CREATE TABLE AcHeadMaster (CusCode numeric(18,0) NOT NULL PRIMARY KEY, AcSubGroup varchar(50), DealerSeal varchar(50), De char(1))
-CREATE TABLE Collection (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TCusCode numeric(18,0), RDate datetime, BillDate datetime,
-  BillNo varchar(30), Flag varchar(5), BType varchar(10), Amount decimal(14,2), Pieces decimal(12,3), Weight decimal(12,3), LessWeight decimal(12,3),
-  NetWeight decimal(12,3), PureWeight decimal(12,3), Remarks varchar(200), OthRemrks varchar(200), RefNo numeric(18,0), RecIssNo numeric(18,0),
-  YearControl varchar(10), Node_Id varchar(20), CashCounterCode varchar(20), Branch int, ProjectCode int, RecIss char(1), EntryPoint varchar(50),
-  CashCounterReport char(1), OrderNo varchar(30), DelReason varchar(200), UpDated datetime, UpStaff int, UpTime varchar(12), Edi char(1),
-  EdiStaff int, EdiDated datetime, EdiTime varchar(12), De char(1), DeStaff int, DeDated datetime, DeTime varchar(12), Transfered varchar(1),
-  AuditDate datetime, AuditStaff int, AuditTime varchar(12))
 CREATE TABLE CollectionTmp (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TCusCode numeric(18,0), RDate datetime, BillDate datetime,
   BillNo varchar(30), Flag varchar(5), Amount decimal(14,2), Remarks varchar(200), RefNo numeric(18,0), RecIssNo numeric(18,0),
   YearControl varchar(10), Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), EntryPoint varchar(50),
   CashCounterReport char(1), OrderNo varchar(30), DelReason varchar(200), UpDated datetime, UpStaff int, UpTime varchar(12), De char(1))
-CREATE TABLE CollTran (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TCusCode numeric(18,0), RDate datetime, BillDate datetime,
-  BillNo varchar(30), Flag varchar(5), BType varchar(10), BillType varchar(5), Amount decimal(14,2), Pieces decimal(12,3), Weight decimal(12,3),
-  LessWeight decimal(12,3), NetWeight decimal(12,3), PureWeight decimal(12,3), Remarks varchar(200), OthRemrks varchar(200), RefNo numeric(18,0),
-  RecIssNo numeric(18,0), YearControl varchar(10), Node_Id varchar(20), CashCounterCode varchar(20), Branch int, ProjectCode int, RecIss char(1),
-  CashCounterReport char(1), AdjFlag char(1), PettyCash char(1), LineOrder int, UpDated datetime, UpStaff int, UpTime varchar(12), Edi char(1),
-  EdiStaff int, EdiDated datetime, EdiTime varchar(12), De char(1), DeStaff int, DeDated datetime, DeTime varchar(12), Transfered varchar(1))
-CREATE TABLE Sales (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TCusCode numeric(18,0), RDate datetime, BillNo varchar(30),
-  SubCode int, Pieces decimal(10,1), MRP decimal(14,2), Rate decimal(14,2), Free char(1), Amount decimal(14,2), TaxPer decimal(6,2), Tax decimal(14,2),
-  Total decimal(14,2), OrderNo varchar(30), HomeDel char(1), RefNo numeric(18,0), RecIssNo numeric(18,0), YearControl varchar(10),
-  Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpDated datetime, UpTime datetime, De char(1),
-  DelReason varchar(200), ReturnCash decimal(14,2))
 CREATE TABLE SalesTmp (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TCusCode numeric(18,0), RDate datetime, BillNo varchar(30),
   SubCode int, Pieces decimal(10,1), MRP decimal(14,2), Rate decimal(14,2), Free char(1), Amount decimal(14,2), TaxPer decimal(6,2), Tax decimal(14,2),
   Total decimal(14,2), OrderNo varchar(30), HomeDel char(1), RefNo numeric(18,0), RecIssNo numeric(18,0), YearControl varchar(10),
@@ -52,8 +31,6 @@ CREATE TABLE SalesReturn (Rno int IDENTITY(1,1) PRIMARY KEY, TCusCode numeric(18
   Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpTime datetime, De char(1))
 CREATE TABLE CardTrans (Rno int IDENTITY(1,1) PRIMARY KEY, RDate datetime, CardAmount decimal(14,2), Pieces decimal(10,1), Amount decimal(14,2),
   RecIss char(1), CashCounterCode varchar(20), Branch int, UpStaff int, De char(1))
-CREATE TABLE Outstanding (Rno int IDENTITY(1,1) PRIMARY KEY, RDate datetime, RecPay char(1), RefNo numeric(18,0), RecIssNo numeric(18,0),
-  CashCounterCode varchar(20), Node_Id varchar(20), De char(1))
 CREATE TABLE DPurchase (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), RDate datetime, BillNo varchar(30), BillType varchar(5),
   InvoiceNo varchar(30), Flag varchar(5), TotalAmt decimal(14,2), RecIss char(1), CashCounterCode varchar(20), Branch int, UpStaff int, De char(1))
 CREATE TABLE GiftCoupon (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), RDate datetime, CouponCode varchar(20), Amount decimal(14,2),
@@ -61,7 +38,6 @@ CREATE TABLE GiftCoupon (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0
   UpTime varchar(12), De char(1))
 CREATE TABLE GiftTrans (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TranDate datetime, SubCode int, Amount decimal(14,2),
   RecIss char(1), RecIssNo numeric(18,0), CashCounterCode varchar(20), Branch int, UpStaff int, UpDated datetime, UpTime varchar(12), De char(1))
-CREATE TABLE CustomerPoints (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), RecIss char(1), Amount decimal(14,2), De char(1))
 CREATE TABLE BranchInventoryTrans (Rno int IDENTITY(1,1) PRIMARY KEY, TranDate datetime, Branch int, RecIss char(1), Recd char(1), De char(1))
 -- The branch-issue report viewer's work tables, which the reports' callers fill.
 CREATE TABLE SKBranchIssue (RDate datetime, Details varchar(100), Qty decimal(14,3), Amount decimal(14,2))

@@ -3,27 +3,6 @@ Imports System.Data.SqlClient
 ''' <summary>The admin forms: conversions, pruning bills, spreadsheet imports, collection lines, the
 ''' weighbridge and Form3, each opened from MainForm's menu.</summary>
 Public Class AdminTests
-    ''' <summary>Runs statements on a database of the stand-in (MAIN, TRAN or a name).</summary>
-    Private Shared Sub Exec(ByVal Db As String, ByVal ParamArray Sqls As String())
-        Using Con As New SqlConnection(ConOf(Db))
-            Con.Open()
-            For Each S As String In Sqls
-                Call New SqlCommand(S, Con).ExecuteNonQuery()
-            Next
-        End Using
-    End Sub
-
-    Private Shared Function Scalar(ByVal Db As String, ByVal Sql As String) As Object
-        Using Con As New SqlConnection(ConOf(Db))
-            Con.Open()
-            Return New SqlCommand(Sql, Con).ExecuteScalar()
-        End Using
-    End Function
-
-    Private Shared Function ConOf(ByVal Db As String) As String
-        Return If(Db = "MAIN", MainStr, If(Db = "TRAN", TranStr, Replace(MainStr, MAINDB, Db)))
-    End Function
-
     ''' <summary>The password as FrmConversion builds it from the keys typed: digits of the top row
     ''' become Chr(code+186), other keys Chr(code+138).</summary>
     Private Shared Function Disguised(ByVal Typed As Keys()) As String
@@ -39,7 +18,7 @@ Public Class AdminTests
         Dim F = Forms.FrmConversion
         F.SkTimer.Enabled = False
         For Each K In Typed.Concat({Keys.Enter})
-            Press(F.TxtOper_Pass, K)
+            SendKey(F.TxtOper_Pass, K)
         Next
         Return F
     End Function
@@ -56,7 +35,7 @@ Public Class AdminTests
                    Assert.True(F.cmdStart.Enabled)
                    Assert.Equal("90", upstaff)
                    For Each K In {Keys.X, Keys.Y, Keys.Enter}
-                       Press(F.TxtOper_Pass, K)
+                       SendKey(F.TxtOper_Pass, K)
                    Next
                    Assert.Contains("Sorry Invalid Password/User ", Messages)
                    Assert.False(F.cmdStart.Enabled)
@@ -264,12 +243,12 @@ Public Class AdminTests
                        Dim F = OpenDeleteTransactions()
                        Assert.Equal(3, F.Msf.Rows.Count)
                        Assert.Equal("1500.00 1500.00 0.00 1000.00 1500.00", String.Join(" ", F.TxtTotSales.Text, F.TxtTotSeleSales.Text, F.TxtTotBalSales.Text, F.TxtTotSalesG.Text, F.TxtTotCash.Text))
-                       Press(F.Msf, Keys.R Or Keys.Control)
+                       SendKey(F.Msf, Keys.R Or Keys.Control)
                        Assert.Equal("1500.00", F.TxtTotBalSales.Text)
-                       Press(F.Msf, Keys.A Or Keys.Control)
-                       F.Msf.Row = 1 : Press(F.Msf, Keys.Space)
+                       SendKey(F.Msf, Keys.A Or Keys.Control)
+                       F.Msf.Row = 1 : SendKey(F.Msf, Keys.Space)
                        Assert.Equal("500.00 1000.00", F.TxtTotSeleSales.Text & " " & F.TxtTotBalSales.Text)
-                       Press(F.Msf, Keys.F3)
+                       SendKey(F.Msf, Keys.F3)
                        Assert.Contains("Are You Confirm Delete", Messages)
                        For Each Db In {"TRAN", "CALBR2026"}
                            Assert.Equal("BILL1-20261", Scalar(Db, "select BillNo from Sales where Branch=2"))
@@ -288,7 +267,7 @@ Public Class AdminTests
                    Try
                        Dim F = OpenDeleteTransactions()
                        Exec("CALBR2026", "update Collection set Transfered=NULL where BillNo='BILL2-20261'")
-                       Press(F.Msf, Keys.F3)
+                       SendKey(F.Msf, Keys.F3)
                        Assert.Contains("Transfered Pending At Line2", Messages)
                        Assert.Equal(2, Scalar("TRAN", "select count(*) from Sales where Branch=2"))
                    Finally
@@ -303,30 +282,17 @@ Public Class AdminTests
                    Try
                        Dim F = OpenDeleteTransactions()
                        Dim Since = Now.AddSeconds(-1), Xls = IO.Path.GetTempFileName() & ".xls"
-                       WithDialogs(Sub() Press(F.Msf, Keys.P Or Keys.Control))
-                       WithDialogs(Sub() Press(F.Msf, Keys.F4), Xls)
+                       SendKey(F.Msf, Keys.P Or Keys.Control)
+                       Inputs.Enqueue(Xls) : SendKey(F.Msf, Keys.F4)
                        Assert.Contains("BILL2-20261", IO.File.ReadAllText(Xls))
-                       WaitPdf(Since, "SALES SUMMARY [CITY BRANCH]")
-                       WithDialogs(Sub() Press(F.Msf, Keys.F11), "100")
+                       Printed(Since, "", "SALES SUMMARY [CITY BRANCH]")
+                       Inputs.Enqueue("100") : SendKey(F.Msf, Keys.F11)
                        Assert.Contains("FINISHED", Messages)
                        Assert.Equal("100 BYR01 101", Scalar("TRAN", "select cast(RecIssNo as varchar)+' '+CashCounterCode from Sales where BillNo='BILL1-20261'") & " " & Scalar("TRAN", "select RecIssNo from Collection where BillNo='BILL2-20261'"))
                    Finally
                        Exec("MAIN", "delete from Branch where BranchCode=2")
                    End Try
                End Sub)
-    End Sub
-
-    ''' <summary>Waits for the printer (CUPS with its PDF queue) to write a PDF since Since holding Text.</summary>
-    Private Shared Sub WaitPdf(ByVal Since As Date, ByVal Text As String)
-        For I = 1 To 100
-            For Each Pdf In IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf").Where(Function(F) IO.File.GetLastWriteTime(F) >= Since)
-                Dim P As New Process With {.StartInfo = New ProcessStartInfo("pdftotext", """" & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}}
-                P.Start()
-                If P.StandardOutput.ReadToEnd().Contains(Text) Then Exit Sub
-            Next
-            Threading.Thread.Sleep(200)
-        Next
-        Assert.Fail("no PDF printed with " & Text)
     End Sub
 
     ''' <summary>Opens the line master from the menu with areas A71 NORTH STREET and A72 SOUTH STREET and
@@ -342,9 +308,9 @@ Public Class AdminTests
 
     ''' <summary>F1 in the area grid lists the areas; Space ticks the named ones.</summary>
     Private Shared Sub TickAreas(ByVal F As FrmAreaLineMasterJewellers, ByVal ParamArray Areas As String())
-        Press(F.Msf, Keys.F1)
+        SendKey(F.Msf, Keys.F1)
         For R = 1 To F.Msf.Rows.Count - 1
-            If Areas.Contains(F.Msf(R, "City") & "") AndAlso F.Msf(R, "Sele") & "" <> "Y" Then F.Msf.Row = R : Press(F.Msf, Keys.Space)
+            If Areas.Contains(F.Msf(R, "City") & "") AndAlso F.Msf(R, "Sele") & "" <> "Y" Then F.Msf.Row = R : SendKey(F.Msf, Keys.Space)
         Next
     End Sub
 
@@ -353,7 +319,7 @@ Public Class AdminTests
         F.CmdAdd.PerformClick()
         F.CboDayDate.Text = "5" : F.CboLineName.Text = "LINE NORTH"
         TickAreas(F, "NORTH STREET")
-        Press(F.Msf, Keys.Escape)
+        SendKey(F.Msf, Keys.Escape)
         Return F
     End Function
 
@@ -375,10 +341,10 @@ Public Class AdminTests
                    Dim F = AddLine()
                    F.CboLineName.Text = "LINE NORTH"
                    TickAreas(F, "SOUTH STREET")
-                   Press(F.Msf, Keys.Escape)
+                   SendKey(F.Msf, Keys.Escape)
                    Assert.Contains("This Line Name Already Exist", Messages)
                    F.CboLineName.Text = "LINE EMPTY"
-                   Press(F.Msf, Keys.F1) : Press(F.Msf, Keys.Escape)
+                   SendKey(F.Msf, Keys.F1) : SendKey(F.Msf, Keys.Escape)
                    Assert.Contains("No Areas Selected", Messages)
                    Assert.Equal(1, Scalar("MAIN", "select count(*) from AreaLineMaster where AreaLineName like 'LINE%'"))
                End Sub)
@@ -389,14 +355,14 @@ Public Class AdminTests
         Ui.Run(Sub()
                    Dim F = AddLine()
                    F.MsfReport.Row = Enumerable.Range(1, F.MsfReport.Rows.Count - 1).First(Function(R) F.MsfReport(R, "AreaLineName") & "" = "LINE NORTH")
-                   Press(F.MsfReport, Keys.Enter)
+                   SendKey(F.MsfReport, Keys.Enter)
                    Assert.Equal("NORTH STREET", F.Msf(1, "Area"))
                    TickAreas(F, "SOUTH STREET")
-                   Press(F.Msf, Keys.Escape)
+                   SendKey(F.Msf, Keys.Escape)
                    Assert.Contains("Do You Want Edit Record", Messages)
                    Assert.Equal("NORTH STREET,SOUTH STREET,Y", Scalar("MAIN", "select (select min(Area) from AreaLineMaster where AreaLineName='LINE NORTH' and isnull(de,'')<>'Y')+','+(select max(Area) from AreaLineMaster where AreaLineName='LINE NORTH' and isnull(de,'')<>'Y')+','+(select max(de) from AreaLineMaster where AreaLineName='LINE NORTH')"))
                    F.MsfReport.Row = Enumerable.Range(1, F.MsfReport.Rows.Count - 1).First(Function(R) F.MsfReport(R, "AreaLineName") & "" = "LINE NORTH")
-                   Press(F.MsfReport, Keys.Delete)
+                   SendKey(F.MsfReport, Keys.Delete)
                    Assert.Equal(0, Scalar("MAIN", "select count(*) from AreaLineMaster where AreaLineName='LINE NORTH' and isnull(de,'')<>'Y'"))
                End Sub)
     End Sub
@@ -405,21 +371,21 @@ Public Class AdminTests
     Public Sub AreaLinePrintsAndExportsTheList()
         Ui.Run(Sub()
                    Dim F = AddLine(), Since = Now.AddSeconds(-1), Xls = IO.Path.GetTempFileName() & ".xls"
-                   WithDialogs(Sub() Press(F.MsfReport, Keys.P Or Keys.Control))
-                   WithDialogs(Sub() Press(F.MsfReport, Keys.F4), Xls)
+                   SendKey(F.MsfReport, Keys.P Or Keys.Control)
+                   Inputs.Enqueue(Xls) : SendKey(F.MsfReport, Keys.F4)
                    Assert.Contains("NORTH STREET", IO.File.ReadAllText(Xls))
-                   WaitPdf(Since, "AREA LINE MASTER as on")
+                   Printed(Since, "", "AREA LINE MASTER as on")
                End Sub)
     End Sub
 
-    ''' <summary>Opens the weighbridge screen from the menu for lorry TN01AB1234, not weighed before.</summary>
+    ''' <summary>Opens the weighbridge screen from the menu for lorry TN01AB1234, not weighed before (year control 2627).</summary>
     Private Shared Function OpenWeighbridge() As FrmWeightTransfer
         Exec("SRR822026", "delete from VehicleWeightTrans where VehicleNo='TN01AB1234'")
-        Exec("TRAN", "update BControl set RefNo=20,DCEmptyNo=5,YearControl='2026'")
+        Exec("TRAN", "update BControl set RefNo=20,DCEmptyNo=5")
         Ui.OpenFromMenu("MnuWeightTransfer")
         Dim F = Forms.FrmWeightTransfer
         F.SKTimer.Enabled = False
-        F.CboVehicle.Text = "TN01AB1234" : Press(F.CboVehicle, Keys.Enter)
+        F.CboVehicle.Text = "TN01AB1234" : SendKey(F.CboVehicle, Keys.Enter)
         Return F
     End Function
 
@@ -434,18 +400,18 @@ Public Class AdminTests
         Ui.Run(Sub()
                    Dim F = OpenWeighbridge()
                    Assert.True(F.TxtEmptyWeight.Enabled)
-                   OnPlatform(4250) : Press(F.TxtEmptyWeight, Keys.F3)
+                   OnPlatform(4250) : SendKey(F.TxtEmptyWeight, Keys.F3)
                    Assert.Equal("4250", F.TxtEmptyWeight.Text)
                    F.CmdSave.PerformClick()
-                   Assert.Equal("WMC16-20261 0.000", Scalar("SRR822026", "select BillNo+' '+cast(LoadWeight as varchar) from VehicleWeightTrans where VehicleNo='TN01AB1234' and EmptyWeight=4250 and RefNo=21 and RecIssNo=6"))
-                   F.CboVehicle.Text = "TN01AB1234" : Press(F.CboVehicle, Keys.Enter)
+                   Assert.Equal("WMC16-26271 0.000", Scalar("SRR822026", "select BillNo+' '+cast(LoadWeight as varchar) from VehicleWeightTrans where VehicleNo='TN01AB1234' and EmptyWeight=4250 and RefNo=21 and RecIssNo=6"))
+                   F.CboVehicle.Text = "TN01AB1234" : SendKey(F.CboVehicle, Keys.Enter)
                    Assert.Equal("4250.000", F.TxtEmptyWeight.Text)
-                   OnPlatform(12500) : Press(F.TxtLoadWeight, Keys.F3)
+                   OnPlatform(12500) : SendKey(F.TxtLoadWeight, Keys.F3)
                    Assert.Equal("8250.000", F.TxtNetWeight.Text)
                    F.CmdSave.PerformClick()
-                   Assert.Equal(12500D, CDec(Scalar("SRR822026", "select LoadWeight from VehicleWeightTrans where VehicleNo='TN01AB1234' and BillNo='WMC16-20261'")))
+                   Assert.Equal(12500D, CDec(Scalar("SRR822026", "select LoadWeight from VehicleWeightTrans where VehicleNo='TN01AB1234' and BillNo='WMC16-26271'")))
                    Assert.Equal("21 6", Scalar("TRAN", "select cast(RefNo as varchar)+' '+cast(DCEmptyNo as varchar) from BControl"))
-                   F.CboVehicle.Text = "TN01AB1234" : Press(F.CboVehicle, Keys.Enter)
+                   F.CboVehicle.Text = "TN01AB1234" : SendKey(F.CboVehicle, Keys.Enter)
                    Assert.Equal("4250.000 False", F.TxtEmptyWeight.Text & " " & F.TxtEmptyWeight.Enabled)
                End Sub)
     End Sub
@@ -471,12 +437,12 @@ Public Class AdminTests
                    Dim F = OpenWeighbridge(), Since = Now.AddSeconds(-1), Xls = IO.Path.GetTempFileName() & ".xls"
                    Exec("SRR822026", "insert into VehicleWeightTrans (RDate,VehicleNo,SubCode,EmptyWeight,LoadWeight,RecIssNo,de) values ('" & Format(Today, "dd/MMM/yyyy") & "','TN01AB1234',1,4000,9000,7,'N')")
                    F.CmdView.PerformClick()
-                   Press(F.DtpToDate, Keys.Enter)
+                   SendKey(F.DtpToDate, Keys.Enter)
                    Assert.Equal("TN01AB1234 5000.000", F.MsfReport(1, "VehicleNo") & " " & F.MsfReport(1, "NetWeight"))
-                   WithDialogs(Sub() Press(F.MsfReport, Keys.P Or Keys.Control))
-                   WithDialogs(Sub() Press(F.MsfReport, Keys.F4), Xls)
+                   SendKey(F.MsfReport, Keys.P Or Keys.Control)
+                   Inputs.Enqueue(Xls) : SendKey(F.MsfReport, Keys.F4)
                    Assert.Contains("TN01AB1234", IO.File.ReadAllText(Xls))
-                   WaitPdf(Since, "WEIGHT TRANSFER FROM")
+                   Printed(Since, "", "WEIGHT TRANSFER FROM")
                End Sub)
     End Sub
 
@@ -496,7 +462,7 @@ Public Class AdminTests
                    Ui.OpenFromMenu("MnuExcel")
                    Dim F = Forms.FrmExcel, Csv = IO.Path.GetTempFileName() & ".csv"
                    IO.File.WriteAllText(Csv, "")
-                   WithDialogs(Sub() F.CmdImport.PerformClick(), Csv)
+                   Inputs.Enqueue(Csv) : F.CmdImport.PerformClick()
                    Assert.Contains("Invaild File", Messages)
                    F.DataGrid.DataSource = Sheet("S#No,Sub#No,sof,Name,sof1,Add 1,Door No,Town,District,Ph#No", "1,E7001,MR,Anand's,S/O KUMAR,NEAR CHURCH,12A,FAIRLANDS,SALEM,9000000007")
                    F.CmdSave.PerformClick()

@@ -1,19 +1,17 @@
 ' The barcode group's jobs: FrmBarcodePrint, FrmDiscountMaster and reportform (greetings), each opened from MainForm's menu.
-Imports System.Data.SqlClient
 Imports System.IO
-Imports System.Reflection
 
 Public Class BarcodeTests
     ' An item (SubCode 9101) with an active rate, found by the search and picked with Enter.
     Private Function PickedItem(ByVal Name As String) As FrmBarcodePrint
-        Sql("delete from SubProduct where SubCode in (9101,9102); delete from RateMaster where SubCode in (9101,9102); delete from SubRateMaster where ProCode=91; delete from Product where ProCode=91")
-        Sql("insert into Product (ProCode,ProName,Active) values (91,'DRY FRUITS','Y'); insert into TagType (TagTypeCode,Type,Active) select 91,'NUTTY','Y' where not exists (select * from TagType where TagTypeCode=91)")
-        Sql("insert into SubProduct (SubCode,ProCode,SubProName,EanCode,TagType,Active) values (9101,91,'" & Name & "','',91,'Y')")
-        Sql("insert into RateMaster (ProCode,SubCode,EanCode,MRP,SalRate,Active) values (91,9101,'8901000091011',250,240,'Y')")
+        Exec("MAIN", "delete from SubProduct where SubCode in (9101,9102); delete from RateMaster where SubCode in (9101,9102); delete from SubRateMaster where ProCode=91; delete from Product where ProCode=91")
+        Exec("MAIN", "insert into Product (ProCode,ProName,Active) values (91,'DRY FRUITS','Y'); insert into TagType (TagTypeCode,Type,Active) select 91,'NUTTY','Y' where not exists (select * from TagType where TagTypeCode=91)")
+        Exec("MAIN", "insert into SubProduct (SubCode,ProCode,SubProName,EanCode,TagType,Active) values (9101,91,'" & Name & "','',91,'Y')")
+        Exec("MAIN", "insert into RateMaster (ProCode,SubCode,EanCode,MRP,SalRate,Active) values (91,9101,'8901000091011',250,240,'Y')")
         Ui.OpenFromMenu("MnuBarcodePrint")
         Dim F = Forms.FrmBarcodePrint : F.SkTimer.Enabled = False
         Find(F, Name)
-        Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.Enter))
+        SendKey(F.DataSearch, Keys.Enter)
         Return F
     End Function
 
@@ -41,29 +39,29 @@ Public Class BarcodeTests
     Public Sub RatesAreAddedEditedAndSwitchedOff()
         Ui.Run(Sub()
                    Dim F = PickedItem("ALMOND 500G")
-                   Sql("insert into SubRateMaster (ProCode,MrpPer,WholeSale1Per) values (91,5,3)")
+                   Exec("MAIN", "insert into SubRateMaster (ProCode,MrpPer,WholeSale1Per) values (91,5,3)")
                    Find(F, "ALMOND 500G")
-                   Inputs("300", "280", "8901000091028")
-                   Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.A))
-                   Assert.Equal("8901000091028", Sql("select EanCode from SubProduct where SubCode=9101"))
-                   Assert.Equal(2, CInt(Sql("select count(*) from RateMaster where SubCode=9101 and Active='Y'")))
-                   Assert.Equal(3D, CDec(Sql("select WholeSale1Per from RateMaster where SubCode=9101 and EanCode='8901000091028'")))
+                   Inputs.Enqueue("300") : Inputs.Enqueue("280") : Inputs.Enqueue("8901000091028")
+                   SendKey(F.DataSearch, Keys.A)
+                   Assert.Equal("8901000091028", Scalar("MAIN", "select EanCode from SubProduct where SubCode=9101"))
+                   Assert.Equal(2, CInt(Scalar("MAIN", "select count(*) from RateMaster where SubCode=9101 and Active='Y'")))
+                   Assert.Equal(3D, CDec(Scalar("MAIN", "select WholeSale1Per from RateMaster where SubCode=9101 and EanCode='8901000091028'")))
                    Find(F, "ALMOND 500G")
                    Dim OldEan = F.DataSearch.Item("EanCode", 0).Value
-                   Inputs("310", "290", "8901000091035")
-                   Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.E))
-                   Assert.Equal("N", Sql("select min(Active) from RateMaster where SubCode=9101 and EanCode='" & OldEan & "'"))
-                   Assert.Equal(290D, CDec(Sql("select SalRate from RateMaster where SubCode=9101 and EanCode='8901000091035' and Active='Y'")))
+                   Inputs.Enqueue("310") : Inputs.Enqueue("290") : Inputs.Enqueue("8901000091035")
+                   SendKey(F.DataSearch, Keys.E)
+                   Assert.Equal("N", Scalar("MAIN", "select min(Active) from RateMaster where SubCode=9101 and EanCode='" & OldEan & "'"))
+                   Assert.Equal(290D, CDec(Scalar("MAIN", "select SalRate from RateMaster where SubCode=9101 and EanCode='8901000091035' and Active='Y'")))
                    Find(F, "8901000091035", "8901000091035")
                    Answers.Enqueue(DialogResult.No)
-                   Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.Delete))
-                   Assert.Equal("Y", Sql("select Active from RateMaster where EanCode='8901000091035'"))
+                   SendKey(F.DataSearch, Keys.Delete)
+                   Assert.Equal("Y", Scalar("MAIN", "select Active from RateMaster where EanCode='8901000091035'"))
                    Find(F, "8901000091035", "8901000091035")
-                   Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.Delete))
-                   Assert.Equal("N", Sql("select Active from RateMaster where EanCode='8901000091035'"))
-                   Inputs("0")
-                   Raise(F.DataSearch, "KeyDown", New KeyEventArgs(Keys.A))
-                   Assert.Equal(1, CInt(Sql("select count(*) from RateMaster where SubCode=9101 and Active='Y'")))
+                   SendKey(F.DataSearch, Keys.Delete)
+                   Assert.Equal("N", Scalar("MAIN", "select Active from RateMaster where EanCode='8901000091035'"))
+                   Inputs.Enqueue("0")
+                   SendKey(F.DataSearch, Keys.A)
+                   Assert.Equal(1, CInt(Scalar("MAIN", "select count(*) from RateMaster where SubCode=9101 and Active='Y'")))
                End Sub)
     End Sub
 
@@ -75,11 +73,11 @@ Public Class BarcodeTests
                    Try
                        compcode = "SRRAC" : SKCurDir = Scratch()
                        Dim F = PickedItem("PISTA 100G")
-                       Raise(F.TxtNo_Tags, "KeyDown", New KeyEventArgs(Keys.Enter))
+                       SendKey(F.TxtNo_Tags, Keys.Enter)
                        Assert.False(File.Exists(Path.Combine(SKCurDir, "SupBarPrint.Bat")))
                        Dim Since = Date.Now
                        F.TxtMRP.Text = "99" : F.TxtNo_Tags.Text = "6"
-                       Raise(F.TxtNo_Tags, "KeyDown", New KeyEventArgs(Keys.Enter))
+                       SendKey(F.TxtNo_Tags, Keys.Enter)
                        Dim Lines = File.ReadAllLines(Path.Combine(SKCurDir, "SupBarPrint.txt"))
                        Assert.Equal(2, Lines.Count(Function(L) L = "E"))
                        Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("BQ,") And L.EndsWith(",8901000091011")))
@@ -103,7 +101,7 @@ Public Class BarcodeTests
                        Dim F = PickedItem("WALNUT 200G")
                        F.TxtNo_Tags.Text = "5" : F.TxtBarTagNo.Text = "63"
                        Dim Since = Date.Now
-                       Raise(F.TxtBarTagNo, "KeyDown", New KeyEventArgs(Keys.Enter))
+                       SendKey(F.TxtBarTagNo, Keys.Enter)
                        Dim Pdf = Printed(Since, "Untitled", "WALNUT 200G")
                        Assert.Contains("NUTTY", Pdf) : Assert.Contains("Rs.240.00", Pdf) : Assert.Equal(2, Pdf.Count(Function(C) C = vbFormFeed))
                    Finally
@@ -121,12 +119,12 @@ Public Class BarcodeTests
                        SKCurDir = Scratch()
                        Ui.OpenFromMenu("MnuBarcodePrint")
                        Dim F = Forms.FrmBarcodePrint : F.SkTimer.Enabled = False
-                       Raise(F.CmdPPrint, "Click", EventArgs.Empty)
+                       Raise(F.CmdPPrint, "Click")
                        Assert.Contains("Invalid No of Print", Messages) : Assert.False(File.Exists(Path.Combine(SKCurDir, "BarCode.Txt")))
-                       F.TxtPrintFormat.Text = "2" : Raise(F.CmdRefresh, "Click", EventArgs.Empty)
+                       F.TxtPrintFormat.Text = "2" : Raise(F.CmdRefresh, "Click")
                        F.TxtPNoOfPrint.Text = "3"
                        Dim Since = Date.Now
-                       Raise(F.CmdPPrint, "Click", EventArgs.Empty)
+                       Raise(F.CmdPPrint, "Click")
                        Dim Txt = File.ReadAllText(Path.Combine(SKCurDir, "BarCode.Txt"))
                        Assert.Contains("BARCODE 050,060,""128M"",100,0,0,2,2,""490201501""", Txt)
                        Assert.Contains("SET CUTTER OFF", Txt) : Assert.Contains("PRINT 1,3", Txt)
@@ -150,21 +148,21 @@ Public Class BarcodeTests
 
     ' Counter 92 > product 92 > item 9201, size 92, smith 92, range 92 (1 to 2 g); the rules' list opened as Add does.
     Private Function DiscountForm() As FrmDiscountMaster
-        Sql("delete from DiscMaster where SubCode=9201; delete from PCounter where PCounterCode=92; delete from Product where ProCode=92; delete from SubProduct where SubCode=9201; delete from SizeMaster where SizeCode=92; delete from Customer where CusCode=92; delete from RangeMaster where RangeValue=92")
-        Sql("insert into PCounter values (92,'COUNTER T','Y'); insert into Product (ProCode,ProName,PCounterCode,StockGroupCode,Active) values (92,'BANGLES',92,0,'Y')")
-        Sql("insert into SubProduct (SubCode,ProCode,SubProName,Active) values (9201,92,'KADA BANGLE','Y'); insert into SizeMaster values (92,'SIZE 2.4',2.4,'Y')")
-        Sql("insert into Customer (CusCode,CusName,Category) values (92,'TEST SMITH','GOLD SMITH'); insert into RangeMaster values (92,1,2,'Y')")
+        Exec("MAIN", "delete from DiscMaster where SubCode=9201; delete from PCounter where PCounterCode=92; delete from Product where ProCode=92; delete from SubProduct where SubCode=9201; delete from SizeMaster where SizeCode=92; delete from Customer where CusCode=92; delete from RangeMaster where RangeValue=92")
+        Exec("MAIN", "insert into PCounter (PCounterCode,PCounter,Active) values (92,'COUNTER T','Y'); insert into Product (ProCode,ProName,PCounterCode,StockGroupCode,Active) values (92,'BANGLES',92,0,'Y')")
+        Exec("MAIN", "insert into SubProduct (SubCode,ProCode,SubProName,Active) values (9201,92,'KADA BANGLE','Y'); insert into SizeMaster (SizeCode,SizeName,SizeValue,Active) values (92,'SIZE 2.4',2.4,'Y')")
+        Exec("MAIN", "insert into Customer (CusCode,CusName,Category) values (92,'TEST SMITH','GOLD SMITH'); insert into RangeMaster values (92,1,2,'Y')")
         Ui.OpenFromMenu("MnuDiscountMaster")
         Dim F = Forms.FrmDiscountMaster : F.SkTimer.Enabled = False
         F.CmdAdd.PerformClick() : F.ChkFilter.Checked = False
-        For Each Lv In {F.LstStockGroup, F.LstSize, F.LstDesigner} : Raise(Lv, "KeyDown", New KeyEventArgs(Keys.F1)) : Next
+        For Each Lv In {F.LstStockGroup, F.LstSize, F.LstDesigner} : SendKey(Lv, Keys.F1) : Next
         Return F
     End Function
 
     ' Ticks the item whose name starts with Name and sends Enter, as the key chain goes.
     Private Sub Pick(ByVal Lv As ListView, ByVal Name As String)
         Lv.Items.Cast(Of ListViewItem).First(Function(I) I.Text.StartsWith(Name)).Checked = True
-        Raise(Lv, "KeyDown", New KeyEventArgs(Keys.Enter))
+        SendKey(Lv, Keys.Enter)
     End Sub
 
     Private Sub ChainToRange(ByVal F As FrmDiscountMaster)
@@ -177,15 +175,15 @@ Public Class BarcodeTests
     Public Sub DiscountRuleIsSavedThroughTheKeyChain()
         Ui.Run(Sub()
                    Dim F = DiscountForm()
-                   Dim RefNo = CInt(Sql("select isnull(ReOrderNo,1)+1 from BControl", "Tran"))
+                   Dim RefNo = CInt(Scalar("TRAN", "select isnull(ReOrderNo,1)+1 from BControl"))
                    ChainToRange(F)
-                   F.TxtRange.Text = "92" : Raise(F.TxtRange, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   F.TxtRange.Text = "92" : SendKey(F.TxtRange, Keys.Enter)
                    Assert.Equal("2", F.TxtToWt.Text)
-                   Raise(F.CboDisc, "KeyDown", New KeyEventArgs(Keys.Enter))
-                   F.TxtMaxPcs.Text = "4" : Raise(F.TxtMaxPcs, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   SendKey(F.CboDisc, Keys.Enter)
+                   F.TxtMaxPcs.Text = "4" : SendKey(F.TxtMaxPcs, Keys.Enter)
                    Assert.Contains("Saved", Messages)
-                   Assert.Equal("PER 4.00 9201 1 92 92 92.00 1.000 2.000 " & RefNo, Sql("select DiscFlag+' '+cast(Discount as varchar)+' '+cast(ProCode as varchar)+' '+cast(Branch as varchar)+' '+cast(SizeCode as varchar)+' '+cast(CRDRCode as varchar)+' '+cast(Ranges as varchar)+' '+cast(FromWeight as varchar)+' '+cast(ToWeight as varchar)+' '+cast(RefNo as varchar) from DiscMaster where SubCode=9201 and de='N'"))
-                   Assert.Equal(RefNo, CInt(Sql("select ReOrderNo from BControl", "Tran")))
+                   Assert.Equal("PER 4.00 9201 1 92 92 92.00 1.000 2.000 " & RefNo, Scalar("MAIN", "select DiscFlag+' '+cast(Discount as varchar)+' '+cast(ProCode as varchar)+' '+cast(Branch as varchar)+' '+cast(SizeCode as varchar)+' '+cast(CRDRCode as varchar)+' '+cast(Ranges as varchar)+' '+cast(FromWeight as varchar)+' '+cast(ToWeight as varchar)+' '+cast(RefNo as varchar) from DiscMaster where SubCode=9201 and de='N'"))
+                   Assert.Equal(RefNo, CInt(Scalar("TRAN", "select ReOrderNo from BControl")))
                    Assert.Equal("TEST SMITH", F.Msf.Item(1, 10)) : Assert.Equal("2.001", F.TxtFrWt.Text)
                End Sub)
     End Sub
@@ -195,16 +193,16 @@ Public Class BarcodeTests
     Public Sub DiscountRuleNeedsAKnownRangeAndAYes()
         Ui.Run(Sub()
                    Dim F = DiscountForm()
-                   Raise(F.LstStockGroup, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   SendKey(F.LstStockGroup, Keys.Enter)
                    Assert.Contains("Please Select Any Stock Group", Messages)
                    ChainToRange(F)
-                   F.TxtRange.Text = "0" : Raise(F.TxtRange, "KeyDown", New KeyEventArgs(Keys.Enter))
-                   F.TxtRange.Text = "93" : F.TxtMaxPcs.Text = "4" : Raise(F.TxtMaxPcs, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   F.TxtRange.Text = "0" : SendKey(F.TxtRange, Keys.Enter)
+                   F.TxtRange.Text = "93" : F.TxtMaxPcs.Text = "4" : SendKey(F.TxtMaxPcs, Keys.Enter)
                    Assert.Contains("Invalid Range", Messages) : Assert.Contains("Range Master Invalid", Messages)
                    F.TxtRange.Text = "92" : Answers.Enqueue(DialogResult.No)
-                   Raise(F.TxtMaxPcs, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   SendKey(F.TxtMaxPcs, Keys.Enter)
                    Assert.Contains("Do You Want Add Record", Messages)
-                   Assert.Equal(0, CInt(Sql("select count(*) from DiscMaster where SubCode=9201")))
+                   Assert.Equal(0, CInt(Scalar("MAIN", "select count(*) from DiscMaster where SubCode=9201")))
                End Sub)
     End Sub
 
@@ -213,7 +211,7 @@ Public Class BarcodeTests
     Public Sub ActiveRulesAreViewed()
         Ui.Run(Sub()
                    Dim F = DiscountForm()
-                   Sql("insert into DiscMaster (SubCode,SizeCode,Branch,Ranges,MinPcs,MaxPcs,FromWeight,ToWeight,de) values (9201,92,1,92,3,3,1,2,'N'),(9201,92,1,92,7,7,1,2,'Y'),(9201,92,2,92,5,5,1,2,'N')")
+                   Exec("MAIN", "insert into DiscMaster (SubCode,SizeCode,Branch,Ranges,MinPcs,MaxPcs,FromWeight,ToWeight,de) values (9201,92,1,92,3,3,1,2,'N'),(9201,92,1,92,7,7,1,2,'Y'),(9201,92,2,92,5,5,1,2,'N')")
                    Pick(F.LstStockGroup, "COUNTER T")
                    F.CmdView.PerformClick()
                    Dim Rows = Function() Enumerable.Range(1, F.Msf.Rows.Count - 1).Where(Function(R) F.Msf.Item(R, 2) & "" = "KADA BANGLE").Select(Function(R) F.Msf.Item(R, 5) & "").ToList
@@ -229,20 +227,19 @@ Public Class BarcodeTests
     Public Sub StockReportIsShownPrintedAndExported()
         Ui.Run(Sub()
                    Dim F = DiscountForm()
-                   Sql("insert into DiscMaster (SubCode,SizeCode,Branch,Ranges,MinPcs,MaxPcs,FromWeight,ToWeight,de) values (9201,92,1,92,4,6,1,2,'N')")
-                   Sql("delete from Taged where SubCode=9201; insert into Taged (TagId,TagNo,RDate,Pieces,GrsWeight,NetWeight,RateID,ProCode,SubCode,SizeCode,Branch) values ('T1','1','01/Apr/2026',2,1.5,1.4,100,92,9201,92,1),('T2','2','01/Apr/2026',1,3,3,100,92,9201,92,1)", "Tran")
+                   Exec("MAIN", "insert into DiscMaster (SubCode,SizeCode,Branch,Ranges,MinPcs,MaxPcs,FromWeight,ToWeight,de) values (9201,92,1,92,4,6,1,2,'N')")
+                   Exec("TRAN", "delete from Taged where SubCode=9201; insert into Taged (TagId,TagNo,RDate,Pieces,GrsWeight,NetWeight,RateID,ProCode,SubCode,SizeCode,Branch) values ('T1','1','01/Apr/2026',2,1.5,1.4,100,92,9201,92,1),('T2','2','01/Apr/2026',1,3,3,100,92,9201,92,1)")
                    Pick(F.LstStockGroup, "ALL") : Pick(F.LstProductGroup, "BANGLES")
                    F.DtpToDate.Value = Date.Today.AddDays(1)
-                   Raise(F.CmdReport, "Click", EventArgs.Empty)
+                   Raise(F.CmdReport, "Click")
                    Dim Row = Enumerable.Range(0, F.MsfReport.Rows.Count).First(Function(R) F.MsfReport.Item(R, 1) & "" = "Size : SIZE 2.4")
                    Dim Col = Enumerable.Range(3, F.MsfReport.Cols.Count - 3).First(Function(C) Val(F.MsfReport.Item(0, C) & "") = 92)
                    Assert.Equal("2 4 6", F.MsfReport.Item(Row, Col) & " " & F.MsfReport.Item(Row, Col + 1) & " " & F.MsfReport.Item(Row, Col + 2))
-                   AnswerDialogs()
                    Dim Since = Date.Now
-                   Raise(F.MsfReport, "KeyDown", New KeyEventArgs(Keys.Control Or Keys.P))
+                   SendKey(F.MsfReport, Keys.Control Or Keys.P)
                    Assert.Contains("KADA BANGLE", Printed(Since, "Untitled", "DiscMaster AS ON"))
-                   SaveAs = Path.Combine(Scratch(), "stock.xls")
-                   Raise(F.MsfReport, "KeyDown", New KeyEventArgs(Keys.F4))
+                   Dim SaveAs = Path.Combine(Scratch(), "stock.xls") : Inputs.Enqueue(SaveAs)
+                   SendKey(F.MsfReport, Keys.F4)
                    Assert.Contains("Size : SIZE 2.4", File.ReadAllText(SaveAs))
                    Dim Excel = Application.OpenForms.Cast(Of Form).First(Function(X) X.Text = "stock.xls - Excel")
                    Excel.Close()
@@ -254,16 +251,16 @@ Public Class BarcodeTests
     ' Two customers of city TESTCITY93 (a third deleted) and their family's dates; the greetings form opened for Rep
     ' from MainForm's menu, listing the window 10 Mar - 5 Apr.
     Private Function Greetings(ByVal Rep As Integer) As reportform
-        Sql("delete from Customer where CusCode between 9301 and 9303; delete from CustomerDetails where CusCode between 9301 and 9303")
-        Sql("insert into Customer (CusCode,CusName,Salutation,DoorNo,Add1,City,Pincode,Cell,Email,de) values (9301,'MEENA','MRS','7','LAKE ROAD','TESTCITY93','600001','9300000001','meena@calritec.test,meena.home@calritec.test',null)," &
+        Exec("MAIN", "delete from Customer where CusCode between 9301 and 9303; delete from CustomerDetails where CusCode between 9301 and 9303")
+        Exec("MAIN", "insert into Customer (CusCode,CusName,Salutation,DoorNo,Add1,City,Pincode,Cell,Email,de) values (9301,'MEENA','MRS','7','LAKE ROAD','TESTCITY93','600001','9300000001','meena@calritec.test,meena.home@calritec.test',null)," &
             "(9302,'KUMAR','MR','9','HILL ROAD','TESTCITY93','600002','9300000002','kumar@calritec.test',null),(9303,'GONE','MR','1','X','TESTCITY93','','','','Y')")
-        Sql("insert into CustomerDetails values (9301,9301,'MEENA','SELF','12/Mar/1985','15/Mar/2010',null),(9302,9301,'RAHUL','SON','05/Mar/2012',null,null)," &
-            "(9303,9302,'KUMAR','SELF','03/Apr/1980','30/Mar/2005',null),(9304,9302,'ASHA','WIFE','06/Apr/1982','30/Mar/2005',null),(9305,9302,'OLDER','FATHER','20/Mar/1950',null,'Y')")
+        Exec("MAIN", "insert into CustomerDetails (CusCode,PersonName,Person,DateOfBirth,WeddingDate,de) values (9301,'MEENA','SELF','12/Mar/1985','15/Mar/2010',null),(9301,'RAHUL','SON','05/Mar/2012',null,null)," &
+            "(9302,'KUMAR','SELF','03/Apr/1980','30/Mar/2005',null),(9302,'ASHA','WIFE','06/Apr/1982','30/Mar/2005',null),(9302,'OLDER','FATHER','20/Mar/1950',null,'Y')")
         Ui.OpenFromMenu("MnuReportForm" & Rep)
         Dim F = Forms.reportform : F.SkTimer.Enabled = False
         If Rep = 13 Or Rep = 14 Or Rep = 19 Then
             F.DtpFrDate.Value = #3/10/2026# : F.DtpToDate.Value = #4/5/2026#
-            Raise(F.DtpToDate, "KeyDown", New KeyEventArgs(Keys.Enter))
+            SendKey(F.DtpToDate, Keys.Enter)
         End If
         Return F
     End Function
@@ -313,12 +310,12 @@ Public Class BarcodeTests
                    Assert.Contains("X-Envelope-To: meena@calritec.test, meena.home@calritec.test", Mail)
                    Assert.Contains("Subject: WEDDING DAY GREETINGS", Mail) : Assert.Contains("Warm wishes on your wedding anniversary", Mail)
                    Assert.Contains("Reply-To: meena@calritec.test, meena.home@calritec.test", Mail)
-                   Sql("update ParamControl set ParamText=null where ParamCode='EMAIL_PASSWORD'")
+                   Exec("MAIN", "update ParamControl set ParamText=null where ParamCode='EMAIL_PASSWORD'")
                    Try
                        F.cmdemail.PerformClick()
                        Assert.Contains("Set EmailId, Email Password in Parameter Control", Messages)
                    Finally
-                       Sql("update ParamControl set ParamText='StandIn-Mail-26' where ParamCode='EMAIL_PASSWORD'")
+                       Exec("MAIN", "update ParamControl set ParamText='StandIn-Mail-26' where ParamCode='EMAIL_PASSWORD'")
                    End Try
                End Sub)
     End Sub
@@ -332,7 +329,7 @@ Public Class BarcodeTests
                        SKCurDir = Scratch()
                        Dim F = Greetings(13)
                        For Each I As ListViewItem In F.LstAll.Items : I.Checked = I.SubItems(12).Text Like "930?" : Next
-                       Raise(F.LstAll, "KeyDown", New KeyEventArgs(Keys.S))
+                       SendKey(F.LstAll, Keys.S)
                        Assert.True(F.PanelStickerPrint.Visible)
                        Dim Since = Date.Now
                        Answers.Enqueue(DialogResult.No)
@@ -341,7 +338,6 @@ Public Class BarcodeTests
                        Assert.StartsWith(Chr(18) & "MR.KUMAR" & Space(32) & "MRS.MEENA", Lines(0))
                        Assert.StartsWith(Chr(18) & "9, HILL ROAD", Lines(1)) : Assert.Contains("TESTCITY93-600002", Lines(2))
                        Printed(Since, "Address.txt")
-                       AnswerDialogs()
                        Since = Date.Now
                        F.CmdStickerPrint.PerformClick()
                        Assert.Contains("MRS.MEENA", Printed(Since, "Untitled", "MR.KUMAR"))
@@ -357,9 +353,8 @@ Public Class BarcodeTests
         Ui.Run(Sub()
                    Dim F = Greetings(13)
                    F.LstAll.Items.Cast(Of ListViewItem).First(Function(I) I.SubItems(1).Text = "MEENA").Focused = True
-                   AnswerDialogs()
                    Dim Since = Date.Now
-                   Raise(F.LstAll, "KeyDown", New KeyEventArgs(Keys.P))
+                   SendKey(F.LstAll, Keys.P)
                    Dim Card = Printed(Since, "Untitled", "MR/MRS/MS MEENA")
                    Assert.Contains("7, LAKE ROAD", Card) : Assert.Contains("meena@calritec.test", Card)
                End Sub)
@@ -389,82 +384,19 @@ Public Class BarcodeTests
                    Dim F = Greetings(9)
                    Assert.True(F.Frame2.Visible) : Assert.Equal("ALL", F.LstName.Items(0).Text)
                    F.LstName.Items.Cast(Of ListViewItem).First(Function(I) I.Text = "TESTCITY93").Focused = True
-                   Raise(F.LstName, "KeyDown", New KeyEventArgs(Keys.Enter))
+                   SendKey(F.LstName, Keys.Enter)
                    Assert.Equal({"KUMAR 9302 9300000002", "MEENA 9301 9300000001"}, F.LstAll.Items.Cast(Of ListViewItem).Select(Function(I) I.SubItems(1).Text & " " & I.SubItems(12).Text & " " & I.SubItems(9).Text))
                    F.LstName.Items(0).Focused = True
-                   Raise(F.LstName, "KeyDown", New KeyEventArgs(Keys.Enter))
-                   Assert.Equal(CInt(Sql("select count(*) from Customer where isnull(de,'')<>'Y'")), F.LstAll.Items.Count)
+                   SendKey(F.LstName, Keys.Enter)
+                   Assert.Equal(CInt(Scalar("MAIN", "select count(*) from Customer where isnull(de,'')<>'Y'")), F.LstAll.Items.Count)
                    F.cmdExit.PerformClick()
                    Assert.Equal(FormWindowState.Minimized, F.WindowState)
                End Sub)
     End Sub
-End Class
 
-Module BarcodeHelp
-    ' Runs T-SQL batches on the main database (or Db); gives the first column of the first row.
-    Function Sql(ByVal Text As String, Optional ByVal Db As String = Nothing) As Object
-        Using Con As New SqlConnection(If(Db Is Nothing, MainStr, TranStr))
-            Con.Open()
-            Dim V = New SqlCommand(Text, Con).ExecuteScalar()
-            Return If(TypeOf V Is DBNull, Nothing, V)
-        End Using
-    End Function
-
-    ' Raises a control's event as the control does (for handlers on controls the form keeps hidden).
-    Sub Raise(ByVal C As Control, ByVal EventName As String, ByVal E As EventArgs)
-        GetType(Control).GetMethod("On" & EventName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {E})
-    End Sub
-
-    ' The texts typed into the next FrmMsgBox input boxes, in turn.
-    Sub Inputs(ParamArray Texts As String())
-        Static Queue As New Queue(Of String), Joined As Boolean
-        For Each T In Texts : Queue.Enqueue(T) : Next
-        If Joined Then Return
-        Joined = True
-        AddHandler Forms.FrmMsgBox.VisibleChanged, Sub()
-                                                       If Forms.FrmMsgBox.Visible And Forms.FrmMsgBox.TxtInput.Visible And Queue.Count > 0 Then Forms.FrmMsgBox.TxtInput.Text = Queue.Dequeue
-                                                   End Sub
-    End Sub
-
-    ' Answers the print, page-setup and save dialogs with OK (the file name SaveAs in a save dialog) and prints from a
-    ' preview; the click comes after the tick, so that a dialog the click opens is answered too.
-    Public SaveAs As String
-    Private Dialogs As Timer
-    Sub AnswerDialogs()
-        If Dialogs IsNot Nothing Then Return
-        Dialogs = New Timer With {.Interval = 200}
-        AddHandler Dialogs.Tick, Sub()
-                                     For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
-                                         If Not F.Visible Then Continue For
-                                         If F.GetType.Name = "DialogForm" Then
-                                             Dim Name = F.Controls.OfType(Of ComboBox).Where(Function(C) C.Text = "").FirstOrDefault
-                                             If Name IsNot Nothing And SaveAs <> "" Then Name.Text = SaveAs
-                                             F.BeginInvoke(New Action(AddressOf CType(F.AcceptButton, Button).PerformClick))
-                                         ElseIf F.GetType.Name = "PreviewWindow" Then
-                                             F.BeginInvoke(New Action(AddressOf F.Controls.OfType(Of Panel).First.Controls.OfType(Of Button).First(Function(B) B.Text = "Print").PerformClick))
-                                         End If
-                                     Next
-                                 End Sub
-        Dialogs.Start()
-    End Sub
-
-    Function Scratch() As String
+    Private Function Scratch() As String
         Dim D = Path.Combine(Path.GetTempPath(), "calritec-barcode-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(D)
         Return D
     End Function
-
-    ' The text (pdftotext) of a PDF printed since Since under the job title Title (a .Bat's text file, or "Untitled" for
-    ' a PrintDocument) whose text holds Needle, waited for.
-    Function Printed(ByVal Since As Date, ByVal Title As String, Optional ByVal Needle As String = "") As String
-        For I = 1 To 120
-            For Each Pdf In New DirectoryInfo("/var/spool/cups-pdf/out").GetFiles(Title & "_*.pdf").Where(Function(P) P.LastWriteTime >= Since.AddSeconds(-1))
-                Dim P = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                Dim Text = P.StandardOutput.ReadToEnd : P.WaitForExit()
-                If Text.Contains(Needle) Then Return Text
-            Next
-            Threading.Thread.Sleep(500) : Application.DoEvents()
-        Next
-        Throw New Exception("no PDF printed as " & Title & " with " & Needle)
-    End Function
-End Module
+End Class

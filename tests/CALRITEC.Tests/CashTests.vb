@@ -1,29 +1,8 @@
 Imports System.Data.SqlClient
-Imports System.Reflection
 
 ''' <summary>The cash forms: the cash-counter report, the branch cash transfer and the branch-issue report viewer.</summary>
 Public Class CashTests
     ' ---------- helpers ----------
-    Private Shared Sub Exec(ByVal ConStr As String, ParamArray Sqls() As String)
-        Using Con As New SqlConnection(ConStr)
-            Con.Open()
-            For Each S As String In Sqls
-                Dim Cmd As New SqlCommand(S, Con) : Cmd.ExecuteNonQuery()
-            Next
-        End Using
-    End Sub
-
-    Private Shared Function Scalar(ByVal ConStr As String, ByVal Sql As String) As Object
-        Using Con As New SqlConnection(ConStr)
-            Con.Open()
-            Return New SqlCommand(Sql, Con).ExecuteScalar()
-        End Using
-    End Function
-
-    Private Shared Sub Raise(ByVal C As Control, ByVal Name As String)
-        GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {EventArgs.Empty})
-    End Sub
-
     Private Shared Function Pick(ByVal Cbo As ComboBox, ByVal Name As String) As String
         Cbo.Text = Cbo.Items.Cast(Of Object).First(Function(I) Trim(Split(I & "", "`")(0)) = Name) & ""
         Return Cbo.Text
@@ -32,13 +11,13 @@ Public Class CashTests
     ' The transfer's masters: a cash account (900), an expense account (101), a second branch of this company
     ' whose cash account (CASHCODE) is 900.
     Private Shared Sub TransferMasters()
-        Exec(MainStr, "delete from Customer where CusCode in(101,102,900)", "delete from Branch where BranchCode=2", "delete from ParamControl where ParamCode='CASHCODE'",
+        Exec("MAIN", "delete from Customer where CusCode in(101,102,900)", "delete from Branch where BranchCode=2", "delete from ParamControl where ParamCode='CASHCODE'",
              "insert into Customer (CusCode,CusName,Add1,City,Phone) values (900,'CASH IN HAND','',NULL,NULL)",
              "insert into Customer (CusCode,CusName,Add1,City,Pincode,PanNo) values (101,'SHOP EXPENSES','12 MAIN ROAD','SALEM','636001','ABCDE1234F')",
              "insert into Customer (CusCode,CusName) values (102,'STAFF WELFARE')",
              "insert into Branch (BranchCode,Branch,Active,CompCode,ServerName) values (2,'SECOND BRANCH','Y','CALRT','127.0.0.1')",
              "insert into ParamControl (ParamCode,ParamLong) values ('CASHCODE',900)")
-        Exec(TranStr, "delete from AcHeadMaster", "delete from Collection where EntryPoint='BRANCHCASHTRANSFER'", "delete from CollTran",
+        Exec("TRAN", "delete from AcHeadMaster", "delete from Collection where EntryPoint='BRANCHCASHTRANSFER'", "delete from CollTran",
              "insert into AcHeadMaster (CusCode,AcSubGroup,DealerSeal) values (900,'CASH IN HAND',NULL)",
              "insert into AcHeadMaster (CusCode,AcSubGroup,DealerSeal) values (101,'INDIRECT EXPENSES','SEAL-7')",
              "insert into AcHeadMaster (CusCode,AcSubGroup) values (102,'INDIRECT EXPENSES')")
@@ -67,7 +46,7 @@ Public Class CashTests
     Public Sub TransferSavesThePaymentItsMirrorAndTheCashRows()
         Ui.Run(Sub()
                    TransferMasters()
-                   Exec(TranStr, "update BControl set RefNo=10,CPayNo=4")
+                   Exec("TRAN", "update BControl set RefNo=10,CPayNo=4")
                    Dim F = NewTransfer("PAYMENT")
                    Assert.Contains("CASH IN HAND", F.CboBank.Text)
                    AddLine(F, "300", "SHOP EXPENSES", "TEA")
@@ -75,12 +54,12 @@ Public Class CashTests
                    Assert.Equal(2, F.LstAdd.Items.Count) : Assert.Equal("500.00", F.TxtTotal.Text)
                    F.CmdSave.PerformClick()
                    Assert.Contains("ReceiptNo : 5", Messages)
-                   Dim Rows = New SqlDataAdapter("select CusCode,TCusCode,Flag,RecIss,Branch,BillNo,Amount,RefNo,RecIssNo from Collection where EntryPoint='BRANCHCASHTRANSFER' order by Rno", TranStr)
+                   Dim Rows = New SqlDataAdapter("select cast(CusCode as int),cast(TCusCode as int),Flag,RecIss,Branch,BillNo,Amount,RefNo,RecIssNo from Collection where EntryPoint='BRANCHCASHTRANSFER' order by Rno", TranStr)
                    Dim T As New DataTable : Rows.Fill(T)
                    Dim Got = T.Rows.Cast(Of DataRow).Select(Function(R) String.Join(",", R.ItemArray.Select(Function(V) CStr(V)))).ToList()
                    Assert.Equal({"101,900,PA,I,1,PA5,300.00,11,5", "101,900,RE,R,2,RE5,300.00,11,5", "102,900,PA,I,1,PA5,200.00,11,5", "102,900,RE,R,2,RE5,200.00,11,5",
                                  "900,101,C,R,1,PA5,500.00,11,5", "900,101,C,I,2,RE5,500.00,11,5"}, Got)
-                   Assert.Equal(5, CInt(Scalar(TranStr, "select CPayNo from BControl")))
+                   Assert.Equal(5, CInt(Scalar("TRAN", "select CPayNo from BControl")))
                    Assert.Equal(0, F.LstAdd.Items.Count)
                End Sub)
     End Sub
@@ -98,7 +77,7 @@ Public Class CashTests
     End Function
 
     Private Shared Function Amounts(ByVal Where As String) As String
-        Dim T As New DataTable : Call New SqlDataAdapter("select CusCode,Flag,Amount,Remarks,OthRemrks,De,AuditDate from Collection where EntryPoint='BRANCHCASHTRANSFER' and " & Where & " order by Rno", TranStr).Fill(T)
+        Dim T As New DataTable : Call New SqlDataAdapter("select cast(CusCode as int),Flag,Amount,Remarks,OthRemrks,De,AuditDate from Collection where EntryPoint='BRANCHCASHTRANSFER' and " & Where & " order by Rno", TranStr).Fill(T)
         Return String.Join(";", T.Rows.Cast(Of DataRow).Select(Function(R) String.Join(",", R.ItemArray.Take(6).Select(Function(V) CStr(V))) & If(IsDBNull(R(6)), "", ",A")))
     End Function
 
@@ -106,7 +85,7 @@ Public Class CashTests
     Public Sub TransferListShowsVouchersByTypeWithTheirTotal()
         Ui.Run(Sub()
                    TransferMasters()
-                   Exec(TranStr, "update BControl set CPayNo=0,CRecNo=5")
+                   Exec("TRAN", "update BControl set CPayNo=0,CRecNo=5")
                    SaveVoucher("PAYMENT", "300", "SHOP EXPENSES")
                    Dim F = SaveVoucher("RECEIPT", "150", "STAFF WELFARE")
                    F.CboTranTypeV.Text = "ALL" : F.CmdView.PerformClick()
@@ -149,7 +128,7 @@ Public Class CashTests
                    F.DataProduct.CurrentCell = F.DataProduct.Rows(1).Cells(0)
                    SendKey(F.DataProduct, Keys.Delete)
                    Assert.Contains("Delete Sucess", Messages)
-                   Assert.Equal(4, CInt(Scalar(TranStr, "select count(*) from Collection where EntryPoint='BRANCHCASHTRANSFER' and De='Y'")))
+                   Assert.Equal(4, CInt(Scalar("TRAN", "select count(*) from Collection where EntryPoint='BRANCHCASHTRANSFER' and De='Y'")))
                    Assert.Equal({"TOTAL,,0.00"}, Grid(F))
                End Sub)
     End Sub
@@ -182,7 +161,7 @@ Public Class CashTests
                    Pick(F.CboFind, "STAFF WELFARE") : SendKey(F.CboFind, Keys.Enter)
                    Assert.False(F.PanelFind.Visible)
                    Assert.Equal("102,PA,300.00,VOUCHER SHOP EXPENSES,,N;102,RE,300.00,VOUCHER SHOP EXPENSES,,N;900,C,300.00,VOUCHER SHOP EXPENSES,,N;900,C,300.00,VOUCHER SHOP EXPENSES,,N", Amounts("1=1"))
-                   Assert.Equal(2, CInt(Scalar(TranStr, "select count(*) from Collection where Flag='C' and TCusCode=102")))
+                   Assert.Equal(2, CInt(Scalar("TRAN", "select count(*) from Collection where Flag='C' and TCusCode=102")))
                    SendKey(F.DataProduct, Keys.N) : SendKey(F.CboFind, Keys.Escape)
                    Assert.False(F.PanelFind.Visible) : Assert.Equal("", FindResult)
                End Sub)
@@ -219,12 +198,12 @@ Public Class CashTests
                    F.DtpDate.Value = Today : F.CboReverse.Text = "" : F.CmdSave.PerformClick()
                    Assert.Contains("Invalid To Branch", Messages)
                    Pick(F.CboReverse, "SECOND BRANCH")
-                   Exec(MainStr, "delete from ParamControl where ParamCode='CASHCODE'") : F.CmdSave.PerformClick()
+                   Exec("MAIN", "delete from ParamControl where ParamCode='CASHCODE'") : F.CmdSave.PerformClick()
                    Assert.Contains("Invalid Reverse Branch A/C Code", Messages)
-                   Exec(MainStr, "insert into ParamControl (ParamCode,ParamLong) values ('CASHCODE',900)")
+                   Exec("MAIN", "insert into ParamControl (ParamCode,ParamLong) values ('CASHCODE',900)")
                    Answers.Enqueue(DialogResult.No) : F.CmdSave.PerformClick()
                    Assert.Contains("Do You Want Add Record", Messages)
-                   Assert.Equal(0, CInt(Scalar(TranStr, "select count(*) from Collection where EntryPoint='BRANCHCASHTRANSFER'")))
+                   Assert.Equal(0, CInt(Scalar("TRAN", "select count(*) from Collection where EntryPoint='BRANCHCASHTRANSFER'")))
                    Assert.Equal(0, F.LstAdd.Items.Count)
                End Sub)
     End Sub
@@ -235,15 +214,15 @@ Public Class CashTests
                    TransferMasters()
                    Dim Was = compcode
                    Try
-                       compcode = "SRR90" : Exec(MainStr, "update CashCounter set PaymentNo=20 where CashCounterCode='C1'")
+                       compcode = "SRR90" : Exec("MAIN", "update CashCounter set PaymentNo=20 where CashCounterCode='C1'")
                        Dim F = NewTransfer("PAYMENT")
                        F.ChkPettyCash.Checked = True
                        AddLine(F, "75", "SHOP EXPENSES", "BUS FARE")
                        F.CmdSave.PerformClick()
                        Assert.Contains("ReceiptNo : 21", Messages)
-                       Assert.Equal(21, CInt(Scalar(MainStr, "select PaymentNo from CashCounter where CashCounterCode='C1'")))
-                       Assert.Equal("101,PA,75.00,Y,PA,N", CStr(Scalar(TranStr, "select cast(CusCode as varchar(10))+','+Flag+','+cast(Amount as varchar(10))+','+PettyCash+','+BillType+','+CashCounterReport from CollTran")))
-                       Assert.Equal(4, CInt(Scalar(TranStr, "select count(*) from Collection where CashCounterReport='N' and RecIssNo=21")))
+                       Assert.Equal(21, CInt(Scalar("MAIN", "select PaymentNo from CashCounter where CashCounterCode='C1'")))
+                       Assert.Equal("101,PA,75.00,Y,PA,N", CStr(Scalar("TRAN", "select cast(CusCode as varchar(10))+','+Flag+','+cast(Amount as varchar(10))+','+PettyCash+','+BillType+','+CashCounterReport from CollTran")))
+                       Assert.Equal(4, CInt(Scalar("TRAN", "select count(*) from Collection where CashCounterReport='N' and RecIssNo=21")))
                        F.CmdExit.PerformClick() : Assert.Equal(FormWindowState.Minimized, F.WindowState)
                    Finally
                        compcode = Was
@@ -256,11 +235,11 @@ Public Class CashTests
     ' a sales return, the drawer's opening and closing, a payment and a deleted bill; operator 2 sells once.
     Private Shared Sub ReportData()
         Dim D = "'" & Today.ToString("dd/MMM/yyyy") & "'", Cols = "(RDate,BillNo,RefNo,RecIssNo,YearControl,Branch,CashCounterCode,Node_Id,UpStaff,TCusCode,"
-        Exec(MainStr, "delete from Customer where CusCode in(101,201,202)", "insert into Customer (CusCode,CusName) values (101,'SHOP EXPENSES')", "delete from SubProduct where SubCode=1", "delete from Operator where Oper_Code=2",
+        Exec("MAIN", "delete from Customer where CusCode in(101,201,202)", "insert into Customer (CusCode,CusName) values (101,'SHOP EXPENSES')", "delete from SubProduct where SubCode=1", "delete from Operator where Oper_Code=2",
              "insert into Operator (Oper_Code,OperName,OperPass,Active) values (2,'CLERK','clerk','Y')",
              "insert into Customer (CusCode,CusName) values (201,'RAVI')", "insert into Customer (CusCode,CusName) values (202,'SITA')",
              "insert into SubProduct (SubCode,SubProName) values (1,'RING')")
-        Exec(TranStr, "delete from Sales", "delete from SalesTmp", "delete from Collection", "delete from CollectionTmp", "delete from CardTrans", "delete from SalesReturn", "delete from CollTran",
+        Exec("TRAN", "delete from Sales", "delete from SalesTmp", "delete from Collection", "delete from CollectionTmp", "delete from CardTrans", "delete from SalesReturn", "delete from CollTran",
              "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA1',1,1,'2026',1,'C1','1',1,201,1,2,500,475,900,5,50,950,'I','N')",
              "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA2',2,2,'2026',1,'C1','1',1,202,1,1,500,500,480,5,20,500,'I','N')",
              "insert into Sales " & Cols & "SubCode,Pieces,MRP,Rate,Amount,TaxPer,Tax,Total,RecIss,De) values (" & D & ",'SA3',3,3,'2026',1,'C1','1',1,201,1,1,300,300,290,5,10,300,'I','N')",
@@ -296,16 +275,8 @@ Public Class CashTests
         Dim G = F.C1FlexGrid2
         G.Col = Enumerable.Range(0, G.Cols.Count).First(Function(C) UCase(G(0, C) & "") = Caption)
         G.Row = Enumerable.Range(0, G.Rows.Count).First(Function(R) CStr(G(R, 0) & "").StartsWith("ADMIN"))
-        Raise(G, "OnDoubleClick")
+        Raise(G, "DoubleClick")
     End Sub
-
-    Private Shared Function NewPdf(ByVal Since As Date) As Boolean
-        For I = 1 To 100
-            If IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf").Any(Function(P) IO.File.GetLastWriteTime(P) >= Since) Then Return True
-            Threading.Thread.Sleep(200)
-        Next
-        Return False
-    End Function
 
     <Fact>
     Public Sub ReportShowsTheDayBySectionForTheChosenUser()
@@ -387,7 +358,7 @@ Public Class CashTests
     Public Sub ReportPrintsOnLaserOrAsTextAfterItsChecks()
         Ui.Run(Sub()
                    ReportData()
-                   Exec(TranStr, "delete from BranchInventoryTrans")
+                   Exec("TRAN", "delete from BranchInventoryTrans")
                    Dim F = OpenReport()
                    F.CmdView.PerformClick()
                    F.ChkAudit.Checked = False : SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
@@ -395,13 +366,13 @@ Public Class CashTests
                    F.ChkAudit.Checked = True
                    Dim Start = Now
                    SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
-                   Assert.Contains("Do You Want Lazer Print", Messages) : Assert.True(NewPdf(Start))
+                   Assert.Contains("Do You Want Lazer Print", Messages) : Printed(Start, "Untitled", "CASH SALES")
                    Start = Now : Answers.Enqueue(DialogResult.No) : SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
-                   Assert.Contains("Print Over", Messages) : Assert.True(NewPdf(Start))
-                   Exec(TranStr, "insert into BranchInventoryTrans (TranDate,Branch,RecIss,Recd,De) values ('" & Today.ToString("dd/MMM/yyyy") & "',1,'R','N','N')")
+                   Assert.Contains("Print Over", Messages) : Printed(Start, "CashReport", "CASH SALES")
+                   Exec("TRAN", "insert into BranchInventoryTrans (TranDate,Branch,RecIss,Recd,De) values ('" & Today.ToString("dd/MMM/yyyy") & "',1,'R','N','N')")
                    Messages.Clear() : SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
                    Assert.Equal({"Do You Want Lazer Print", "Branch Receipts is Pending"}, Messages)
-                   Exec(TranStr, "delete from BranchInventoryTrans")
+                   Exec("TRAN", "delete from BranchInventoryTrans")
                    Dim Was = OFFLINESERVER : OFFLINESERVER = "127.0.0.1" : Messages.Clear()
                    Try
                        SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control) : Answers.Enqueue(DialogResult.No) : SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
@@ -422,7 +393,6 @@ Public Class CashTests
                    Assert.Contains("CASH SALES" & vbTab & "950.00" & vbTab, IO.File.ReadAllText(File))
                    SendKey(F.C1FlexGrid2, Keys.F4)
                    Assert.Contains("InValid File", Messages)
-                   For Each X In Application.OpenForms.Cast(Of Form).Where(Function(W) W.Text.EndsWith("- Excel")).ToList : X.Close() : Next
                End Sub)
     End Sub
 
@@ -442,11 +412,10 @@ Public Class CashTests
                        Inputs.Enqueue(File) : SendKey(F.Msf, Keys.F4)
                        Assert.Contains("Day Total", IO.File.ReadAllText(File))
                        Dim Start = Now : Answers.Enqueue(DialogResult.No) : SendKey(F.Msf, Keys.P Or Keys.Control)
-                       Assert.True(NewPdf(Start))
+                       Printed(Start, "", "Day Total")
                        SendKey(F.Msf, Keys.Escape) : Assert.False(F.Msf.Visible)
                    Finally
                        compcode = Was
-                       For Each X In Application.OpenForms.Cast(Of Form).Where(Function(W) W.Text.EndsWith("- Excel")).ToList : X.Close() : Next
                    End Try
                End Sub)
     End Sub
@@ -461,7 +430,7 @@ Public Class CashTests
             If T <> "SKPR" Then Sqls.Add("insert into " & T & If(T = "SKStkReps", " (ItemName) values ('", " (Details) values ('") & T & "')")
         Next
         For I = 1 To Rows : Sqls.Add("insert into SKPR (RDate,IntLineSet,Details) values (" & D & "," & I & ",'SKPR')") : Next
-        Exec(TranStr, Sqls.ToArray)
+        Exec("TRAN", Sqls.ToArray)
     End Sub
 
     Private Shared Function OpenIssueReport(ByVal Filter As String) As RepBranchIssueReport
@@ -506,7 +475,7 @@ Public Class CashTests
                    F.CmdPreviousPageIcon.PerformClick() : Assert.EndsWith("Page 1 of 2   (45 rows)", Shown(F))
                    F.CmdLastPageIcon.PerformClick() : Assert.EndsWith("Page 2 of 2   (45 rows)", Shown(F))
                    F.CmdFirstPageIcon.PerformClick() : Assert.EndsWith("Page 1 of 2   (45 rows)", Shown(F))
-                   Dim Start = Now : F.CmdPrintIcon.PerformClick() : Assert.True(NewPdf(Start))
+                   Dim Start = Now : F.CmdPrintIcon.PerformClick() : Printed(Start, "", "SKPR")
                    For Each Case1 In {"BRANCHISSUE BranchIssue SKPR", "BRANCHISSUEALL BranchIssueAll SKPR", "STOCKSALESREPS StockBatchSalesRep SKStkReps"}
                        Dim W = Case1.Split(" "c)
                        F = OpenIssueReport(W(0)) : F.CmdSave.PerformClick()

@@ -2,20 +2,6 @@ Imports System.Data.SqlClient
 
 ''' <summary>The customer forms: the customer master, birth and wedding dates, loyalty cards and remarks.</summary>
 Public Class CustomerTests
-    ' A value from the main (or, with Tran, the year) database.
-    Private Shared Function Scalar(ByVal Sql As String, Optional ByVal Tran As Boolean = False) As Object
-        Using Con As New SqlConnection(If(Tran, TranStr, MainStr))
-            Con.Open()
-            Return New SqlCommand(Sql, Con).ExecuteScalar()
-        End Using
-    End Function
-
-    Private Shared Sub Exec(ByVal Sql As String, Optional ByVal Tran As Boolean = False)
-        Using Con As New SqlConnection(If(Tran, TranStr, MainStr))
-            Con.Open() : Call New SqlCommand(Sql, Con).ExecuteNonQuery()
-        End Using
-    End Sub
-
     ' The customer master from the menu, started afresh (Add).
     Private Shared Function Master(Optional ByVal Item As String = "MnuCustomerDetailsMaster") As FrmCustomerDetailsMaster
         OpenFromMenu(Item)
@@ -26,9 +12,10 @@ Public Class CustomerTests
 
     ' A customer row (and its own PERSON row) as an earlier entry left it.
     Private Shared Sub AddCustomer(ByVal Code As Integer, ByVal Name As String, ByVal Cell As String, Optional ByVal De As String = "N")
-        Exec("if not exists(select * from Params where Area='ANNA NAGAR') insert into Params(Area,City,Pincode,District,Active) values('ANNA NAGAR','CHENNAI','600040','CHENNAI','Y')")
-        Exec("insert into Customer(CusCode,CusName,Sof,Cell,Area,City,State,Oper_ShName,CboSof,Staff,CreatedTime,Branch,De) values(" & Code & ",'" & Name & "','RAJU','" & Cell & "','ANNA NAGAR','CHENNAI','TAMIL NADU','C" & Code & "','S/o','ADMIN','2020-01-02 10:30:00',1,'" & De & "')")
-        Exec("insert into CustomerDetails(CusCode,Person,PersonName,DateOfBirth,WeddingDate,De) values(" & Code & ",'PERSON','" & Name & "','1980-05-17','2005-02-03','N')")
+        Exec("MAIN", "delete from Customer where CusCode=" & Code, "delete from CustomerDetails where CusCode=" & Code)
+        Exec("MAIN", "if not exists(select * from Params where Area='ANNA NAGAR') insert into Params(Area,City,Pincode,District,Active) values('ANNA NAGAR','CHENNAI','600040','CHENNAI','Y')")
+        Exec("MAIN", "insert into Customer(CusCode,CusName,Sof,Cell,Area,City,State,Oper_ShName,CboSof,Staff,CreatedTime,Branch,De) values(" & Code & ",'" & Name & "','RAJU','" & Cell & "','ANNA NAGAR','CHENNAI','TAMIL NADU','C" & Code & "','S/o','ADMIN','2020-01-02 10:30:00',1,'" & De & "')")
+        Exec("MAIN", "insert into CustomerDetails(CusCode,Person,PersonName,DateOfBirth,WeddingDate,De) values(" & Code & ",'PERSON','" & Name & "','1980-05-17','2005-02-03','N')")
     End Sub
 
     ' Picks the list row of the customer and presses Enter on it, as the search list is used.
@@ -50,13 +37,13 @@ Public Class CustomerTests
                    SendKey(F.DtpChildDob, Keys.Enter)
                    Assert.Equal(2, F.ChildBirth.Items.Count)
                    SendKey(F.DtpCreatedDate, Keys.Enter) : F.CmdSave.PerformClick()
-                   Dim Code = Val(Scalar("select cuscode from Customer where cusname='ARUN PRAKASH'"))
+                   Dim Code = Val(Scalar("MAIN", "select cuscode from Customer where cusname='ARUN PRAKASH'"))
                    Assert.Contains("Saved Customer code " & Code, Messages)
-                   Assert.Equal(CStr(Code), Scalar("select Oper_ShName from Customer where cuscode=" & Code))
-                   Assert.Equal(Code, Val(Scalar("select cuscode from Code")))
-                   Assert.Equal("KALA", Scalar("select PersonName from CustomerDetails where Person='SPOUSE' and cuscode=" & Code))
-                   Assert.Equal(#3/14/1985#, CDate(Scalar("select DateOfBirth from CustomerDetails where Person='PERSON' and cuscode=" & Code)).Date)
-                   Assert.Equal(2, Scalar("select count(*) from CustomerDetails where Branch=1 and cuscode=" & Code))
+                   Assert.Equal(CStr(Code), Scalar("MAIN", "select Oper_ShName from Customer where cuscode=" & Code))
+                   Assert.Equal(Code, Val(Scalar("MAIN", "select cuscode from Code")))
+                   Assert.Equal("KALA", Scalar("MAIN", "select PersonName from CustomerDetails where Person='SPOUSE' and cuscode=" & Code))
+                   Assert.Equal(#3/14/1985#, CDate(Scalar("MAIN", "select DateOfBirth from CustomerDetails where Person='PERSON' and cuscode=" & Code)).Date)
+                   Assert.Equal(2, Scalar("MAIN", "select count(*) from CustomerDetails where Branch=1 and cuscode=" & Code))
                End Sub)
     End Sub
 
@@ -98,10 +85,10 @@ Public Class CustomerTests
                    Assert.Equal(1, F.ChildBirth.Items.Count)
                    F.TxtPhone.Text = "0442345678" : F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
                    Assert.Contains("Edit Sucess", Messages)
-                   Assert.Equal("0442345678", Scalar("select Phone from Customer where CusCode=9121"))
-                   Assert.Equal(#1/2/2020 10:30:00 AM#, CDate(Scalar("select CreatedTime from Customer where CusCode=9121")))
-                   Assert.Equal("Y", Scalar("select Edi from Customer where CusCode=9121"))
-                   Assert.Equal(#5/17/1980#, CDate(Scalar("select DateOfBirth from CustomerDetails where isnull(de,'')<>'Y' and CusCode=9121")))
+                   Assert.Equal("0442345678", Scalar("MAIN", "select Phone from Customer where CusCode=9121"))
+                   Assert.Equal(#1/2/2020 10:30:00 AM#, CDate(Scalar("MAIN", "select CreatedTime from Customer where CusCode=9121")))
+                   Assert.Equal("Y", Scalar("MAIN", "select Edi from Customer where CusCode=9121"))
+                   Assert.Equal(#5/17/1980#, CDate(Scalar("MAIN", "select DateOfBirth from CustomerDetails where isnull(de,'')<>'Y' and CusCode=9121")))
                End Sub)
     End Sub
 
@@ -130,8 +117,8 @@ Public Class CustomerTests
                    F.TxtName.Text = "LEAVER" : PickFromList(F.cusflx, 9141)
                    F.CmdDelete.PerformClick()
                    Assert.Contains("Delete Sucess", Messages) : Assert.False(F.CmdDelete.Enabled)
-                   Assert.Equal("Y", Scalar("select de from Customer where CusCode=9141"))
-                   Assert.Equal(1, Scalar("select count(*) from Customer where CusCode=9141"))
+                   Assert.Equal("Y", Scalar("MAIN", "select de from Customer where CusCode=9141"))
+                   Assert.Equal(1, Scalar("MAIN", "select count(*) from Customer where CusCode=9141"))
                End Sub)
     End Sub
 
@@ -145,15 +132,15 @@ Public Class CustomerTests
                    SendKey(F.CboCity, Keys.F3)
                    Assert.Equal("CITY MASTER", Forms.frmarea.Text)
                    Forms.frmarea.TxtName.Text = "MADURAI" : Forms.frmarea.CmdSave.PerformClick() : Forms.frmarea.Close()
-                   Assert.Equal(1, Scalar("select count(*) from Params where Area='KK NAGAR'")) : Assert.Equal(1, Scalar("select count(*) from Params where City='MADURAI'"))
+                   Assert.Equal(1, Scalar("MAIN", "select count(*) from Params where Area='KK NAGAR'")) : Assert.Equal(1, Scalar("MAIN", "select count(*) from Params where City='MADURAI'"))
                    SendKey(F.CboArea, Keys.F1) : Assert.Contains("KK NAGAR", F.CboArea.Items.Cast(Of String))
                    SendKey(F.CboCity, Keys.F1) : Assert.Contains("MADURAI", F.CboCity.Items.Cast(Of String))
                    F.CboArea.Text = "NO SUCH AREA" : SendKey(F.CboArea, Keys.Enter) : Assert.Contains("Please Create Area in Area Master", Messages)
-                   Exec("update Params set Pincode='625020', District='MADURAI DT' where Area='KK NAGAR' or City='MADURAI'")
+                   Exec("MAIN", "update Params set Pincode='625020', District='MADURAI DT' where Area='KK NAGAR' or City='MADURAI'")
                    F.CboArea.Text = "KK NAGAR" : SendKey(F.CboArea, Keys.Enter) : Assert.Equal("625020", F.TxtPincode.Text)
                    F.CboCity.Text = "MADURAI" : SendKey(F.CboCity, Keys.Enter) : Assert.Equal("MADURAI DT", F.CboDistrict.Text)
-                   AddCustomer(9151, "AGENT SELVAM", "9811100051") : Exec("update Customer set Category='AGENT', District='THENI', Taluca='BODI' where CusCode=9151")
-                   Exec("insert into AreaMaster(AreaCode,AreaName,Active) values(7,'WEST ZONE','Y')")
+                   AddCustomer(9151, "AGENT SELVAM", "9811100051") : Exec("MAIN", "update Customer set Category='AGENT', District='THENI', Taluca='BODI' where CusCode=9151")
+                   Exec("MAIN", "insert into AreaMaster(AreaCode,AreaName,Active) values(7,'WEST ZONE','Y')")
                    SendKey(F.cboAgent, Keys.F1) : Assert.Contains(F.cboAgent.Items.Cast(Of String), Function(I) I.StartsWith("AGENT SELVAM") And I.EndsWith("`9151"))
                    SendKey(F.CboAreaMaster, Keys.F1) : Assert.Contains(F.CboAreaMaster.Items.Cast(Of String), Function(I) I.EndsWith("`7"))
                    SendKey(F.CboDistrict, Keys.F1) : Assert.Contains("THENI", F.CboDistrict.Items.Cast(Of String)) : Assert.Contains("MADURAI DT", F.CboDistrict.Items.Cast(Of String))
@@ -166,7 +153,7 @@ Public Class CustomerTests
     <Fact>
     Public Sub MasterSavingsProposalOnAddAndEdit()
         Ui.Run(Sub()
-                   Exec("insert into Scheme(SchemeCode,SchemeName,Active,NewSavAllow) values(5,'GOLD PLAN','Y','Y')")
+                   Exec("MAIN", "insert into Scheme(SchemeCode,SchemeName,Active,NewSavAllow) values(5,'GOLD PLAN','Y','Y')")
                    AddCustomer(9161, "SAVER OLD", "9811100061")
                    Dim F = Master("MnuSavingsProposed")
                    F.TxtCellNo.Text = "9811100062" : F.TxtName.Text = "SAVER NEW"
@@ -174,13 +161,13 @@ Public Class CustomerTests
                    SendKey(F.CboScheme, Keys.F1) : F.CboScheme.Text = F.CboScheme.Items.Cast(Of String).First(Function(I) I.EndsWith("`5"))
                    SendKey(F.CboScheme, Keys.Enter) : F.TxtAmount.Text = "5000" : F.DtpDueDate.Value = Today.AddDays(30) : F.TxtRemarks.Text = "MONTHLY"
                    F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
-                   Dim Code = Val(Scalar("select cuscode from Customer where cusname='SAVER NEW'"))
+                   Dim Code = Val(Scalar("MAIN", "select cuscode from Customer where cusname='SAVER NEW'"))
                    Assert.Equal(CStr(Code), ReturnText)
-                   Assert.Equal(5000, CDbl(Scalar("select Amount from SavProPosed where SchemeCode=5 and CusCode=" & Code, True)))
+                   Assert.Equal(5000, CDbl(Scalar("TRAN", "select Amount from SavProPosed where SchemeCode=5 and CusCode=" & Code)))
                    F.TxtName.Text = "SAVER OLD" : PickFromList(F.cusflx, 9161)
                    F.TxtAmount.Text = "700" : F.DtpDueDate.Value = Today.AddDays(10) : F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
                    Assert.Contains("Proposed Sucess", Messages) : Assert.Equal("", ReturnSet)
-                   Assert.Equal(700, CDbl(Scalar("select Amount from SavProPosed where CusCode=9161", True)))
+                   Assert.Equal(700, CDbl(Scalar("TRAN", "select Amount from SavProPosed where CusCode=9161")))
                End Sub)
     End Sub
 
@@ -191,7 +178,7 @@ Public Class CustomerTests
                    Try
                        ReturnSet = "CUSTCARDMASTER"
                        F.TxtCellNo.Text = "9811100071" : F.TxtName.Text = "CALLED CUSTOMER" : F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
-                       Assert.Equal(CStr(Scalar("select cuscode from Customer where cusname='CALLED CUSTOMER'")), ReturnText)
+                       Assert.Equal(CStr(Scalar("MAIN", "select cuscode from Customer where cusname='CALLED CUSTOMER'")), ReturnText)
                    Finally
                        ReturnSet = ""
                    End Try
@@ -202,26 +189,26 @@ Public Class CustomerTests
     Public Sub MasterRefusesMissingNameBadStateCancelPastDueAndNoRight()
         Ui.Run(Sub()
                    AddCustomer(9181, "GUARDED", "9811100081")
-                   Dim F = Master(), Before = Scalar("select count(*) from Customer")
+                   Dim F = Master(), Before = Scalar("MAIN", "select count(*) from Customer")
                    F.CmdSave.Enabled = True : F.CmdSave.PerformClick() : Assert.Contains("Please Fill Name", Messages)
                    F.TxtName.Text = "NOT SAVED" : F.CboState.Text = "NOWHERE" : F.CmdSave.PerformClick() : Assert.Contains("Invalid State", Messages)
                    F.CboState.Text = "TAMIL NADU" : Answers.Enqueue(DialogResult.No) : F.CmdSave.PerformClick()
-                   Assert.Equal(Before, Scalar("select count(*) from Customer"))
+                   Assert.Equal(Before, Scalar("MAIN", "select count(*) from Customer"))
                    Try
                        ReturnSet = "SAVINGSPROPOSED" : F.DtpDueDate.Value = Today.AddDays(-1) : F.CmdSave.PerformClick()
                        Assert.Contains("Not Accept Previous Date ", Messages)
                    Finally
                        ReturnSet = ""
                    End Try
-                   Assert.Equal(Before, Scalar("select count(*) from Customer"))
+                   Assert.Equal(Before, Scalar("MAIN", "select count(*) from Customer"))
                    F.TxtName.Text = "GUARDED" : PickFromList(F.cusflx, 9181)
                    Try
-                       Exec("update Operator set SK6='N' where Oper_Code=1")
+                       Exec("MAIN", "update Operator set SK6='N' where Oper_Code=1")
                        F.TxtPhone.Text = "111" : F.CmdSave.PerformClick() : Assert.Contains("Access Not Allow", Messages)
                    Finally
-                       Exec("update Operator set SK6='Y' where Oper_Code=1")
+                       Exec("MAIN", "update Operator set SK6='Y' where Oper_Code=1")
                    End Try
-                   Assert.Equal(DBNull.Value, Scalar("select Phone from Customer where CusCode=9181"))
+                   Assert.Equal(DBNull.Value, Scalar("MAIN", "select Phone from Customer where CusCode=9181"))
                End Sub)
     End Sub
 
@@ -231,15 +218,6 @@ Public Class CustomerTests
         Dim F = Forms.frmCustomerDob
         F.SkTimer.Enabled = False : F.CmdAdd.PerformClick()
         Return F
-    End Function
-
-    ' Waits for a PDF that the printer writes after Since.
-    Private Shared Function NewPdf(ByVal Since As Date) As Boolean
-        For I As Integer = 1 To 100
-            If IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf").Any(Function(P) IO.File.GetLastWriteTime(P) >= Since AndAlso New IO.FileInfo(P).Length > 0) Then Return True
-            Threading.Thread.Sleep(200)
-        Next
-        Return False
     End Function
 
     <Fact>
@@ -252,10 +230,10 @@ Public Class CustomerTests
                    F.DtpChildDob.Text = "12-08-1990" : SendKey(F.DtpChildDob, Keys.Enter) : F.DtpWeddingDate.Text = "01-02-2015" : SendKey(F.DtpWeddingDate, Keys.Enter)
                    Assert.Equal("MRS.DEEPA", F.ChildBirth.Items(0).SubItems(1).Text) : Assert.True(F.CmdSave.Enabled)
                    F.CmdSave.PerformClick()
-                   Dim Code = Val(Scalar("select cuscode from Customer where cusname='DEEPA'"))
+                   Dim Code = Val(Scalar("MAIN", "select cuscode from Customer where cusname='DEEPA'"))
                    Assert.Contains("Saved Customer code " & Code, Messages)
-                   Assert.Equal(#8/12/1990#, CDate(Scalar("select DateOfBirth from CustomerDetails where Person='PERSON' and Branch=1 and cuscode=" & Code)))
-                   Assert.Equal(#2/1/2015#, CDate(Scalar("select WeddingDate from CustomerDetails where Person='PERSON' and cuscode=" & Code)))
+                   Assert.Equal(#8/12/1990#, CDate(Scalar("MAIN", "select DateOfBirth from CustomerDetails where Person='PERSON' and Branch=1 and cuscode=" & Code)))
+                   Assert.Equal(#2/1/2015#, CDate(Scalar("MAIN", "select WeddingDate from CustomerDetails where Person='PERSON' and cuscode=" & Code)))
                End Sub)
     End Sub
 
@@ -275,15 +253,15 @@ Public Class CustomerTests
     Public Sub DobOpensByIdAndEditsDates()
         Ui.Run(Sub()
                    AddCustomer(9211, "DOBEDIT", "9833300021")
-                   Exec("insert into CustomerDetails(CusCode,Person,PersonName,DateOfBirth,De) values(9211,'SON','KIRAN','2010-09-09','N')")
+                   Exec("MAIN", "insert into CustomerDetails(CusCode,Person,PersonName,DateOfBirth,De) values(9211,'SON','KIRAN','2010-09-09','N')")
                    Dim F = Dob()
                    F.TxtCustID.Text = "C9211" : SendKey(F.TxtCustID, Keys.Enter)
                    Assert.Equal("DOBEDIT", F.TxtName.Text) : Assert.Equal("9211", F.TxtCustID.Text)
                    SendKey(F.CboArea, Keys.Enter) : Assert.Equal("KIRAN", F.ChildBirth.Items(0).SubItems(1).Text)
                    F.DtpChildDob.Text = "17-05-1980" : F.DtpWeddingDate.Text = "04-03-2006" : SendKey(F.DtpWeddingDate, Keys.Enter)
                    F.CmdSave.PerformClick() : Assert.Contains("Edit Sucess", Messages)
-                   Assert.Equal(#3/4/2006#, CDate(Scalar("select WeddingDate from CustomerDetails where isnull(de,'')<>'Y' and Person='PERSON' and CusCode=9211")))
-                   Assert.Equal(2, Scalar("select count(*) from CustomerDetails where isnull(de,'')<>'Y' and CusCode=9211"))
+                   Assert.Equal(#3/4/2006#, CDate(Scalar("MAIN", "select WeddingDate from CustomerDetails where isnull(de,'')<>'Y' and Person='PERSON' and CusCode=9211")))
+                   Assert.Equal(2, Scalar("MAIN", "select count(*) from CustomerDetails where isnull(de,'')<>'Y' and CusCode=9211"))
                End Sub)
     End Sub
 
@@ -295,20 +273,20 @@ Public Class CustomerTests
                    F.TxtName.Text = "DOBTWIN" : Answers.Enqueue(DialogResult.No) : SendKey(F.TxtName, Keys.Enter)
                    Assert.Contains("Party_Name Already Exists Are You Accept", Messages)
                    PickFromList(F.cusflx, 9221) : F.CmdDelete.PerformClick()
-                   Assert.Contains("Delete Sucess", Messages) : Assert.Equal("Y", Scalar("select de from Customer where CusCode=9221"))
+                   Assert.Contains("Delete Sucess", Messages) : Assert.Equal("Y", Scalar("MAIN", "select de from Customer where CusCode=9221"))
                End Sub)
     End Sub
 
     <Fact>
     Public Sub DobRefusesBadCellDateAndQuoteNameWithoutWriting()
         Ui.Run(Sub()
-                   Dim F = Dob(), Counter = Scalar("select CusCode from Code")
+                   Dim F = Dob(), Counter = Scalar("MAIN", "select CusCode from Code")
                    F.TxtCellNo.Text = "98333" : SendKey(F.TxtCellNo, Keys.Enter) : Assert.Contains("Invalid CellNo", Messages)
                    F.DtpChildDob.Text = "31-02-1990" : SendKey(F.DtpChildDob, Keys.Enter) : Assert.Contains("Invalid Date", Messages)
                    F.DtpChildDob.Text = "" : F.DtpWeddingDate.Text = "" : SendKey(F.DtpWeddingDate, Keys.Enter) : Assert.Contains("Please fill Further Details", Messages)
                    F.ChildBirth.Items.Add("1").SubItems.Add("X") : SendKey(F.ChildBirth, Keys.Delete) : Assert.Equal(1, F.ChildBirth.Items.Count)
                    F.TxtName.Text = "O'NEIL" : F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
-                   Assert.Equal(Counter, Scalar("select CusCode from Code")) : Assert.Equal(0, Scalar("select count(*) from Customer where CusName like 'O%NEIL'"))
+                   Assert.Equal(Counter, Scalar("MAIN", "select CusCode from Code")) : Assert.Equal(0, Scalar("MAIN", "select count(*) from Customer where CusName like 'O%NEIL'"))
                    Assert.Contains(Messages, Function(M) M.Contains("quotation"))
                End Sub)
     End Sub
@@ -318,9 +296,9 @@ Public Class CustomerTests
         Ui.Run(Sub()
                    For Each Row In {"9231,'CELEB ALPHA','1985-10-15',NULL", "9232,'CELEB EARLY','1990-10-05',NULL", "9233,'CELEB GAMMA','1970-11-18',NULL", "9234,'CELEB LATE','1975-11-25',NULL", "9235,'CELEB DELTA',NULL,'2001-11-01'"}
                        AddCustomer(Val(Row), "CELEB" & Val(Row), "98444" & Val(Row))
-                       Exec("insert into CustomerDetails(CusCode,PersonName,DateOfBirth,WeddingDate,Person,De) values(" & Row & ",'SPOUSE','N')")
+                       Exec("MAIN", "insert into CustomerDetails(CusCode,PersonName,DateOfBirth,WeddingDate,Person,De) values(" & Row & ",'SPOUSE','N')")
                    Next
-                   Exec("insert into CustomerDetails(CusCode,PersonName,DateOfBirth,Person,De) values(9231,'CELEB GONE','1980-10-20','SON','Y')")
+                   Exec("MAIN", "insert into CustomerDetails(CusCode,PersonName,DateOfBirth,Person,De) values(9231,'CELEB GONE','1980-10-20','SON','Y')")
                    Dim F = Dob()
                    F.DtpFrDate.Value = #10/10/2026# : F.DtpToDate.Value = #11/20/2026# : F.CmdShow.PerformClick()
                    Dim Col = Function(C As Integer) Enumerable.Range(0, F.Msf.Rows.Count).Select(Function(R) F.Msf(R, C) & "").ToList
@@ -329,7 +307,7 @@ Public Class CustomerTests
                    Assert.Equal("18/Nov/1970", F.Msf(2, 5))
                    Dim Since = Now.AddSeconds(-1)
                    Inputs.Clear() : SendKey(F.Msf, Keys.Control Or Keys.P)
-                   Assert.True(NewPdf(Since))
+                   Printed(Since, "Untitled", "CELEB ALPHA")
                    Dim Xls = IO.Path.Combine(IO.Path.GetTempPath, "celebration-test.xls")
                    IO.File.Delete(Xls) : Inputs.Enqueue(Xls) : SendKey(F.Msf, Keys.F4)
                    Assert.Contains("CELEB ALPHA", IO.File.ReadAllText(Xls))
@@ -357,24 +335,24 @@ Public Class CustomerTests
                    For Each Code In {9301, 9302, 9303, 9304}
                        AddCustomer(Code, "CARDHOLDER " & Code, "98555" & Code)
                    Next
-                   Exec("insert into CustomerPoints(CusCode,CustAgent,RecIss,Amount) values(9301,'C','R',100),(9302,'C','R',50),(9302,'C','I',50),(9303,'A','R',80),(9304,'C','R',10)", True)
+                   Exec("TRAN", "insert into CustomerPoints(CusCode,CustAgent,RecIss,Amount) values(9301,'C','R',100),(9302,'C','R',50),(9302,'C','I',50),(9303,'A','R',80),(9304,'C','R',10)")
                    Dim F = Card(), Listed = F.CmbParty.Items.Cast(Of String).Select(Function(I) Val(Mid(I, InStr(I, "`") + 1))).ToList
                    Assert.Contains(9301.0, Listed) : Assert.DoesNotContain(9302.0, Listed) : Assert.DoesNotContain(9303.0, Listed)
                    Pick(F.CmbParty, 9301)
                    Assert.Equal("CARDHOLDER 9301", F.LstName.Columns(0).Text) : Assert.True(F.TxtCardNo.Enabled)
-                   Dim First = CStr(Scalar("select count(*) from CustCard")) = "0"
+                   Dim First = CStr(Scalar("MAIN", "select count(*) from CustCard")) = "0"
                    F.TxtIssueQty.Text = "2" : SendKey(F.TxtIssueQty, Keys.Enter)
                    Assert.Contains("Saved ", Messages)
-                   Dim Own = CStr(Scalar("select CardNo from CustCard where CusCode=9301"))
+                   Dim Own = CStr(Scalar("MAIN", "select CardNo from CustCard where CusCode=9301"))
                    Assert.StartsWith("1001", Own) : If First Then Assert.Equal("1001000000001", Own)
-                   Dim Batch = CStr(Scalar("select max(CardNo) from CustCard where IntCardNo='" & Own & "'"))
-                   Assert.Equal(2, Scalar("select count(*) from CustCard where isnull(CusCode,0)=0 and IntCardNo='" & Own & "'"))
+                   Dim Batch = CStr(Scalar("MAIN", "select max(CardNo) from CustCard where IntCardNo='" & Own & "'"))
+                   Assert.Equal(2, Scalar("MAIN", "select count(*) from CustCard where isnull(CusCode,0)=0 and IntCardNo='" & Own & "'"))
                    Pick(F.CmbParty, 9304) : F.TxtCardNo.Text = Own : SendKey(F.TxtCardNo, Keys.Enter)
                    Assert.Contains(Messages, Function(M) M.StartsWith("This CardNo Already Issued To CARDHOLDER 9301 On "))
                    F.TxtCardNo.Text = Batch : SendKey(F.TxtCardNo, Keys.Enter)
                    Assert.Equal(Own, F.Txt1stLevel.Text) : Assert.Equal("CARDHOLDER 9301", F.Txt1stName.Text)
                    SendKey(F.TxtIssueQty, Keys.Enter)
-                   Assert.Equal(9304, Scalar("select CusCode from CustCard where CardNo='" & Batch & "'"))
+                   Assert.Equal(9304, Scalar("MAIN", "select CusCode from CustCard where CardNo='" & Batch & "'"))
                    Pick(F.CmbParty, 9304)
                    Assert.Equal(Batch, F.TxtCardNo.Text) : Assert.False(F.TxtCardNo.Enabled) : Assert.Equal("CARDHOLDER 9301", F.Txt1stName.Text)
                End Sub)
@@ -383,14 +361,14 @@ Public Class CustomerTests
     <Fact>
     Public Sub CardBranchChoiceAndRefusedEntries()
         Ui.Run(Sub()
-                   Exec("if not exists(select * from Branch where BranchCode=2) insert into Branch(BranchCode,Branch,Active) values(2,'AAA SECOND','Y')")
-                   Dim F = Card(), Cards = Scalar("select count(*) from CustCard")
+                   Exec("MAIN", "delete from Branch where BranchCode=2 insert into Branch(BranchCode,Branch,Active) values(2,'AAA SECOND','Y')")
+                   Dim F = Card(), Cards = Scalar("MAIN", "select count(*) from CustCard")
                    Assert.Equal({"MAIN BRANCH"}, F.CboBranch.Items.Cast(Of String).Select(Function(I) Trim(Split(I, "`")(0))))
                    SendKey(F.CboBranch, Keys.F1)
                    Assert.Equal({"MAIN BRANCH", "AAA SECOND"}, F.CboBranch.Items.Cast(Of String).Select(Function(I) Trim(Split(I, "`")(0))))
                    F.CmbParty.Text = "NOBODY" : SendKey(F.CmbParty, Keys.Enter) : Assert.Contains("Party Name Invalid", Messages)
                    F.TxtIssueQty.Text = "1" : Answers.Enqueue(DialogResult.No) : SendKey(F.TxtIssueQty, Keys.Enter)
-                   Assert.Equal(Cards, Scalar("select count(*) from CustCard"))
+                   Assert.Equal(Cards, Scalar("MAIN", "select count(*) from CustCard"))
                End Sub)
     End Sub
 
@@ -405,19 +383,19 @@ Public Class CustomerTests
     <Fact>
     Public Sub RemarksSavedForCustomerOrWalkInAndListed()
         Ui.Run(Sub()
-                   AddCustomer(9401, "REMARKER", "9866600001") : Exec("update Customer set LastEntryDate='2026-06-10' where CusCode=9401")
+                   AddCustomer(9401, "REMARKER", "9866600001") : Exec("MAIN", "update Customer set LastEntryDate='2026-06-10' where CusCode=9401")
                    Dim F = Remarks()
                    Assert.Equal(Today, F.DtpTranDate.Value.Date) : SendKey(F.CboBranch, Keys.Enter)
                    F.ChkBillDate.Checked = True : F.DtpFrBillDate.Value = #6/9/2026# : F.DtpToBillDate.Value = #6/11/2026# : SendKey(F.DtpToBillDate, Keys.Enter)
                    Assert.Contains(F.CmbParty.Items.Cast(Of String), Function(I) I.EndsWith("`9401"))
                    Pick(F.CmbParty, 9401) : Assert.Equal("9866600001", F.TxtCell.Text) : Assert.Equal("REMARKER", F.LstName.Columns(0).Text)
                    F.DtpTranDate.Value = #6/12/2026# : F.TxtBillNo.Text = "B77" : F.DtpBillDate.Value = #6/10/2026# : F.TxtRemarks.Text = "WANTS LIGHTER CHAIN" : SendKey(F.TxtRemarks, Keys.Enter)
-                   Dim Code = Scalar("select EntryCode from CustomerSuggestion where Remarks='WANTS LIGHTER CHAIN'", True)
+                   Dim Code = Scalar("TRAN", "select EntryCode from CustomerSuggestion where Remarks='WANTS LIGHTER CHAIN'")
                    Assert.Contains("EntryCode = " & Code, Messages) : Assert.Equal("", F.CmbParty.Text)
-                   Assert.Equal(9401, Scalar("select CusCode from CustomerSuggestion where EntryCode=" & Code, True))
-                   Assert.Equal(#6/10/2026#, CDate(Scalar("select BillDate from CustomerSuggestion where EntryCode=" & Code, True)))
+                   Assert.Equal(9401, Scalar("TRAN", "select CusCode from CustomerSuggestion where EntryCode=" & Code))
+                   Assert.Equal(#6/10/2026#, CDate(Scalar("TRAN", "select BillDate from CustomerSuggestion where EntryCode=" & Code)))
                    F.CmbParty.Text = "WALK IN GUEST" : F.TxtBillNo.Text = "" : F.DtpTranDate.Value = #6/12/2026# : F.TxtRemarks.Text = "ASKED FOR SILVER" : SendKey(F.TxtRemarks, Keys.Enter)
-                   Assert.Equal(0, Scalar("select CusCode from CustomerSuggestion where CusName='WALK IN GUEST' and BillDate is null", True))
+                   Assert.Equal(0, Scalar("TRAN", "select CusCode from CustomerSuggestion where CusName='WALK IN GUEST' and BillDate is null"))
                    F.DtpFrDate.Value = #6/12/2026# : F.DtpToDate.Value = #6/12/2026# : SendKey(F.DtpToDate, Keys.Enter)
                    Assert.Equal(3, F.Msf.Rows.Count) : Assert.Equal("REMARKER", F.Msf(1, "CusName")) : Assert.Equal("WALK IN GUEST", F.Msf(2, "CusName"))
                    Assert.False(F.Msf.Cols(0).Visible) : Assert.Equal(275, F.Msf.Cols(5).Width)
@@ -427,16 +405,16 @@ Public Class CustomerTests
     <Fact>
     Public Sub RemarksCancelPrintAndExport()
         Ui.Run(Sub()
-                   Exec("insert into CustomerSuggestion(EntryCode,Branch,CusCode,CusName,Cell,EntryDate,Remarks,Active,De) values(901,1,0,'CANCEL ME','','2026-07-01','TOO COSTLY','Y','N'),(902,1,0,'KEEP ME','','2026-07-01','NICE','Y','N')", True)
+                   Exec("TRAN", "insert into CustomerSuggestion(EntryCode,Branch,CusCode,CusName,Cell,EntryDate,Remarks,Active,De) values(901,1,0,'CANCEL ME','','2026-07-01','TOO COSTLY','Y','N'),(902,1,0,'KEEP ME','','2026-07-01','NICE','Y','N')")
                    Dim F = Remarks()
                    F.DtpFrDate.Value = #7/1/2026# : F.DtpToDate.Value = #7/1/2026# : F.CmdView.PerformClick()
                    Assert.Equal(3, F.Msf.Rows.Count)
                    F.Msf.Row = 1 : Inputs.Enqueue("DUP") : SendKey(F.Msf, Keys.Delete) : Assert.Contains("Invalid Reason", Messages)
                    Inputs.Enqueue("ENTERED TWICE") : SendKey(F.Msf, Keys.Delete)
                    Assert.Equal(2, F.Msf.Rows.Count) : Assert.Equal("KEEP ME", F.Msf(1, "CusName"))
-                   Assert.Equal("ENTERED TWICE", Scalar("select DelReason from CustomerSuggestion where De='Y' and EntryCode=901", True))
+                   Assert.Equal("ENTERED TWICE", Scalar("TRAN", "select DelReason from CustomerSuggestion where De='Y' and EntryCode=901"))
                    Dim Since = Now.AddSeconds(-1)
-                   Inputs.Clear() : SendKey(F.Msf, Keys.Control Or Keys.P) : Assert.True(NewPdf(Since))
+                   Inputs.Clear() : SendKey(F.Msf, Keys.Control Or Keys.P) : Printed(Since, "Untitled", "KEEP ME")
                    Dim Xls = IO.Path.Combine(IO.Path.GetTempPath, "remarks-test.xls")
                    IO.File.Delete(Xls) : Inputs.Enqueue(Xls) : SendKey(F.Msf, Keys.F4)
                    Assert.Contains("KEEP ME", IO.File.ReadAllText(Xls)) : Assert.DoesNotContain("CANCEL ME", IO.File.ReadAllText(Xls))
@@ -447,13 +425,13 @@ Public Class CustomerTests
     <Fact>
     Public Sub RemarksRefuseBadBranchShortCellAndBlankRemarks()
         Ui.Run(Sub()
-                   Dim F = Remarks(), Before = Scalar("select count(*) from CustomerSuggestion", True)
+                   Dim F = Remarks(), Before = Scalar("TRAN", "select count(*) from CustomerSuggestion")
                    F.CboBranch.Text = "" : SendKey(F.CboBranch, Keys.Enter) : Assert.Contains("Branch Name Invalid", Messages)
                    SendKey(F.CboBranch, Keys.F1) : Assert.Equal(1.0, Val(Mid(F.CboBranch.Text, InStr(F.CboBranch.Text, "`") + 1)))
                    F.CmbParty.Text = "SOMEONE" : F.TxtCell.Text = "98666" : SendKey(F.TxtCell, Keys.Enter) : Assert.Contains("Invalid Cell No", Messages)
                    F.TxtRemarks.Text = " " : SendKey(F.TxtRemarks, Keys.Enter) : Assert.Contains("Invalid Remarks", Messages)
                    F.TxtRemarks.Text = "NOT WANTED" : Answers.Enqueue(DialogResult.No) : SendKey(F.TxtRemarks, Keys.Enter)
-                   Assert.Equal(Before, Scalar("select count(*) from CustomerSuggestion", True))
+                   Assert.Equal(Before, Scalar("TRAN", "select count(*) from CustomerSuggestion"))
                End Sub)
     End Sub
 

@@ -3,27 +3,13 @@ Imports System.Data.SqlClient
 ''' <summary>The item forms: the item master (FrmItemNameG), the weight-slab charges (FrmHmchargesMinMax),
 ''' FrmDivision and FrmDesignMaster, driven from MainForm's menu.</summary>
 Public Class ItemTests
-    Private Shared Function Q(ByVal Sql As String) As Object
-        Using Con As New SqlConnection(MainStr)
-            Con.Open()
-            Return New SqlCommand(Sql, Con).ExecuteScalar
-        End Using
-    End Function
-
-    Private Shared Sub Exec(ByVal Sql As String)
-        Using Con As New SqlConnection(MainStr)
-            Con.Open()
-            Dim Cmd As New SqlCommand(Sql, Con) : Cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>An item with its product and one price line, as the add job leaves it; returns its SubCode.</summary>
     Private Shared Function NewItem(ByVal Name As String, Optional ByVal Ean As String = "") As Integer
-        Dim Code As Integer = Val(Q("select isnull(max(SubCode),0)+100 from SubProduct") & "")
-        Exec("insert into Product (ProCode,ProName,ShName,Category,Active) values (" & Code & ",'P" & Code & "','P" & Code & "','GEN','Y')")
-        Exec("insert into SubProduct (SubCode,SubProName,SubShName,ProCode,Category,DivisionCode,PDepartmentCode,PCounter,TagType,Stone,Active,Taged,Sales,Purchase,SaleBillGenerate,PurchaseBillGenerate,SaleReturnBillGenerate,PurchaseReturnBillGenerate,ReceiptBillGenerate,IssueBillGenerate,EanCode,Unit,UOMCode,SOrder,Pieces,DefaultWeight,FIFOGP,Rate) values (" &
+        Dim Code As Integer = Val(Scalar("MAIN", "select isnull(max(SubCode),0)+100 from SubProduct") & "")
+        Exec("MAIN", "insert into Product (ProCode,ProName,ShName,Category,Active) values (" & Code & ",'P" & Code & "','P" & Code & "','GEN','Y')")
+        Exec("MAIN", "insert into SubProduct (SubCode,SubProName,SubShName,ProCode,Category,DivisionCode,PDepartmentCode,PCounter,TagType,Stone,Active,Taged,Sales,Purchase,SaleBillGenerate,PurchaseBillGenerate,SaleReturnBillGenerate,PurchaseReturnBillGenerate,ReceiptBillGenerate,IssueBillGenerate,EanCode,Unit,UOMCode,SOrder,Pieces,DefaultWeight,FIFOGP,Rate) values (" &
              Code & ",'" & Name & "','" & Left(Name, 10) & "'," & Code & ",'GEN',0,0,0,0,'N','Y','N','Y','Y','GENERAL','GENERAL','GENERAL','GENERAL','GENERAL','GENERAL','" & IIf(Ean = "", Code, Ean) & "','PCS',0,1,0,0,0,0)")
-        Exec("insert into RateMaster (ProCode,SubCode,EanCode,MRP,SalRate,Active) values (" & Code & "," & Code & ",'" & IIf(Ean = "", Code, Ean) & "',50,45,'Y')")
+        Exec("MAIN", "insert into RateMaster (ProCode,SubCode,EanCode,MRP,SalRate,Active) values (" & Code & "," & Code & ",'" & IIf(Ean = "", Code, Ean) & "',50,45,'Y')")
         Return Code
     End Function
 
@@ -77,15 +63,15 @@ Public Class ItemTests
     <Fact>
     Public Sub AddItemThroughTheEnterChain()
         Ui.Run(Sub()
-                   Exec("insert into Project values (7,'RETAIL','Y')")
+                   Exec("MAIN", "insert into Project values (7,'RETAIL','Y')")
                    Dim F = OpenItems()
                    AddChain(F, "GOLD RING PLAIN", "HSN7113", "NOS")
-                   Dim Code = Val(Q("select SubCode from SubProduct where SubProName='GOLD RING PLAIN'") & "")
+                   Dim Code = Val(Scalar("MAIN", "select SubCode from SubProduct where SubProName='GOLD RING PLAIN'") & "")
                    Assert.Contains("SubCode = " & Code, Messages)
-                   Assert.Equal("HSN7113|GEN|NOS|4|2.5|" & Code & "|GOLD RING", Q("select P.ProName+'|'+S.Category+'|'+S.Unit+'|'+cast(S.SOrder as varchar)+'|'+cast(cast(S.DefaultWeight as float) as varchar)+'|'+S.EanCode+'|'+S.SubShName from SubProduct S join Product P on P.ProCode=S.ProCode where S.SubCode=" & Code))
-                   Assert.Equal(Code, Val(Q("select SubCode from Code") & ""))
-                   Assert.Equal("7|Y", Q("select cast(ProjectCode as varchar)+'|'+L.Active from LinkProduct L join Product P on P.ProCode=L.ProCode where P.ProName='HSN7113' and L.ProjectCode=7"))
-                   Assert.Equal(1, Val(Q("select count(*) from UOMMaster where UOM='NOS'") & ""))
+                   Assert.Equal("HSN7113|GEN|NOS|4|2.5|" & Code & "|GOLD RING", Scalar("MAIN", "select P.ProName+'|'+S.Category+'|'+S.Unit+'|'+cast(S.SOrder as varchar)+'|'+cast(cast(S.DefaultWeight as float) as varchar)+'|'+S.EanCode+'|'+S.SubShName from SubProduct S join Product P on P.ProCode=S.ProCode where S.SubCode=" & Code))
+                   Assert.Equal(Code, Val(Scalar("MAIN", "select SubCode from Code") & ""))
+                   Assert.Equal("7|Y", Scalar("MAIN", "select cast(ProjectCode as varchar)+'|'+L.Active from LinkProduct L join Product P on P.ProCode=L.ProCode where P.ProName='HSN7113' and L.ProjectCode=7"))
+                   Assert.Equal(1, Val(Scalar("MAIN", "select count(*) from UOMMaster where UOM='NOS'") & ""))
                    Assert.Equal("", F.TxtSubProName.Text)
                End Sub)
     End Sub
@@ -97,11 +83,11 @@ Public Class ItemTests
                    Dim F = OpenItems()
                    LoadFromGrid(F, Code)
                    Assert.Equal("COPPER BANGLE", F.TxtSubProName.Text) : Assert.False(F.FrameView.Visible)
-                   Exec("update RateMaster set ProCode=0 where SubCode=" & Code)
+                   Exec("MAIN", "update RateMaster set ProCode=0 where SubCode=" & Code)
                    F.TxtSubProName.Text = "COPPER BANGLE WIDE" : EditChain(F)
                    Assert.Contains("Edit Sucessfully", Messages)
-                   Assert.Equal("COPPER BANGLE WIDE||" & Code, Q("select SubProName+'|'+Transfered+'|'+cast(ProCode as varchar) from SubProduct where SubCode=" & Code))
-                   Assert.Equal(Code, Val(Q("select ProCode from RateMaster where SubCode=" & Code) & ""))
+                   Assert.Equal("COPPER BANGLE WIDE||" & Code, Scalar("MAIN", "select SubProName+'|'+Transfered+'|'+cast(ProCode as varchar) from SubProduct where SubCode=" & Code))
+                   Assert.Equal(Code, Val(Scalar("MAIN", "select ProCode from RateMaster where SubCode=" & Code) & ""))
                End Sub)
     End Sub
 
@@ -109,8 +95,8 @@ Public Class ItemTests
     Public Sub AddAndEditAtABranchWriteTheHeadOfficeAndTheBranch()
         Ui.Run(Sub()
                    ' A head-office database beside the branch's, holding the item tables; its item counter past the branch's codes.
-                   Dim Code = Val(Q("select isnull(max(SubCode),0)+1 from SubProduct") & "")
-                   Exec("create database CALHOMAIN")
+                   Dim Code = Val(Scalar("MAIN", "select isnull(max(SubCode),0)+1 from SubProduct") & "")
+                   Exec("MAIN", "create database CALHOMAIN")
                    Dim Scripts = From N In {"05_Common.sql", "20_Items.sql"} Select Split(Split(IO.File.ReadAllText(AppDomain.CurrentDomain.BaseDirectory & "../../../../../../src/Database/" & N).Replace(vbCrLf, vbLf), "USE CALRTMAIN" & vbLf & "GO" & vbLf)(1), vbLf & "GO" & vbLf)(0)
                    Dim Ho = Replace(MainStr, MAINDB, "CALHOMAIN")
                    Dim HoQ = Function(Sql As String) As String
@@ -119,7 +105,7 @@ Public Class ItemTests
                                      Return New SqlCommand(Sql, Con).ExecuteScalar & ""
                                  End Using
                              End Function
-                   For Each Stmt In Scripts.Concat({"create table Branch (BranchCode int, Branch varchar(50), Active char(1))", "insert into Branch values (1,'MAIN BRANCH','Y')", "insert into Code values (" & Code - 1 & ")", "insert into Category values ('GEN','GENERAL',0,'Y')"})
+                   For Each Stmt In Scripts.Concat({"create table Branch (BranchCode int, Branch varchar(50), Active char(1))", "insert into Branch values (1,'MAIN BRANCH','Y')", "insert into Code (SubCode) values (" & Code - 1 & ")", "insert into Category (CategoryCode,CategoryName,Tax,Active) values ('GEN','GENERAL',0,'Y')"})
                        HoQ(Stmt)
                    Next
                    Dim OldHo = HeadMainStr
@@ -130,12 +116,12 @@ Public Class ItemTests
                        AddChain(F, "BRANCH ITEM", "HSNBR", "BOX")
                        Dim Both = "select cast(SubCode as varchar)+'|'+cast((select count(*) from UOMMaster where UOM='BOX') as varchar) from SubProduct where SubProName="
                        Assert.Equal(Code & "|1", HoQ(Both & "'BRANCH ITEM'"))
-                       Assert.Equal(Code & "|1", Q(Both & "'BRANCH ITEM'"))
+                       Assert.Equal(Code & "|1", Scalar("MAIN", Both & "'BRANCH ITEM'"))
                        LoadFromGrid(F, Code)
                        F.TxtSubProName.Text = "BRANCH ITEM 2" : EditChain(F)
                        Assert.Contains("Edit Sucessfully", Messages)
                        Assert.Equal(Code & "|1", HoQ(Both & "'BRANCH ITEM 2'"))
-                       Assert.Equal(Code & "|1", Q(Both & "'BRANCH ITEM 2'"))
+                       Assert.Equal(Code & "|1", Scalar("MAIN", Both & "'BRANCH ITEM 2'"))
                    Finally
                        Forms.FrmItemNameG.Close()
                        HeadOffice = True : HeadMainStr = OldHo : HeadMainCon.Close() : HeadMainCon.ConnectionString = OldHo
@@ -150,7 +136,7 @@ Public Class ItemTests
                    Dim F = OpenItems()
                    F.CmdView.PerformClick()
                    Assert.True(F.FrameView.Visible)
-                   Assert.Equal(Val(Q("select count(*) from SubProduct") & ""), F.Msf.Rows.Count - 1)
+                   Assert.Equal(Val(Scalar("MAIN", "select count(*) from SubProduct") & ""), F.Msf.Rows.Count - 1)
                    F.TxtSearch.Text = "SILVER C"
                    Assert.Equal(2, F.DataSearch.Rows.Cast(Of DataGridViewRow).Count(Function(R) Not R.IsNewRow))
                    F.TxtSearch.Text = "SC2" : SendKey(F.TxtSearch, Keys.Enter)
@@ -174,19 +160,19 @@ Public Class ItemTests
     Public Sub SearchGridAAndEAddPriceLinesAndBarcodes()
         Ui.Run(Sub()
                    Dim Code = NewItem("PEARL STUD", "PS1")
-                   Exec("insert into RateMaster (ProCode,SubCode,EanCode,MRP,SalRate,Active,WholeSale1Per,SalRatePer) values (" & Code & "," & Code & ",'OLD',40,35,'N',5,2)")
+                   Exec("MAIN", "insert into RateMaster (ProCode,SubCode,EanCode,MRP,SalRate,Active,WholeSale1Per,SalRatePer) values (" & Code & "," & Code & ",'OLD',40,35,'N',5,2)")
                    Dim F = OpenItems()
                    Inputs.Enqueue("120") : Inputs.Enqueue("110") : Inputs.Enqueue("PS2")
                    SendKey(SearchRow(F, "PEARL STUD", "PS1"), Keys.A)
                    Dim Line = "select cast(cast(MRP as int) as varchar)+'|'+cast(cast(SalRate as int) as varchar)+'|'+Active+'|'+cast(cast(WholeSale1Per as int) as varchar) from RateMaster where SubCode=" & Code & " and EanCode="
-                   Assert.Equal("120|110|Y|5", Q(Line & "'PS2'"))
-                   Assert.Equal("50|45|Y|5", Q(Line & "'PS1'"))
-                   Assert.Equal("PS2", Q("select EanCode from SubProduct where SubCode=" & Code))
+                   Assert.Equal("120|110|Y|5", Scalar("MAIN", Line & "'PS2'"))
+                   Assert.Equal("50|45|Y|5", Scalar("MAIN", Line & "'PS1'"))
+                   Assert.Equal("PS2", Scalar("MAIN", "select EanCode from SubProduct where SubCode=" & Code))
                    Assert.Equal("PEARL STUD", F.TxtSubProName.Text)
                    Inputs.Enqueue("130") : Inputs.Enqueue("125") : Inputs.Enqueue("PS3")
                    SendKey(SearchRow(F, "PEARL STUD", "PS2"), Keys.E)
-                   Assert.Equal("120|110|N|5", Q(Line & "'PS2'"))
-                   Assert.Equal("130|125|Y|5", Q(Line & "'PS3'"))
+                   Assert.Equal("120|110|N|5", Scalar("MAIN", Line & "'PS2'"))
+                   Assert.Equal("130|125|Y|5", Scalar("MAIN", Line & "'PS3'"))
                End Sub)
     End Sub
 
@@ -197,7 +183,7 @@ Public Class ItemTests
                    Dim F = OpenItems()
                    SendKey(SearchRow(F, "RUBY DROP", "RD1"), Keys.Delete)
                    Assert.Contains("Do You Want Delete?", Messages)
-                   Assert.Equal("N", Q("select Active from RateMaster where EanCode='RD1'"))
+                   Assert.Equal("N", Scalar("MAIN", "select Active from RateMaster where EanCode='RD1'"))
                End Sub)
     End Sub
 
@@ -209,7 +195,7 @@ Public Class ItemTests
                    For Each A In {"N", "Y", "N", "Y"} : Inputs.Enqueue(A) : Next
                    Dim G = SearchRow(F, "JADE BEAD", "JB1")
                    SendKey(G, Keys.S)
-                   Assert.Equal("N|Y|N|Y|", Q("select Active+'|'+Taged+'|'+Sales+'|'+Purchase+'|'+Transfered from SubProduct where SubCode=" & Code))
+                   Assert.Equal("N|Y|N|Y|", Scalar("MAIN", "select Active+'|'+Taged+'|'+Sales+'|'+Purchase+'|'+Transfered from SubProduct where SubCode=" & Code))
                    Assert.Equal("N", G.CurrentRow.Cells("Sales").Value)
                End Sub)
     End Sub
@@ -221,7 +207,7 @@ Public Class ItemTests
                    Dim F = OpenItems()
                    Inputs.Enqueue("3.25")
                    SendKey(SearchRow(F, "ONYX RING", "OR1"), Keys.W)
-                   Assert.Equal(3.25, CDbl(Q("select DefaultWeight from SubProduct where SubCode=" & Code)))
+                   Assert.Equal(3.25, CDbl(Scalar("MAIN", "select DefaultWeight from SubProduct where SubCode=" & Code)))
                End Sub)
     End Sub
 
@@ -236,7 +222,7 @@ Public Class ItemTests
                    SendKey(SearchRow(F, "OPAL PIN", "OP1"), Keys.W)
                    Answers.Enqueue(DialogResult.No)
                    SendKey(SearchRow(F, "OPAL PIN", "OP1"), Keys.Delete)
-                   Assert.Equal("1|Y|0", Q("select cast(count(*) as varchar)+'|'+min(R.Active)+'|'+cast(cast(min(S.DefaultWeight) as int) as varchar) from RateMaster R join SubProduct S on S.SubCode=R.SubCode where R.SubCode=" & Code))
+                   Assert.Equal("1|Y|0", Scalar("MAIN", "select cast(count(*) as varchar)+'|'+min(R.Active)+'|'+cast(cast(min(S.DefaultWeight) as int) as varchar) from RateMaster R join SubProduct S on S.SubCode=R.SubCode where R.SubCode=" & Code))
                End Sub)
     End Sub
 
@@ -244,20 +230,10 @@ Public Class ItemTests
     Public Sub PrintTheItemList()
         Ui.Run(Sub()
                    NewItem("TOPAZ CUFFLINK")
-                   Dim Before = IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf")
-                   Dim F = OpenItems()
+                   Dim F = OpenItems(), Since = Now
                    F.CmdView.PerformClick()
                    SendKey(F.Msf, Keys.Control Or Keys.P)
-                   Dim Found = False
-                   For T = 1 To 60
-                       For Each Pdf In IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf").Except(Before)
-                           Dim P = Process.Start(New ProcessStartInfo("pdftotext", Pdf & " -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                           If P.StandardOutput.ReadToEnd.Contains("TOPAZ CUFFLINK") Then Found = True
-                       Next
-                       If Found Then Exit For
-                       Threading.Thread.Sleep(500)
-                   Next
-                   Assert.True(Found, "no PDF of the item list")
+                   Printed(Since, "Untitled", "TOPAZ CUFFLINK")
                End Sub)
     End Sub
 
@@ -287,7 +263,7 @@ Public Class ItemTests
                        If Val(F.Msf.Item(R, "SubCode") & "") = Code Then F.Msf.Item(R, "SOrder") = 9
                    Next
                    SendKey(F.Msf, Keys.Control Or Keys.O)
-                   Assert.Equal(9, CInt(Q("select SOrder from SubProduct where SubCode=" & Code)))
+                   Assert.Equal(9, CInt(Scalar("MAIN", "select SOrder from SubProduct where SubCode=" & Code)))
                End Sub)
     End Sub
 
@@ -295,7 +271,7 @@ Public Class ItemTests
     Public Sub EanCodeCreatesTheMissingBarcodeRowsForSRR71()
         Ui.Run(Sub()
                    Dim Code = NewItem("BERYL TIKKA")
-                   Exec("update RateMaster set Active='N' where SubCode=" & Code)
+                   Exec("MAIN", "update RateMaster set Active='N' where SubCode=" & Code)
                    Dim Old = compcode
                    Try
                        If VFrmItemMaster Then Forms.FrmItemNameG.Close()
@@ -304,7 +280,7 @@ Public Class ItemTests
                        Assert.True(F.ButEanCode.Visible)
                        F.ButEanCode.PerformClick()
                        Assert.Contains("UpDate Success", Messages)
-                       Assert.Equal(Code & "|" & Code, Q("select cast(ProCode as varchar)+'|'+EanCode from RateMaster where Active='Y' and SubCode=" & Code))
+                       Assert.Equal(Code & "|" & Code, Scalar("MAIN", "select cast(ProCode as varchar)+'|'+EanCode from RateMaster where Active='Y' and SubCode=" & Code))
                    Finally
                        compcode = Old : Forms.FrmItemNameG.Close()
                    End Try
@@ -360,7 +336,7 @@ Public Class ItemTests
     Public Sub AddRefusesABlankOrTakenNameAMismatchedCategoryAndANo()
         Ui.Run(Sub()
                    Dim Code = NewItem("SAPPHIRE NOSE PIN")
-                   Exec("insert into Category values ('OTH','OTHERS',5,'Y')")
+                   Exec("MAIN", "insert into Category (CategoryCode,CategoryName,Tax,Active) values ('OTH','OTHERS',5,'Y')")
                    Dim F = OpenItems()
                    F.CmdAdd.PerformClick()
                    SendKey(F.TxtSubProName, Keys.Enter)
@@ -375,7 +351,7 @@ Public Class ItemTests
                    F.CboCategory.Text = F.CboCategory.Items.Cast(Of String).First(Function(C) C.EndsWith("`OTH"))
                    SendKey(F.CboActive, Keys.Enter)
                    Assert.Contains("Mismatch HSN DETAILS TO CATEGORY", Messages)
-                   Assert.Equal(1, CInt(Q("select count(*) from SubProduct where SubProName like 'SAPPHIRE%'")))
+                   Assert.Equal(1, CInt(Scalar("MAIN", "select count(*) from SubProduct where SubProName like 'SAPPHIRE%'")))
                End Sub)
     End Sub
 
@@ -383,7 +359,7 @@ Public Class ItemTests
     Public Sub AddReportsAFailedSaveAndRollsBack()
         Ui.Run(Sub()
                    Dim Code = NewItem("LOCK PRODUCT ITEM")
-                   Exec("insert into UOMMaster (UOMCode,UOM,Active) values (90,'LOCKBOX','Y')")
+                   Exec("MAIN", "insert into UOMMaster (UOMCode,UOM,Active) values (90,'LOCKBOX','Y')")
                    Dim F = OpenItems()
                    Using Con As New SqlConnection(MainStr)
                        Con.Open()
@@ -393,7 +369,7 @@ Public Class ItemTests
                        T.Rollback()
                    End Using
                    Assert.Contains(Messages, Function(M) M.StartsWith("Lock request time out"))
-                   Assert.Equal(0, CInt(Q("select count(*) from SubProduct where SubProName='LOCKED ITEM'")))
+                   Assert.Equal(0, CInt(Scalar("MAIN", "select count(*) from SubProduct where SubProName='LOCKED ITEM'")))
                End Sub)
     End Sub
 
@@ -401,12 +377,12 @@ Public Class ItemTests
     Public Sub EditRefusesAnItemWithoutABarcode()
         Ui.Run(Sub()
                    Dim Code = NewItem("GARNET CHARM")
-                   Exec("delete from RateMaster where SubCode=" & Code) : Exec("update SubProduct set EanCode='' where SubCode=" & Code)
+                   Exec("MAIN", "delete from RateMaster where SubCode=" & Code) : Exec("MAIN", "update SubProduct set EanCode='' where SubCode=" & Code)
                    Dim F = OpenItems()
                    LoadFromGrid(F, Code)
                    F.TxtSubProName.Text = "GARNET CHARM 2" : EditChain(F)
                    Assert.Contains("Ean Code is Empty", Messages)
-                   Assert.Equal("GARNET CHARM", Q("select SubProName from SubProduct where SubCode=" & Code))
+                   Assert.Equal("GARNET CHARM", Scalar("MAIN", "select SubProName from SubProduct where SubCode=" & Code))
                End Sub)
     End Sub
 
@@ -421,7 +397,7 @@ Public Class ItemTests
     ''' <summary>A product with two items; returns the product's code (the items are code+1 and code+2).</summary>
     Private Shared Function NewHmProduct() As Integer
         Dim Code = NewItem("HM ITEM A")
-        Exec("insert into SubProduct (SubCode,SubProName,ProCode,Active) values (" & Code + 1 & ",'HM ITEM B'," & Code & ",'Y')")
+        Exec("MAIN", "insert into SubProduct (SubCode,SubProName,ProCode,Active) values (" & Code + 1 & ",'HM ITEM B'," & Code & ",'Y')")
         Return Code
     End Function
 
@@ -465,7 +441,7 @@ Public Class ItemTests
     Public Sub ChargesAddPicksProductsAndShowsTheirSlabs()
         Ui.Run(Sub()
                    Dim P = NewHmProduct()
-                   Exec("insert into HMMCWastageS (RefNo,CusCode,ProCode,SubCode,SizeCode,TagType,Branch,FromWeight,ToWeight,WasPerMax,de) values (0,1," & P & "," & P + 1 & ",0,0,1,0.5,0.9,7,'N')")
+                   Exec("MAIN", "insert into HMMCWastageS (RefNo,CusCode,ProCode,SubCode,SizeCode,TagType,Branch,FromWeight,ToWeight,WasPerMax,de) values (0,1," & P & "," & P + 1 & ",0,0,1,0.5,0.9,7,'N')")
                    Dim F = OpenHm()
                    F.CmdAdd.PerformClick()
                    Assert.True(F.LstParty.GetItemChecked(0))
@@ -483,18 +459,18 @@ Public Class ItemTests
     Public Sub ChargesSaveASlabAndItsOverlap()
         Ui.Run(Sub()
                    Dim P = NewHmProduct()
-                   Dim Ref = CDbl(Q("select RefNo from CALRT2026.dbo.BControl"))
+                   Dim Ref = CDbl(Scalar("MAIN", "select RefNo from CALRT2026.dbo.BControl"))
                    Dim F = PickHm(P)
                    SlabChain(F, "1", "5", "2", "8", "3", "12", "1", "4")
                    Assert.Contains("Saved", Messages)
-                   Assert.Equal("1-5|2/8|3/12|1/4|1|1|N", Q(Slab & P))
+                   Assert.Equal("1-5|2/8|3/12|1/4|1|1|N", Scalar("MAIN", Slab & P))
                    Assert.Equal("5.001", F.TxtFrWt.Text)
                    Assert.Equal("FIXWASTAGE", F.LstAdd.Items(0).SubItems(1).Text)
                    SlabChain(F, "4", "9", "0", "6", "0", "10", "0", "3")
-                   Assert.Equal("N|Y", Q("select min(de)+'|'+max(de) from HMMCWastageS where SubCode=" & P))
-                   Assert.Equal("4-9|0/6|0/10|0/3|1|1|N", Q(Slab & P & " and de='N'"))
-                   Assert.Equal(Ref + 1 & "|" & Ref + 2, Q("select cast(cast(min(RefNo) as int) as varchar)+'|'+cast(cast(max(RefNo) as int) as varchar) from HMMCWastageS where SubCode=" & P))
-                   Assert.Equal(Ref + 2, CDbl(Q("select RefNo from CALRT2026.dbo.BControl")))
+                   Assert.Equal("N|Y", Scalar("MAIN", "select min(de)+'|'+max(de) from HMMCWastageS where SubCode=" & P))
+                   Assert.Equal("4-9|0/6|0/10|0/3|1|1|N", Scalar("MAIN", Slab & P & " and de='N'"))
+                   Assert.Equal(Ref + 1 & "|" & Ref + 2, Scalar("MAIN", "select cast(cast(min(RefNo) as int) as varchar)+'|'+cast(cast(max(RefNo) as int) as varchar) from HMMCWastageS where SubCode=" & P))
+                   Assert.Equal(Ref + 2, CDbl(Scalar("MAIN", "select RefNo from CALRT2026.dbo.BControl")))
                End Sub)
     End Sub
 
@@ -502,12 +478,12 @@ Public Class ItemTests
     Public Sub ChargesDeleteASlab()
         Ui.Run(Sub()
                    Dim P = NewHmProduct()
-                   Exec("insert into HMMCWastageS (RefNo,CusCode,ProCode,SubCode,SizeCode,TagType,Branch,FromWeight,ToWeight,de) values (0,1," & P & "," & P & ",0,0,1,1,2,'N')")
+                   Exec("MAIN", "insert into HMMCWastageS (RefNo,CusCode,ProCode,SubCode,SizeCode,TagType,Branch,FromWeight,ToWeight,de) values (0,1," & P & "," & P & ",0,0,1,1,2,'N')")
                    Dim F = PickHm(P)
                    F.LstAdd.Items(0).Selected = True
                    SendKey(F.LstAdd, Keys.Delete)
                    Assert.Equal(0, F.LstAdd.Items.Count)
-                   Assert.Equal("Y|1", Q("select de+'|'+DeStaff from HMMCWastageS where SubCode=" & P))
+                   Assert.Equal("Y|1", Scalar("MAIN", "select de+'|'+DeStaff from HMMCWastageS where SubCode=" & P))
                End Sub)
     End Sub
 
@@ -515,27 +491,27 @@ Public Class ItemTests
     Public Sub ChargesF3AppliesHallmarkChargesToProductsAndStock()
         Ui.Run(Sub()
                    Dim P = NewHmProduct()
-                   Exec("insert into HMMCWastageS (RefNo,CusCode,ProCode,SubCode,SizeCode,TagType,Branch,FromWeight,ToWeight,HMPerMax,de) values (0,1," & P & "," & P + 1 & ",0,0,1,1,2,4,'N')")
-                   Exec("insert into CALRT2026.dbo.Taged (SubCode,HMPer) values (" & P & ",4)") : Exec("insert into CALRT2026.dbo.NonTaged (SubCode,RecIss,HMPer) values (" & P + 1 & ",'R',4)")
+                   Exec("MAIN", "insert into HMMCWastageS (RefNo,CusCode,ProCode,SubCode,SizeCode,TagType,Branch,FromWeight,ToWeight,HMPerMax,de) values (0,1," & P & "," & P + 1 & ",0,0,1,1,2,4,'N')")
+                   Exec("MAIN", "insert into CALRT2026.dbo.Taged (SubCode,HMPer) values (" & P & ",4)") : Exec("MAIN", "insert into CALRT2026.dbo.NonTaged (SubCode,RecIss,HMPer) values (" & P + 1 & ",'R',4)")
                    Dim F = OpenHm()
                    F.CmdAdd.PerformClick()
                    SendKey(F.LstProduct, Keys.F1) : Tick(F.LstProduct, P)
                    F.TxtHMper.Text = "6" : F.ChkStockUpDate.Checked = True
                    SendKey(F.LstProduct, Keys.F3)
                    Assert.Contains("Do You Want UpDate HM Charges ", Messages) : Assert.Contains("Saved", Messages)
-                   Assert.Equal("6|Y", Q("select cast(cast(HMPerMax as int) as varchar)+'|'+Edi from HMMCWastageS where SubCode=" & P + 1))
-                   Assert.Equal("6|6", Q("select cast(cast((select HMPer from CALRT2026.dbo.Taged where SubCode=" & P & ") as int) as varchar)+'|'+cast(cast((select HMPer from CALRT2026.dbo.NonTaged where SubCode=" & P + 1 & ") as int) as varchar)"))
+                   Assert.Equal("6|Y", Scalar("MAIN", "select cast(cast(HMPerMax as int) as varchar)+'|'+Edi from HMMCWastageS where SubCode=" & P + 1))
+                   Assert.Equal("6|6", Scalar("MAIN", "select cast(cast((select HMPer from CALRT2026.dbo.Taged where SubCode=" & P & ") as int) as varchar)+'|'+cast(cast((select HMPer from CALRT2026.dbo.NonTaged where SubCode=" & P + 1 & ") as int) as varchar)"))
                End Sub)
     End Sub
 
     <Fact>
     Public Sub ChargesViewListsEveryProduct()
         Ui.Run(Sub()
-                   Exec("insert into Product (ProCode,ProName,Active) values (999,'OLD PRODUCT','N')")
+                   Exec("MAIN", "insert into Product (ProCode,ProName,Active) values (999,'OLD PRODUCT','N')")
                    Dim F = OpenHm()
                    F.CmdView.PerformClick()
                    Assert.Equal("ALL", F.LstProduct.Items(0))
-                   Assert.Equal(CInt(Q("select count(*) from Product")) + 1, F.LstProduct.Items.Count)
+                   Assert.Equal(CInt(Scalar("MAIN", "select count(*) from Product")) + 1, F.LstProduct.Items.Count)
                    Assert.Contains(F.LstProduct.Items.Cast(Of String), Function(I) I.StartsWith("OLD PRODUCT") And I.EndsWith("`999"))
                End Sub)
     End Sub
@@ -559,7 +535,7 @@ Public Class ItemTests
                    Answers.Enqueue(DialogResult.No)
                    SlabChain(F, "1", "2", "0", "5", "0", "5", "0", "5")
                    Assert.Contains("Do You Want Save", Messages)
-                   Assert.Equal(0, CInt(Q("select count(*) from HMMCWastageS where SubCode=" & P)))
+                   Assert.Equal(0, CInt(Scalar("MAIN", "select count(*) from HMMCWastageS where SubCode=" & P)))
                End Sub)
     End Sub
 

@@ -2,13 +2,6 @@ Imports System.Data.SqlClient
 
 ''' <summary>The savings and receipt forms: festival receipts, harvest issues, savings posting and recovery.</summary>
 Public Class SavingsTests
-    Private Shared Function Db(ByVal Sql As String, Optional ByVal Main As Boolean = False) As Object
-        Using Con As New SqlConnection(If(Main, MainStr, TranStr))
-            Con.Open()
-            Return New SqlCommand(Sql, Con).ExecuteScalar()
-        End Using
-    End Function
-
     ' The query's rows as "a|b|c" (numbers without trailing zeros).
     Private Shared Function Rows(ByVal Sql As String, Optional ByVal Main As Boolean = False) As String()
         Dim L As New List(Of String)
@@ -29,10 +22,10 @@ Public Class SavingsTests
 
     ' Two accounts in SavTran1, one last paid a month ago and one this month, and the day's rates.
     Private Shared Sub SavAutoRows()
-        Db("delete from SavTran1 delete from SavTran")
-        Db("insert into SavTran1 (SavNo,RecDate,RecIssNo,RefNo,No_Ins,Amount) values ('S-DUE','" & D(Today.AddMonths(-1)) & "',5,5,3,5000)")
-        Db("insert into SavTran1 (SavNo,RecDate,RecIssNo,RefNo,No_Ins,Amount) values ('S-PAID','" & D(Today) & "',6,6,4,1000)")
-        Db("delete from BullionRate insert into BullionRate values ('" & D(Today) & "','G',91.6,6250) insert into BullionRate values ('" & D(Today) & "','S',100,90)", True)
+        Exec("TRAN", "delete from SavTran1 delete from SavTran")
+        Exec("TRAN", "insert into SavTran1 (SavNo,RecDate,RecIssNo,RefNo,No_Ins,Amount) values ('S-DUE','" & D(Today.AddMonths(-1)) & "',5,5,3,5000)")
+        Exec("TRAN", "insert into SavTran1 (SavNo,RecDate,RecIssNo,RefNo,No_Ins,Amount) values ('S-PAID','" & D(Today) & "',6,6,4,1000)")
+        Exec("MAIN", "delete from BullionRate insert into BullionRate values ('" & D(Today) & "','G',91.6,6250) insert into BullionRate values ('" & D(Today) & "','S',100,90)")
     End Sub
 
     Private Shared Function OpenSavAuto() As FrmSavAuto
@@ -62,7 +55,7 @@ Public Class SavingsTests
     Public Sub SavAutoPostsTheMarkedInstalmentAndCopiesIntoSavTran()
         Ui.Run(Sub()
                    SavAutoRows()
-                   Db("update Scheme set RecptNo=100 where SchemeCode=10", True) : Db("update BControl set RefNo=40")
+                   Exec("MAIN", "update Scheme set RecptNo=100 where SchemeCode=10") : Exec("TRAN", "update BControl set RefNo=40")
                    Dim F = OpenSavAuto()
                    SendKey(F.CboCashCounter, Keys.F1) : F.CboCashCounter.SelectedIndex = 0
                    SendKey(F.CboUser, Keys.F1) : F.CboUser.SelectedIndex = 0
@@ -74,16 +67,16 @@ Public Class SavingsTests
                        Dim Rd = New SqlCommand("select No_Ins,RecIssNo,RefNo,GRate,SRate,Weight,CashCounterCode,Node_ID,UpStaff,RecDate from SavTran1 where SavNo='S-DUE'", Con).ExecuteReader
                        Rd.Read()
                        Assert.Equal({4, 101, 41, 6250, 90, 0.8}, {Rd(0), Rd(1), Rd(2), Rd(3), Rd(4), Rd(5)}.Select(Function(V) CDbl(V)).ToArray)
-                       Assert.Equal({"1", "1", "1"}, {Rd(6) & "", Rd(7) & "", Rd(8) & ""})
+                       Assert.Equal({"C1", "1", "1"}, {Rd(6) & "", Rd(7) & "", Rd(8) & ""})
                        Assert.Equal(Today, CDate(Rd(9)))
                    End Using
-                   Assert.Equal(101, CInt(Db("select RecptNo from Scheme where SchemeCode=10", True)))
-                   Assert.Equal(41, CInt(Db("select RefNo from BControl")))
+                   Assert.Equal(101, CInt(Scalar("MAIN", "select RecptNo from Scheme where SchemeCode=10")))
+                   Assert.Equal(41, CInt(Scalar("TRAN", "select RefNo from BControl")))
                    Assert.Equal(1, F.Msf.Rows.Count) : Assert.Equal(3, F.Msf1.Rows.Count)
                    F.cmdImport.PerformClick()
                    Assert.Contains("Success", Messages)
-                   Assert.Equal(2, CInt(Db("select count(*) from SavTran")))
-                   Assert.Equal(0.8, CDbl(Db("select Weight from SavTran where SavNo='S-DUE'")))
+                   Assert.Equal(2, CInt(Scalar("TRAN", "select count(*) from SavTran")))
+                   Assert.Equal(0.8, CDbl(Scalar("TRAN", "select Weight from SavTran where SavNo='S-DUE'")))
                End Sub)
     End Sub
 
@@ -97,23 +90,23 @@ Public Class SavingsTests
                    Assert.Contains("Invalid CashCounter", Messages)
                    SendKey(F.CboCashCounter, Keys.F1) : F.CboCashCounter.SelectedIndex = 0
                    SendKey(F.CboUser, Keys.F1) : F.CboUser.SelectedIndex = 0
-                   Db("delete from BullionRate", True)
+                   Exec("MAIN", "delete from BullionRate")
                    F.cmdSave.PerformClick()
                    Assert.Contains("Invalid Gold Rate", Messages)
-                   Assert.Equal(3, CInt(Db("select No_Ins from SavTran1 where SavNo='S-DUE'")))
+                   Assert.Equal(3, CInt(Scalar("TRAN", "select No_Ins from SavTran1 where SavNo='S-DUE'")))
                End Sub)
     End Sub
 
     <Fact>
     Public Sub SavingsRecoveryRebuildsThePaymentsFromTheSmsLog()
         Ui.Run(Sub()
-                   Db("delete from SmsTable delete from Customer where CusCode=9001 insert into Customer (CusCode,CusName) values (9001,'RANI')", True)
+                   Exec("MAIN", "delete from SmsTable delete from Customer where CusCode=9001 insert into Customer (CusCode,CusName) values (9001,'RANI')")
                    For Each M In {"Thanks For Your Savings Payment 12345 Rs.500,Rt No:678. By BRIROVEL Jewellers",
                                   "Thank u for payment of your Sav No:777 By Rs 1000 At ReceiptNo 55. By BRIROVEL Jewellers",
                                   "Thank u for payment of your Sav No:888 By Wt 1.250 Gm At ReceiptNo 56. By BRIROVEL Jewellers"}
-                       Db("insert into SmsTable (Message,InsertDate,CusCode,Mobile) values ('" & M & "','" & D(Today) & " 10:30',9001,'9876543210')", True)
+                       Exec("MAIN", "insert into SmsTable (Message,InsertDate,CusCode,Mobile) values ('" & M & "','" & D(Today) & " 10:30',9001,'9876543210')")
                    Next
-                   Db("insert into SmsTable (Message,InsertDate,CusCode) values ('Thanks For Your Savings Payment 999 Rs.5,Rt No:1. By BRIROVEL Jewellers','" & D(Today.AddDays(-3)) & "',9001)", True)
+                   Exec("MAIN", "insert into SmsTable (Message,InsertDate,CusCode) values ('Thanks For Your Savings Payment 999 Rs.5,Rt No:1. By BRIROVEL Jewellers','" & D(Today.AddDays(-3)) & "',9001)")
                    OpenFromMenu("MnuSavingsRecovery")
                    Dim F = Forms.FrmSavingsRecovery
                    F.DtpFrDate.Value = Today : F.DtpToDate.Value = Today
@@ -121,7 +114,7 @@ Public Class SavingsTests
                    Assert.Empty(Messages)
                    Dim Got = Enumerable.Range(1, F.Msf.Rows.Count - 1).Select(Function(R) F.Msf(R, "SavNo") & "|" & Val(F.Msf(R, "Amount") & "") & "|" & Val(F.Msf(R, "Weight") & "") & "|" & F.Msf(R, "RecIssNo") & "|" & F.Msf(R, "CusName")).OrderBy(Function(S) S).ToArray
                    Assert.Equal({"12345|500|0|678|RANI", "777|1000|0|55|RANI", "888|0|1.25|56|RANI"}, Got)
-                   Assert.Equal(3, CInt(Db("select count(*) from SKSavRecovery" & Node_Id, True)))
+                   Assert.Equal(3, CInt(Scalar("MAIN", "select count(*) from SKSavRecovery" & Node_Id)))
                    F.Msf.Row = 2 : SendKey(F.Msf, Keys.Space)
                    Assert.Equal("Y", F.Msf(2, "Sele")) : Assert.Equal("", F.Msf(1, "Sele") & "")
                    F.TxtSavNo.Text = "777" : F.CmdView.PerformClick()
@@ -131,10 +124,10 @@ Public Class SavingsTests
 
     ' A member, a festival and a bank for the receipts.
     Private Shared Sub ReceiptRows()
-        Db("delete from Customer where CusCode=5001 insert into Customer (CusCode,CusName,EmployeeNo,Cell,Add1) values (5001,'MURUGAN','M101','9840012345','5 GANDHI ST')", True)
-        Db("delete from FunctionMaster insert into FunctionMaster values (1,'DEEPAVALI',50,'Y','N') insert into FunctionMaster values (2,'PONGAL',51,'Y','N')", True)
-        Db("delete from BankMaster insert into BankMaster values ('STATE BANK',60,'Y')", True)
-        Db("delete from Collection delete from MemberTrans")
+        Exec("MAIN", "delete from Customer where CusCode=5001 insert into Customer (CusCode,CusName,EmployeeNo,Cell,Add1) values (5001,'MURUGAN','M101','9840012345','5 GANDHI ST')")
+        Exec("MAIN", "delete from FunctionMaster insert into FunctionMaster values (1,'DEEPAVALI',50,'Y','N') insert into FunctionMaster values (2,'PONGAL',51,'Y','N')")
+        Exec("MAIN", "delete from BankMaster insert into BankMaster values ('STATE BANK',60,'Y')", "delete from ParamControl where ParamCode='CASHCODE' insert into ParamControl (ParamCode,ParamLong) values ('CASHCODE',1)")
+        Exec("TRAN", "delete from Collection delete from MemberTrans")
     End Sub
 
     Private Shared Function OpenReceipts() As FrmFestivalReceipt
@@ -158,7 +151,7 @@ Public Class SavingsTests
         Ui.Run(Sub()
                    ReceiptRows()
                    Dim F = OpenReceipts()
-                   Dim No = Val(Db("select isnull(max(BillNo),0) from BillControl where BillType='FESTIVAL RECEIPT'") & "") + 1
+                   Dim No = Val(Scalar("TRAN", "select isnull(max(BillNo),0) from BillControl where BillType='FESTIVAL RECEIPT'") & "") + 1
                    SaveReceipt(F, "1500")
                    Assert.Contains("ReceiptNo : " & No, Messages)
                    Assert.Equal({"5001|50|1500|1|" & No & "|CREC|C|M|R|2627|1|1|BY HAND"}, Rows("select CusCode,AgainstCusCode,Amount,FestivalCode,RecIssNo,BType,Flag,RecPay,RecIss,YearControl,ProjectCode,Branch,Remarks from MemberTrans"))
@@ -174,16 +167,6 @@ Public Class SavingsTests
     Private Shared Sub ViewToday(ByVal F As FrmFestivalReceipt)
         F.DtpView.Value = Today : F.DtpViewTo.Value = Today : F.CmdView.PerformClick()
     End Sub
-
-    ' The PDFs the printer made since the moment given, waiting a little for CUPS.
-    Private Shared Function NewPdfs(ByVal Since As Date) As String()
-        For I = 1 To 60
-            Dim L = IO.Directory.GetFiles("/var/spool/cups-pdf/out", "*.pdf").Where(Function(P) IO.File.GetLastWriteTime(P) >= Since).ToArray
-            If L.Length > 0 Then Return L
-            Threading.Thread.Sleep(500)
-        Next
-        Return {}
-    End Function
 
     <Fact>
     Public Sub FestivalReceiptListsTheReceiptsWithTheFilters()
@@ -215,7 +198,7 @@ Public Class SavingsTests
                    Dim Since = Now.AddSeconds(-1)
                    SendKey(F.MsfView, Keys.P Or Keys.Control)
                    Assert.Contains("Do You Want Print", Messages)
-                   Assert.NotEmpty(NewPdfs(Since))
+                   Printed(Since, "Untitled", "MURUGAN")
                End Sub)
     End Sub
 
@@ -232,7 +215,7 @@ Public Class SavingsTests
                    Dim Text = IO.File.ReadAllText(Slip)
                    Assert.Contains("FESTIVAL RECEIPT", Text) : Assert.Contains("MURUGAN", Text) : Assert.Contains("DEEPAVALI", Text)
                    Assert.Contains("Received Rs 1500.00 /-", Text) : Assert.Contains("One Thousand Five Hundred Rupees Only", Text)
-                   Assert.Contains(NewPdfs(Since), Function(P) P.Contains("SupSales"))
+                   Printed(Since, "SupSales", "MURUGAN")
                    Dim Format = PrintFormat
                    Try
                        PrintFormat = "2" : Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.No)
@@ -301,8 +284,8 @@ Public Class SavingsTests
 
     ' A member for the harvest issues; no earlier issues.
     Private Shared Function OpenHarvest() As FrmHarvestEntry
-        Db("delete from Customer where CusCode=5002 insert into Customer (CusCode,CusName,EmployeeNo,Cell) values (5002,'LAKSHMI','202','9443300000')", True)
-        Db("delete from OutStanding delete from Collection delete from CollTran")
+        Exec("MAIN", "delete from Customer where CusCode=5002 insert into Customer (CusCode,CusName,EmployeeNo,Cell) values (5002,'LAKSHMI','202','9443300000')")
+        Exec("TRAN", "delete from OutStanding delete from Collection delete from CollTran")
         OpenFromMenu("MnuHarvestEntry")
         Dim F = Forms.FrmHarvestEntry
         F.SkTimer.Enabled = False
@@ -331,11 +314,11 @@ Public Class SavingsTests
     Public Sub HarvestIssueSavesAnOpenBillWithItsDueDate()
         Ui.Run(Sub()
                    Dim F = OpenHarvest()
-                   Dim No = Val(Db("select isnull(max(BillNo),0) from BillControl where BillType='HARVEST ISSUE'") & "") + 1
+                   Dim No = Val(Scalar("TRAN", "select isnull(max(BillNo),0) from BillControl where BillType='HARVEST ISSUE'") & "") + 1
                    Issue(F, "2500")
                    Assert.Contains("Bill No : " & No, Messages)
                    Assert.Equal({"5002|4|2500|HARV|M|I|HI|" & No & "|RICE BAGS|2627|1|1"}, Rows("select CusCode,AgainstCusCode,Amount,Flag,RecPay,RecIss,BType,RecIssNo,Remarks,YearControl,Branch,ProjectCode from OutStanding"))
-                   Assert.Equal(Today.AddMonths(3), CDate(Db("select DueDate from OutStanding")))
+                   Assert.Equal(Today.AddMonths(3), CDate(Scalar("TRAN", "select DueDate from OutStanding")))
                    Assert.Equal({"3|HI|R|2500|", "4|CR|I|2500|3"}, Rows("select CusCode,Flag,RecIss,Amount,AgainstCusCode from Collection order by CusCode"))
                    Assert.Matches("^HI[A-Z]+-26271$", Rows("select BillNo from OutStanding")(0))
                    Assert.Equal("", F.TxtAmount.Text)
@@ -347,7 +330,7 @@ Public Class SavingsTests
         Ui.Run(Sub()
                    Dim F = OpenHarvest()
                    Issue(F, "2500") : Issue(F, "400")
-                   Db("insert into OutStanding (CusCode,RDate,BillNo,Amount,Flag,RecIss,de) select CusCode,RDate,BillNo,400,'HARV','R','N' from OutStanding where Amount=400")
+                   Exec("TRAN", "insert into OutStanding (CusCode,RDate,BillNo,Amount,Flag,RecIss,de) select CusCode,RDate,BillNo,400,'HARV','R','N' from OutStanding where Amount=400")
                    PickMember(F)
                    Assert.Equal(2, F.Msf.Rows.Count) ' the settled bill is left out
                    Assert.Equal({"2500.00", "-2500.00"}, {F.Msf(1, 3), F.Msf(1, 5)})
@@ -398,7 +381,7 @@ Public Class SavingsTests
                    Dim Text = IO.File.ReadAllText(SKCurDir & "/SupSales.txt")
                    Assert.Contains("HARVEST SALES", Text) : Assert.Contains("Member No : 202", Text) : Assert.Contains("LAKSHMI", Text)
                    Assert.Contains("Rs -2500.00 /-", Text) : Assert.Contains("RICE BAGS", Text) : Assert.Contains("Two Thousand Five Hundred Rupees Only", Text)
-                   Assert.Contains(NewPdfs(Since), Function(P) P.Contains("SupSales"))
+                   Printed(Since, "SupSales", "LAKSHMI")
                End Sub)
     End Sub
 
@@ -414,19 +397,18 @@ Public Class SavingsTests
                    Assert.Equal(2, F.MsfReport.Rows.Count) : Assert.Equal(2900, CDbl(F.MsfReport(1, "Balance")))
                    Dim Since = Now.AddSeconds(-1)
                    SendKey(F.MsfReport, Keys.P Or Keys.Control)
-                   Assert.NotEmpty(NewPdfs(Since))
+                   Printed(Since, "Untitled", "LAKSHMI")
                    Dim Xls = IO.Path.Combine(IO.Path.GetTempPath, "harvest" & Now.Ticks & ".xls")
                    Inputs.Enqueue(Xls) : SendKey(F.MsfReport, Keys.F4)
                    Assert.Contains("LAKSHMI" & vbTab, IO.File.ReadAllText(Xls))
-                   Dim Excel = Application.OpenForms.Cast(Of Form).First(Function(W) W.Text.EndsWith(" - Excel"))
-                   Excel.Close() : IO.File.Delete(Xls)
+                   IO.File.Delete(Xls)
                End Sub)
     End Sub
 
     <Fact>
     Public Sub HarvestIssueChangesTheBranchAndTheTypeForTheGroupCompanies()
         Ui.Run(Sub()
-                   Db("delete from Branch where BranchCode=2 insert into Branch (BranchCode,Branch,Active) values (2,'SECOND BRANCH','Y')", True)
+                   Exec("MAIN", "delete from Branch where BranchCode=2 insert into Branch (BranchCode,Branch,Active) values (2,'SECOND BRANCH','Y')")
                    Dim F = OpenHarvest(), Code = compcode
                    Issue(F, "2500") : ViewHarvest(F) : F.cmdSummary.PerformClick()
                    Try

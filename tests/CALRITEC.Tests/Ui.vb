@@ -1,18 +1,21 @@
 Imports System.Collections.Concurrent
+Imports System.Data.SqlClient
 Imports System.Reflection
 Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Runs each test's body on one UI thread, the program's start done once (settings, connections,
-''' the operator signed in), and answers the message boxes the program shows: each box's text is
-''' kept in Messages, and it gets the next queued answer (OK or Yes when none is queued).
+''' Runs each test's body on one UI thread, the program's start done once (settings, connections, the operator signed in),
+''' and answers what the program shows, the newest first: message boxes (their texts kept in Messages) get the next of
+''' Answers (OK or Yes when none is queued); input boxes and file dialogs the next of Inputs; print and page-setup dialogs
+''' OK and the print preview Print. The helpers all tests share follow: keys and events, SQL, the printed PDFs.
 ''' </summary>
 Public Module Ui
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Answers As New Queue(Of DialogResult)
-    ' Texts typed into the next input boxes (FrmMsgBox with TxtInput shown) and file dialogs; none queued keeps the offered text.
+    ''' <summary>Texts for the next input boxes (FrmMsgBox's TxtInput, InputBox: "" when none is queued) and file
+    ''' dialogs (the file name: cancelled when none is queued).</summary>
     Public ReadOnly Inputs As New Queue(Of String)
     Private ReadOnly Work As New BlockingCollection(Of Action)
     Private Started As Boolean, StartFailure As Exception
@@ -46,6 +49,10 @@ Public Module Ui
                      Catch ex As Exception
                          Failure = ex
                      Finally
+                         ' The spreadsheet windows an export opened.
+                         For Each F As Form In Application.OpenForms.Cast(Of Form).Where(Function(X) X.Text.EndsWith(" - Excel")).ToList
+                             F.Close()
+                         Next
                          Done.Set()
                      End Try
                  End Sub)
@@ -84,103 +91,110 @@ Public Module Ui
         Return If(Answers.Count > 0, Answers.Dequeue, Fallback)
     End Function
 
-    Private ReadOnly Answered As New HashSet(Of Form)
+    ' The tick each visible form was first seen on (a form shown again counts from then), the previews printed, and
+    ' whether a click is posted.
+    Private ReadOnly SeenAt As New Dictionary(Of Form, Integer), Printed1 As New HashSet(Of Form)
+    Private Ticks As Integer, Pending As Boolean
 
     Private Sub AnswerBoxes(ByVal sender As Object, ByVal e As EventArgs)
-        Answered.RemoveWhere(Function(X) Not X.Visible)
-        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not F.Visible Then Continue For
-            If F.GetType.Name = "MessageBoxForm" Then
-                Messages.Add(F.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F))
-                Dim Buttons As MessageBoxButtons = F.GetType.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)
-                F.DialogResult = NextAnswer(If(Buttons = MessageBoxButtons.YesNo, DialogResult.Yes, DialogResult.OK))
-            ElseIf TypeOf F Is FrmMsgBox Then
-                Dim Box As FrmMsgBox = F
-                If Box.TxtInput.Visible AndAlso Inputs.Count > 0 Then Box.TxtInput.Text = Inputs.Dequeue
-                Messages.Add(Box.LblMessage.Text)
-                If NextAnswer(DialogResult.Yes) = DialogResult.No Then Box.CmdNo.PerformClick() Else Box.CmdYes.PerformClick()
-            Else
-                AnswerDialog(F)
-            End If
+        Ticks += 1
+        Dim Open = Application.OpenForms.Cast(Of Form).Where(Function(X) X.Visible).ToList
+        For Each F In SeenAt.Keys.Except(Open).ToList : SeenAt.Remove(F) : Printed1.Remove(F) : Next
+        For Each F In Open
+            If Not SeenAt.ContainsKey(F) Then SeenAt(F) = Ticks
+        Next
+        If Pending Then Exit Sub
+        For Each F In Open.OrderByDescending(Function(X) SeenAt(X)).ThenByDescending(Function(X) Open.IndexOf(X))
+            If Answer(F, SeenAt(F) < Ticks) Then Exit For
         Next
     End Sub
 
-    ''' <summary>Answers Mono's common dialogs with OK (a file dialog or an InputBox takes the next of Inputs; without one a file dialog is cancelled, an InputBox gets ""), and the grid's
-    ''' print preview with Print (posted, as printing opens the print dialog).</summary>
-    Private Sub AnswerDialog(ByVal F As Form)
+    ''' <summary>Answers the form if it is a box or dialog (a dialog once it has settled, a tick after it showed).</summary>
+    Private Function Answer(ByVal F As Form, ByVal Settled As Boolean) As Boolean
         Dim Flags = BindingFlags.NonPublic Or BindingFlags.Instance
-        If F.GetType.Name = "DialogForm" Then
+        If F.GetType.Name = "MessageBoxForm" Then
+            Messages.Add(F.GetType.GetField("msgbox_text", Flags).GetValue(F))
+            Dim Buttons As MessageBoxButtons = F.GetType.GetField("msgbox_buttons", Flags).GetValue(F)
+            F.DialogResult = NextAnswer(If(Buttons = MessageBoxButtons.YesNo, DialogResult.Yes, DialogResult.OK))
+        ElseIf TypeOf F Is FrmMsgBox Then
+            Dim Box As FrmMsgBox = F
+            If Box.TxtInput.Visible AndAlso Inputs.Count > 0 Then Box.TxtInput.Text = Inputs.Dequeue
+            Messages.Add(Box.LblMessage.Text)
+            If NextAnswer(DialogResult.Yes) = DialogResult.No Then Box.CmdNo.PerformClick() Else Box.CmdYes.PerformClick()
+        ElseIf F.GetType Is GetType(Form) AndAlso F.Modal AndAlso F.Controls.OfType(Of TextBox).Any Then
+            F.Controls.OfType(Of TextBox).First.Text = If(Inputs.Count > 0, Inputs.Dequeue, "") : F.DialogResult = DialogResult.OK
+        ElseIf F.GetType.Name = "DialogForm" Then
+            If Not Settled Then Return True
             Dim Owner = F.GetType.GetField("owner", Flags).GetValue(F)
             If TypeOf Owner Is FileDialog Then
-                If Answered.Contains(F) Then Exit Sub
-                If Inputs.Count = 0 Then F.DialogResult = DialogResult.Cancel : Exit Sub
-                Answered.Add(F)
+                If Inputs.Count = 0 Then F.DialogResult = DialogResult.Cancel : Return True
                 GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Owner).Text = Inputs.Dequeue
-                F.BeginInvoke(New Action(AddressOf CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner), Button).PerformClick))
+                ClickLater(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Owner))
             ElseIf F.AcceptButton IsNot Nothing Then
-                F.AcceptButton.PerformClick()
+                ClickLater(F.AcceptButton)
             End If
-        ElseIf F.GetType Is GetType(Form) AndAlso F.Modal AndAlso F.Controls.OfType(Of TextBox).Any Then
-            Messages.Add(F.Text) : F.Controls.OfType(Of TextBox).First.Text = If(Inputs.Count > 0, Inputs.Dequeue, "") : F.DialogResult = DialogResult.OK
-        ElseIf F.GetType.Name = "PreviewWindow" AndAlso F.Tag Is Nothing Then
-            F.Tag = "answered"
-            Dim Print = F.Controls.Cast(Of Control).SelectMany(Function(C) C.Controls.Cast(Of Control)).First(Function(C) C.Text = "Print")
-            F.BeginInvoke(New Action(AddressOf CType(Print, Button).PerformClick))
+        ElseIf F.GetType.Name = "PreviewWindow" AndAlso Not Printed1.Contains(F) Then
+            If Not Settled Then Return True
+            Printed1.Add(F)
+            ClickLater(F.Controls.Cast(Of Control).SelectMany(Function(C) C.Controls.Cast(Of Control)).First(Function(C) C.Text = "Print"))
+        Else
+            Return False
         End If
+        Return True
+    End Function
+
+    ' Clicks after this tick: a dialog the click opens then finds the timer free.
+    Private Sub ClickLater(ByVal B As IButtonControl)
+        Pending = True
+        CType(B, Control).BeginInvoke(New MethodInvoker(Sub()
+                                                            Pending = False : B.PerformClick()
+                                                        End Sub))
     End Sub
 
     ''' <summary>Sends a key to a control as the keyboard would: its KeyDown handlers run.</summary>
     Public Sub SendKey(ByVal C As Control, ByVal K As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {New KeyEventArgs(K)})
-    End Sub
-End Module
-
-''' <summary>Keys and dialogs for the admin forms' tests.</summary>
-Public Module UiDialogs
-    ''' <summary>Raises a key on the control as the keyboard would (its KeyDown handlers run).</summary>
-    Public Sub Press(ByVal C As Control, ByVal Key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {New KeyEventArgs(Key)})
+        Raise(C, "KeyDown", New KeyEventArgs(K))
     End Sub
 
-    ''' <summary>Runs Body, answering the dialogs it opens: an InputBox or a file dialog takes the next of
-    ''' Inputs (a file dialog's as its file name) and OK; print and page-setup dialogs get OK, the print
-    ''' preview Print. Excel windows the body opens are closed afterwards.</summary>
-    Public Sub WithDialogs(ByVal Body As Action, ByVal ParamArray Inputs As String())
-        Dim Queue As New Queue(Of String)(Inputs)
-        Dim Tm As New Windows.Forms.Timer With {.Interval = 200}
-        AddHandler Tm.Tick, Sub() AnswerDialogs(Queue)
-        Tm.Start()
-        Try
-            Body()
-        Finally
-            Tm.Stop() : Tm.Dispose()
-            For Each F As Form In Application.OpenForms.Cast(Of Form).Where(Function(X) X.Text.EndsWith(" - Excel")).ToList
-                F.Close()
+    ''' <summary>Raises the control's event (OnClick, OnDoubleClick ...) as the control does, shown or not.</summary>
+    Public Sub Raise(ByVal C As Control, ByVal EventName As String, Optional ByVal E As EventArgs = Nothing)
+        GetType(Control).GetMethod("On" & EventName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {If(E, EventArgs.Empty)})
+    End Sub
+
+    ' A database of the stand-in: MAIN (the company's), TRAN (the year's) or another by name.
+    Private Function ConOf(ByVal Db As String) As String
+        Return If(Db = "MAIN", MainStr, If(Db = "TRAN", TranStr, Replace(MainStr, MAINDB, Db)))
+    End Function
+
+    ''' <summary>Runs statements on a database (MAIN, TRAN or a name).</summary>
+    Public Sub Exec(ByVal Db As String, ByVal ParamArray Sqls As String())
+        Using Con As New SqlConnection(ConOf(Db))
+            Con.Open()
+            For Each S As String In Sqls
+                Call New SqlCommand(S, Con).ExecuteNonQuery()
             Next
-        End Try
+        End Using
     End Sub
 
-    Private ReadOnly Answered As New HashSet(Of Form)
+    ''' <summary>The first value the statements give on a database (MAIN, TRAN or a name).</summary>
+    Public Function Scalar(ByVal Db As String, ByVal Sql As String) As Object
+        Using Con As New SqlConnection(ConOf(Db))
+            Con.Open()
+            Return New SqlCommand(Sql, Con).ExecuteScalar()
+        End Using
+    End Function
 
-    Private Sub AnswerDialogs(ByVal Queue As Queue(Of String))
-        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not F.Visible OrElse Not F.Modal OrElse F.GetType.Name = "MessageBoxForm" OrElse TypeOf F Is FrmMsgBox Then Continue For
-            Dim Ctls = AllControls(F)
-            Dim Box As Control = If(F.GetType Is GetType(Form), Ctls.OfType(Of TextBox).FirstOrDefault, Ctls.OfType(Of ComboBox).FirstOrDefault(Function(C) C.DropDownStyle = ComboBoxStyle.DropDown))
-            Dim Ok As IButtonControl = If(F.AcceptButton, Ctls.OfType(Of Button).FirstOrDefault(Function(B) B.Text = "Print" OrElse B.Text = "OK"))
-            If Ok Is Nothing OrElse Answered.Contains(F) Then Continue For
-            Answered.Add(F)
-            If Box IsNot Nothing AndAlso Queue.Count > 0 Then Box.Text = Queue.Dequeue()
-            ' Clicked after this tick: a dialog the click opens must find the timer free.
-            F.BeginInvoke(New MethodInvoker(AddressOf Ok.PerformClick))
+    ''' <summary>The text of a PDF the printer (CUPS-PDF) wrote since Since, whose file name starts with the job's title
+    ''' (a printed text file's name, "Untitled" for a PrintDocument; "" any) and whose text holds Needle; waited for.</summary>
+    Public Function Printed(ByVal Since As Date, ByVal Title As String, Optional ByVal Needle As String = "") As String
+        For I = 1 To 120
+            For Each Pdf In New IO.DirectoryInfo("/var/spool/cups-pdf/out").GetFiles(Title & "*.pdf").Where(Function(P) P.LastWriteTime >= Since.AddSeconds(-1))
+                Dim P = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim Text = P.StandardOutput.ReadToEnd : P.WaitForExit()
+                If Text.Contains(Needle) OrElse String.Join(" ", Text.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)).Contains(Needle) Then Return Text
+            Next
+            Thread.Sleep(500) : Application.DoEvents()
         Next
-    End Sub
-
-    Private Function AllControls(ByVal Parent As Control) As List(Of Control)
-        Dim L As New List(Of Control)
-        For Each C As Control In Parent.Controls
-            L.Add(C) : L.AddRange(AllControls(C))
-        Next
-        Return L
+        Throw New Exception("no PDF printed as " & Title & " with " & Needle)
     End Function
 End Module

@@ -12,7 +12,7 @@ CREATE TABLE Params (Rno int IDENTITY(1,1) PRIMARY KEY, Code int, Area varchar(5
 CREATE TABLE Branch (BranchCode int NOT NULL PRIMARY KEY, Branch varchar(50), Active char(1), de char(1), CompCode varchar(10), ServerName varchar(100))
 GO
 INSERT INTO Operator (Oper_Code, OperName, Oper_ShName, OperPass, Active, AUser, OperLevel, SK6, SK20) VALUES (1, 'ADMIN', 'ADM', 'admin', 'Y', 'Y', 'Y', 'Y', 'Y')
-INSERT INTO Branch (BranchCode, Branch, Active, CompCode) VALUES (1, 'MAIN BRANCH', 'Y', 'CALRT')
+INSERT INTO Branch (BranchCode, Branch, Active) VALUES (1, 'MAIN BRANCH', 'Y')
 INSERT INTO ParamControl (ParamCode, ParamLong, ParamText) VALUES ('DEFAULTBRANCHCODE', 1, NULL)
 INSERT INTO ParamControl (ParamCode, ParamLong, ParamText) VALUES ('MULTYBRANCHCODE', NULL, '1')
 GO

@@ -31,6 +31,7 @@ CREATE TABLE Product (Rno int IDENTITY(1,1) PRIMARY KEY, ProCode int, ProName va
   Purity numeric(10,3), DefaultWeight numeric(12,3), Pieces numeric(12,3), FIFOGP numeric(10,2), Stone char(1), SaleBillGenerate varchar(20),
   PurchaseBillGenerate varchar(20), SaleReturnBillGenerate varchar(20), PurchaseReturnBillGenerate varchar(20), ReceiptBillGenerate varchar(20),
   IssueBillGenerate varchar(20), ProjectCode int, ProductGroupCode int, StockGroupCode int, PCounterCode int)
+-- BRn: a transfer flag for each branch n (an edit blanks one per row of Branch; branch 2 is a second branch).
 CREATE TABLE SubProduct (Rno int IDENTITY(1,1) PRIMARY KEY, SubCode int, SubProName varchar(200), SubProNameT nvarchar(200), SubShName varchar(30),
   ProCode int, Category varchar(20), DivisionCode int, PDepartmentCode int, PCounter int, TagType int, Metal varchar(10), Rate numeric(12,2),
   Pieces numeric(15,3), SOrder int, UOMCode int, Unit varchar(20), NoDaysReOrder int, DefaultWeight numeric(12,3), FIFOGP numeric(10,2),
@@ -38,7 +39,7 @@ CREATE TABLE SubProduct (Rno int IDENTITY(1,1) PRIMARY KEY, SubCode int, SubProN
   UnitEdit char(1), CustomerIncentive char(1), BulkRate char(1), SaleBillGenerate varchar(20), PurchaseBillGenerate varchar(20),
   SaleReturnBillGenerate varchar(20), PurchaseReturnBillGenerate varchar(20), ReceiptBillGenerate varchar(20), IssueBillGenerate varchar(20),
   SaleBillNo int, SaleReturnBillNo int, PurchaseBillNo int, PurchaseReturnBillNo int, ReceiptBillNo int, IssueBillNo int, SubName varchar(50),
-  ProjectCode int, EanCode varchar(50), Transfered varchar(1), BR1 varchar(1), Schedule varchar(10), Appn_Code varchar(20), CusCode decimal(20,5))
+  ProjectCode int, EanCode varchar(50), Transfered varchar(1), BR1 varchar(1), BR2 varchar(1), Schedule varchar(10), Appn_Code varchar(20), CusCode decimal(20,5))
 CREATE TABLE RateMaster (Rno int IDENTITY(1,1) PRIMARY KEY, ProCode int, SubCode int, EanCode varchar(50), MRP numeric(12,2), SalRate numeric(12,2),
   PurRate numeric(12,2), WholeSale1 numeric(12,2), WholeSale2 numeric(12,2), WholeSale3 numeric(12,2), WholeSale4 numeric(12,2), WholeSale5 numeric(12,2),
   PerAmt varchar(5), MrpAmt numeric(12,3), MrpPer numeric(12,3), SalRateAmt numeric(12,3), SalRatePer numeric(12,3),
@@ -100,6 +101,23 @@ CREATE TABLE OutStanding (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode decimal(20,
   uptime varchar(20), edi char(1), EdiStaff int, EdiTime varchar(20), de char(1), DeStaff int, dedated datetime, DeTime varchar(20),
   DelReason varchar(200), Transfered varchar(1), bckup char(1))
 CREATE TABLE Sales (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode decimal(20,5), TCusCode decimal(20,5), RDate datetime, BillDate datetime, EstDate datetime,
+  BillNo varchar(30), TagNo bigint, TagId varchar(50), Home char(1), Weight decimal(12,3), LessWeight decimal(12,3), NetWeight decimal(12,3),
+  PureWeight decimal(12,3), Wastage decimal(12,3), Pieces decimal(10,1), Makcharge decimal(12,2), HM decimal(12,2), ProCode int, SubCode int,
+  StoneLine int, SalesMan int, MCfix decimal(12,2), MCgm decimal(12,2), MCpcs decimal(12,2), MCper decimal(12,2), HMfix decimal(12,2),
+  HMgm decimal(12,2), HMpcs decimal(12,2), HMper decimal(12,2), Wasfix decimal(12,2), Wasgm decimal(12,2), Waspcs decimal(12,2),
+  Wasper decimal(12,2), StoneWt decimal(12,3), DiamondWt decimal(12,3), DiaWt decimal(12,3), StnWt decimal(12,3), DiaWtCt decimal(12,3),
+  StnWtCt decimal(12,3), DiaWtGm decimal(12,3), StnWtGm decimal(12,3), StoneAmt decimal(12,2), DiamondAmt decimal(12,2), BillType varchar(2),
+  OpenCloseSet varchar(10), Purity decimal(6,2), SalesCode int, STaxCode int, DealerTagID varchar(50), Remarks varchar(200),
+  TagPieces decimal(10,1), TagGrsweight decimal(12,3), Tagnetweight decimal(12,3), TagDiaWt decimal(12,3), TagStnWt decimal(12,3),
+  TagRateid int, TagDiamondAmt decimal(12,2), TagStoneAmt decimal(12,2), TagDiamondPcs int, TagStonePcs int, DiamondPcs int, StonePcs int,
+  Maker int, Certificate varchar(50), PC int, MRP decimal(14,2), Free char(1), Discount decimal(14,2), AmtBeforeDisc decimal(14,2),
+  TaxBeforeDisc decimal(14,2), TotalBeforeDisc decimal(14,2), Rate decimal(14,2), Others decimal(14,2), Amount decimal(14,2), TaxPer decimal(6,2),
+  Tax decimal(14,2), Total decimal(14,2), Grate decimal(14,2), Srate decimal(14,2), OrderNo varchar(30), HomeDel char(1), SEstNo int,
+  RefNo numeric(18,0), RecIssNo numeric(18,0), SerNo int, YearControl varchar(10), Node_Id varchar(20), CashCounterCode varchar(20), Branch int,
+  ProjectCode int, Metal char(1), RecIss char(1), EntryPoint varchar(30), UpStaff int, UpDated datetime, UpTime datetime, Edi char(1), De char(1),
+  DelReason varchar(200), ReturnCash decimal(14,2), Transfered char(1), BCKUP char(1))
+-- Bills on hold: the columns of Sales, as the cash report reads both with *.
+CREATE TABLE SalesTmp (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode decimal(20,5), TCusCode decimal(20,5), RDate datetime, BillDate datetime, EstDate datetime,
   BillNo varchar(30), TagNo bigint, TagId varchar(50), Home char(1), Weight decimal(12,3), LessWeight decimal(12,3), NetWeight decimal(12,3),
   PureWeight decimal(12,3), Wastage decimal(12,3), Pieces decimal(10,1), Makcharge decimal(12,2), HM decimal(12,2), ProCode int, SubCode int,
   StoneLine int, SalesMan int, MCfix decimal(12,2), MCgm decimal(12,2), MCpcs decimal(12,2), MCper decimal(12,2), HMfix decimal(12,2),

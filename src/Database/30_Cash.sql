@@ -21,11 +21,6 @@ CREATE TABLE CollectionTmp (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(1
   BillNo varchar(30), Flag varchar(5), Amount decimal(14,2), Remarks varchar(200), RefNo numeric(18,0), RecIssNo numeric(18,0),
   YearControl varchar(10), Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), EntryPoint varchar(50),
   CashCounterReport char(1), OrderNo varchar(30), DelReason varchar(200), UpDated datetime, UpStaff int, UpTime varchar(12), De char(1))
-CREATE TABLE SalesTmp (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), TCusCode numeric(18,0), RDate datetime, BillNo varchar(30),
-  SubCode int, Pieces decimal(10,1), MRP decimal(14,2), Rate decimal(14,2), Free char(1), Amount decimal(14,2), TaxPer decimal(6,2), Tax decimal(14,2),
-  Total decimal(14,2), OrderNo varchar(30), HomeDel char(1), RefNo numeric(18,0), RecIssNo numeric(18,0), YearControl varchar(10),
-  Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpDated datetime, UpTime datetime, De char(1),
-  DelReason varchar(200), ReturnCash decimal(14,2))
 CREATE TABLE SalesReturn (Rno int IDENTITY(1,1) PRIMARY KEY, TCusCode numeric(18,0), RDate datetime, SubCode int, Pieces decimal(10,1),
   Amount decimal(14,2), Tax decimal(14,2), Total decimal(14,2), RefNo numeric(18,0), RecIssNo numeric(18,0), YearControl varchar(10),
   Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpTime datetime, De char(1))

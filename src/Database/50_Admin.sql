@@ -2,8 +2,10 @@
 -- spreadsheet imports, collection lines, and the weighbridge's yearly database SRR82<year>.
 USE CALRTMAIN
 GO
+-- BRn: a transfer flag for each branch n (a delete blanks one per row of Branch).
 CREATE TABLE AreaLineMaster (AreaLineCode int, AreaLineName varchar(50), Area varchar(100), AreaCode varchar(20), Days int, WeekDayDate char(1),
-  updated datetime, uptime varchar(10), upstaff varchar(50), de char(1), destaff varchar(50), detime varchar(10), Transfered char(1), BR1 char(1))
+  updated datetime, uptime varchar(10), upstaff varchar(50), de char(1), destaff varchar(50), detime varchar(10), Transfered char(1), BR1 char(1),
+  BR2 char(1))
 CREATE TABLE TaxMaster (TaxCode varchar(10), Percentage decimal(6,2))
 -- The older systems' rows, copied here before a conversion runs.
 CREATE TABLE RateTest (mid_item_code int, mid_eancode varchar(50), mid_max_rate decimal(12,2), mid_mrp decimal(12,2))

@@ -93,7 +93,7 @@ Public Class AdminTests
     <Fact>
     Public Sub CategoryConversionOpensEightLedgersAndTheCategory()
         Ui.Run(Sub()
-                   Exec("MAIN", "delete from Inventory", "delete from TaxMaster", "delete from Category", "delete from Customer where CusName like '%: GOLDVAT5 A/C'",
+                   Exec("MAIN", "delete from Inventory", "delete from TaxMaster", "delete from Category where CategoryCode='SSSS0'", "delete from Customer where CusName like '%: GOLDVAT5 A/C'",
                         "insert into TaxMaster values ('VAT5',5)",
                         "insert into Inventory (InventoryCode,description,CategoryCode,Tax) values (7401,'RING','GOLD','VAT5')")
                    Convert(OpenConversion(), "CATEGORIES AND LEDGERS")
@@ -285,7 +285,7 @@ Public Class AdminTests
                        SendKey(F.Msf, Keys.P Or Keys.Control)
                        Inputs.Enqueue(Xls) : SendKey(F.Msf, Keys.F4)
                        Assert.Contains("BILL2-20261", IO.File.ReadAllText(Xls))
-                       Printed(Since, "", "SALES SUMMARY [CITY BRANCH]")
+                       Printed(Since, "Untitled", "SALES SUMMARY [CITY BRANCH]")
                        Inputs.Enqueue("100") : SendKey(F.Msf, Keys.F11)
                        Assert.Contains("FINISHED", Messages)
                        Assert.Equal("100 BYR01 101", Scalar("TRAN", "select cast(RecIssNo as varchar)+' '+CashCounterCode from Sales where BillNo='BILL1-20261'") & " " & Scalar("TRAN", "select RecIssNo from Collection where BillNo='BILL2-20261'"))
@@ -374,7 +374,7 @@ Public Class AdminTests
                    SendKey(F.MsfReport, Keys.P Or Keys.Control)
                    Inputs.Enqueue(Xls) : SendKey(F.MsfReport, Keys.F4)
                    Assert.Contains("NORTH STREET", IO.File.ReadAllText(Xls))
-                   Printed(Since, "", "AREA LINE MASTER as on")
+                   Printed(Since, "Untitled", "AREA LINE MASTER as on")
                End Sub)
     End Sub
 
@@ -442,7 +442,7 @@ Public Class AdminTests
                    SendKey(F.MsfReport, Keys.P Or Keys.Control)
                    Inputs.Enqueue(Xls) : SendKey(F.MsfReport, Keys.F4)
                    Assert.Contains("TN01AB1234", IO.File.ReadAllText(Xls))
-                   Printed(Since, "", "WEIGHT TRANSFER FROM")
+                   Printed(Since, "Untitled", "WEIGHT TRANSFER FROM")
                End Sub)
     End Sub
 
@@ -477,7 +477,7 @@ Public Class AdminTests
                    Dim Comp As String = compcode
                    compcode = "SRRB0"
                    Try
-                       Exec("MAIN", "delete from SubProduct where SubCode in (7002,7003)", "insert into SubProduct (SubCode,SubProName) values (7003,'CHAIN')")
+                       Exec("MAIN", "delete from SubProduct where SubCode in (7002,7003) or SubProName in ('RING','CHAIN')", "insert into SubProduct (SubCode,SubProName) values (7003,'CHAIN')")
                        Dim Code = Scalar("MAIN", "select cuscode from Code")
                        Ui.OpenFromMenu("MnuExcel")
                        Dim F = Forms.FrmExcel

@@ -138,6 +138,7 @@ Public Class BarcodeTests
     <Fact>
     Public Sub ClosingBarcodePrintClearsItsFlag()
         Ui.Run(Sub()
+                   For Each C In Forms.MainForm.MdiChildren : C.WindowState = FormWindowState.Minimized : Next ' other tests' forms
                    Ui.OpenFromMenu("MnuBarcodePrint")
                    Forms.FrmBarcodePrint.SkTimer.Enabled = False
                    Assert.True(VFrmBarcodePrint)
@@ -149,7 +150,7 @@ Public Class BarcodeTests
     ' Counter 92 > product 92 > item 9201, size 92, smith 92, range 92 (1 to 2 g); the rules' list opened as Add does.
     Private Function DiscountForm() As FrmDiscountMaster
         Exec("MAIN", "delete from DiscMaster where SubCode=9201; delete from PCounter where PCounterCode=92; delete from Product where ProCode=92; delete from SubProduct where SubCode=9201; delete from SizeMaster where SizeCode=92; delete from Customer where CusCode=92; delete from RangeMaster where RangeValue=92")
-        Exec("MAIN", "insert into PCounter (PCounterCode,PCounter,Active) values (92,'COUNTER T','Y'); insert into Product (ProCode,ProName,PCounterCode,StockGroupCode,Active) values (92,'BANGLES',92,0,'Y')")
+        Exec("MAIN", "insert into PCounter (PCounterCode,PCounter,CounterCode,Counter,Active) values (92,'COUNTER T',92,'COUNTER T','Y'); insert into Product (ProCode,ProName,PCounterCode,StockGroupCode,Active) values (92,'BANGLES',92,0,'Y')")
         Exec("MAIN", "insert into SubProduct (SubCode,ProCode,SubProName,Active) values (9201,92,'KADA BANGLE','Y'); insert into SizeMaster (SizeCode,SizeName,SizeValue,Active) values (92,'SIZE 2.4',2.4,'Y')")
         Exec("MAIN", "insert into Customer (CusCode,CusName,Category) values (92,'TEST SMITH','GOLD SMITH'); insert into RangeMaster values (92,1,2,'Y')")
         Ui.OpenFromMenu("MnuDiscountMaster")
@@ -267,7 +268,7 @@ Public Class BarcodeTests
 
     ' The list's rows of the customers above: "B/W name date".
     Private Function Listed(ByVal F As reportform) As String
-        Return String.Join(", ", F.LstAll.Items.Cast(Of ListViewItem).Where(Function(I) I.SubItems(12).Text Like "930?").Select(Function(I) I.SubItems(14).Text & " " & I.SubItems(1).Text & " " & I.SubItems(7).Text))
+        Return String.Join(", ", F.LstAll.Items.Cast(Of ListViewItem).Where(Function(I) Val(I.SubItems(12).Text) Like "930?").Select(Function(I) I.SubItems(14).Text & " " & I.SubItems(1).Text & " " & I.SubItems(7).Text))
     End Function
 
     <Fact>
@@ -328,7 +329,7 @@ Public Class BarcodeTests
                    Try
                        SKCurDir = Scratch()
                        Dim F = Greetings(13)
-                       For Each I As ListViewItem In F.LstAll.Items : I.Checked = I.SubItems(12).Text Like "930?" : Next
+                       For Each I As ListViewItem In F.LstAll.Items : I.Checked = Val(I.SubItems(12).Text) Like "930?" : Next
                        SendKey(F.LstAll, Keys.S)
                        Assert.True(F.PanelStickerPrint.Visible)
                        Dim Since = Date.Now
@@ -385,7 +386,7 @@ Public Class BarcodeTests
                    Assert.True(F.Frame2.Visible) : Assert.Equal("ALL", F.LstName.Items(0).Text)
                    F.LstName.Items.Cast(Of ListViewItem).First(Function(I) I.Text = "TESTCITY93").Focused = True
                    SendKey(F.LstName, Keys.Enter)
-                   Assert.Equal({"KUMAR 9302 9300000002", "MEENA 9301 9300000001"}, F.LstAll.Items.Cast(Of ListViewItem).Select(Function(I) I.SubItems(1).Text & " " & I.SubItems(12).Text & " " & I.SubItems(9).Text))
+                   Assert.Equal({"KUMAR 9302 9300000002", "MEENA 9301 9300000001"}, F.LstAll.Items.Cast(Of ListViewItem).Select(Function(I) I.SubItems(1).Text & " " & Val(I.SubItems(12).Text) & " " & I.SubItems(9).Text))
                    F.LstName.Items(0).Focused = True
                    SendKey(F.LstName, Keys.Enter)
                    Assert.Equal(CInt(Scalar("MAIN", "select count(*) from Customer where isnull(de,'')<>'Y'")), F.LstAll.Items.Count)

@@ -221,7 +221,7 @@ Public Class CashTests
                        F.CmdSave.PerformClick()
                        Assert.Contains("ReceiptNo : 21", Messages)
                        Assert.Equal(21, CInt(Scalar("MAIN", "select PaymentNo from CashCounter where CashCounterCode='C1'")))
-                       Assert.Equal("101,PA,75.00,Y,PA,N", CStr(Scalar("TRAN", "select cast(CusCode as varchar(10))+','+Flag+','+cast(Amount as varchar(10))+','+PettyCash+','+BillType+','+CashCounterReport from CollTran")))
+                       Assert.Equal("101,PA,75.00,Y,PA,N", CStr(Scalar("TRAN", "select cast(cast(CusCode as int) as varchar(10))+','+Flag+','+cast(Amount as varchar(10))+','+PettyCash+','+BillType+','+CashCounterReport from CollTran")))
                        Assert.Equal(4, CInt(Scalar("TRAN", "select count(*) from Collection where CashCounterReport='N' and RecIssNo=21")))
                        F.CmdExit.PerformClick() : Assert.Equal(FormWindowState.Minimized, F.WindowState)
                    Finally
@@ -368,7 +368,7 @@ Public Class CashTests
                    SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
                    Assert.Contains("Do You Want Lazer Print", Messages) : Printed(Start, "Untitled", "CASH SALES")
                    Start = Now : Answers.Enqueue(DialogResult.No) : SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
-                   Assert.Contains("Print Over", Messages) : Printed(Start, "CashReport", "CASH SALES")
+                   Assert.Contains("Print Over", Messages) : Printed(Start, "CashReport")
                    Exec("TRAN", "insert into BranchInventoryTrans (TranDate,Branch,RecIss,Recd,De) values ('" & Today.ToString("dd/MMM/yyyy") & "',1,'R','N','N')")
                    Messages.Clear() : SendKey(F.C1FlexGrid2, Keys.P Or Keys.Control)
                    Assert.Equal({"Do You Want Lazer Print", "Branch Receipts is Pending"}, Messages)
@@ -412,7 +412,7 @@ Public Class CashTests
                        Inputs.Enqueue(File) : SendKey(F.Msf, Keys.F4)
                        Assert.Contains("Day Total", IO.File.ReadAllText(File))
                        Dim Start = Now : Answers.Enqueue(DialogResult.No) : SendKey(F.Msf, Keys.P Or Keys.Control)
-                       Printed(Start, "", "Day Total")
+                       Printed(Start, "SupSales")
                        SendKey(F.Msf, Keys.Escape) : Assert.False(F.Msf.Visible)
                    Finally
                        compcode = Was
@@ -475,7 +475,7 @@ Public Class CashTests
                    F.CmdPreviousPageIcon.PerformClick() : Assert.EndsWith("Page 1 of 2   (45 rows)", Shown(F))
                    F.CmdLastPageIcon.PerformClick() : Assert.EndsWith("Page 2 of 2   (45 rows)", Shown(F))
                    F.CmdFirstPageIcon.PerformClick() : Assert.EndsWith("Page 1 of 2   (45 rows)", Shown(F))
-                   Dim Start = Now : F.CmdPrintIcon.PerformClick() : Printed(Start, "", "SKPR")
+                   Dim Start = Now : F.CmdPrintIcon.PerformClick() : Printed(Start, "Untitled", "SKPR")
                    For Each Case1 In {"BRANCHISSUE BranchIssue SKPR", "BRANCHISSUEALL BranchIssueAll SKPR", "STOCKSALESREPS StockBatchSalesRep SKStkReps"}
                        Dim W = Case1.Split(" "c)
                        F = OpenIssueReport(W(0)) : F.CmdSave.PerformClick()

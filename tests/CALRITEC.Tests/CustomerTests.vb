@@ -18,6 +18,11 @@ Public Class CustomerTests
         Exec("MAIN", "insert into CustomerDetails(CusCode,Person,PersonName,DateOfBirth,WeddingDate,De) values(" & Code & ",'PERSON','" & Name & "','1980-05-17','2005-02-03','N')")
     End Sub
 
+    ' The code of a list item "Name`Code" (customer codes come as decimals: 9151.00000).
+    Private Shared Function CodeOf(ByVal Item As String) As Double
+        Return Val(Mid(Item, InStr(Item, "`") + 1))
+    End Function
+
     ' Picks the list row of the customer and presses Enter on it, as the search list is used.
     Private Shared Sub PickFromList(ByVal List As ListView, ByVal Code As Integer)
         List.Items.Cast(Of ListViewItem).First(Function(I) Val(I.SubItems(6).Text) = Code).Selected = True
@@ -141,7 +146,7 @@ Public Class CustomerTests
                    F.CboCity.Text = "MADURAI" : SendKey(F.CboCity, Keys.Enter) : Assert.Equal("MADURAI DT", F.CboDistrict.Text)
                    AddCustomer(9151, "AGENT SELVAM", "9811100051") : Exec("MAIN", "update Customer set Category='AGENT', District='THENI', Taluca='BODI' where CusCode=9151")
                    Exec("MAIN", "insert into AreaMaster(AreaCode,AreaName,Active) values(7,'WEST ZONE','Y')")
-                   SendKey(F.cboAgent, Keys.F1) : Assert.Contains(F.cboAgent.Items.Cast(Of String), Function(I) I.StartsWith("AGENT SELVAM") And I.EndsWith("`9151"))
+                   SendKey(F.cboAgent, Keys.F1) : Assert.Contains(F.cboAgent.Items.Cast(Of String), Function(I) I.StartsWith("AGENT SELVAM") And CodeOf(I) = 9151)
                    SendKey(F.CboAreaMaster, Keys.F1) : Assert.Contains(F.CboAreaMaster.Items.Cast(Of String), Function(I) I.EndsWith("`7"))
                    SendKey(F.CboDistrict, Keys.F1) : Assert.Contains("THENI", F.CboDistrict.Items.Cast(Of String)) : Assert.Contains("MADURAI DT", F.CboDistrict.Items.Cast(Of String))
                    SendKey(F.CboTaluca, Keys.F1) : Assert.Contains("BODI", F.CboTaluca.Items.Cast(Of String))
@@ -178,7 +183,7 @@ Public Class CustomerTests
                    Try
                        ReturnSet = "CUSTCARDMASTER"
                        F.TxtCellNo.Text = "9811100071" : F.TxtName.Text = "CALLED CUSTOMER" : F.CmdSave.Enabled = True : F.CmdSave.PerformClick()
-                       Assert.Equal(CStr(Scalar("MAIN", "select cuscode from Customer where cusname='CALLED CUSTOMER'")), ReturnText)
+                       Assert.Equal(CStr(Val(Scalar("MAIN", "select cuscode from Customer where cusname='CALLED CUSTOMER'"))), ReturnText)
                    Finally
                        ReturnSet = ""
                    End Try
@@ -325,7 +330,7 @@ Public Class CustomerTests
     End Function
 
     Private Shared Sub Pick(ByVal Cbo As ComboBox, ByVal Code As Integer)
-        Cbo.Text = Cbo.Items.Cast(Of String).First(Function(I) I.EndsWith("`" & Code))
+        Cbo.Text = Cbo.Items.Cast(Of String).First(Function(I) CodeOf(I) = Code)
         SendKey(Cbo, Keys.Enter)
     End Sub
 
@@ -336,7 +341,7 @@ Public Class CustomerTests
                        AddCustomer(Code, "CARDHOLDER " & Code, "98555" & Code)
                    Next
                    Exec("TRAN", "insert into CustomerPoints(CusCode,CustAgent,RecIss,Amount) values(9301,'C','R',100),(9302,'C','R',50),(9302,'C','I',50),(9303,'A','R',80),(9304,'C','R',10)")
-                   Dim F = Card(), Listed = F.CmbParty.Items.Cast(Of String).Select(Function(I) Val(Mid(I, InStr(I, "`") + 1))).ToList
+                   Dim F = Card(), Listed = F.CmbParty.Items.Cast(Of String).Select(AddressOf CodeOf).ToList
                    Assert.Contains(9301.0, Listed) : Assert.DoesNotContain(9302.0, Listed) : Assert.DoesNotContain(9303.0, Listed)
                    Pick(F.CmbParty, 9301)
                    Assert.Equal("CARDHOLDER 9301", F.LstName.Columns(0).Text) : Assert.True(F.TxtCardNo.Enabled)
@@ -362,13 +367,17 @@ Public Class CustomerTests
     Public Sub CardBranchChoiceAndRefusedEntries()
         Ui.Run(Sub()
                    Exec("MAIN", "delete from Branch where BranchCode=2 insert into Branch(BranchCode,Branch,Active) values(2,'AAA SECOND','Y')")
-                   Dim F = Card(), Cards = Scalar("MAIN", "select count(*) from CustCard")
-                   Assert.Equal({"MAIN BRANCH"}, F.CboBranch.Items.Cast(Of String).Select(Function(I) Trim(Split(I, "`")(0))))
-                   SendKey(F.CboBranch, Keys.F1)
-                   Assert.Equal({"MAIN BRANCH", "AAA SECOND"}, F.CboBranch.Items.Cast(Of String).Select(Function(I) Trim(Split(I, "`")(0))))
-                   F.CmbParty.Text = "NOBODY" : SendKey(F.CmbParty, Keys.Enter) : Assert.Contains("Party Name Invalid", Messages)
-                   F.TxtIssueQty.Text = "1" : Answers.Enqueue(DialogResult.No) : SendKey(F.TxtIssueQty, Keys.Enter)
-                   Assert.Equal(Cards, Scalar("MAIN", "select count(*) from CustCard"))
+                   Try
+                       Dim F = Card(), Cards = Scalar("MAIN", "select count(*) from CustCard")
+                       Assert.Equal({"MAIN BRANCH"}, F.CboBranch.Items.Cast(Of String).Select(Function(I) Trim(Split(I, "`")(0))))
+                       SendKey(F.CboBranch, Keys.F1)
+                       Assert.Equal({"MAIN BRANCH", "AAA SECOND"}, F.CboBranch.Items.Cast(Of String).Select(Function(I) Trim(Split(I, "`")(0))))
+                       F.CmbParty.Text = "NOBODY" : SendKey(F.CmbParty, Keys.Enter) : Assert.Contains("Party Name Invalid", Messages)
+                       F.TxtIssueQty.Text = "1" : Answers.Enqueue(DialogResult.No) : SendKey(F.TxtIssueQty, Keys.Enter)
+                       Assert.Equal(Cards, Scalar("MAIN", "select count(*) from CustCard"))
+                   Finally
+                       Exec("MAIN", "delete from Branch where BranchCode=2") ' the other forms list the branches
+                   End Try
                End Sub)
     End Sub
 
@@ -387,7 +396,7 @@ Public Class CustomerTests
                    Dim F = Remarks()
                    Assert.Equal(Today, F.DtpTranDate.Value.Date) : SendKey(F.CboBranch, Keys.Enter)
                    F.ChkBillDate.Checked = True : F.DtpFrBillDate.Value = #6/9/2026# : F.DtpToBillDate.Value = #6/11/2026# : SendKey(F.DtpToBillDate, Keys.Enter)
-                   Assert.Contains(F.CmbParty.Items.Cast(Of String), Function(I) I.EndsWith("`9401"))
+                   Assert.Contains(F.CmbParty.Items.Cast(Of String), Function(I) CodeOf(I) = 9401)
                    Pick(F.CmbParty, 9401) : Assert.Equal("9866600001", F.TxtCell.Text) : Assert.Equal("REMARKER", F.LstName.Columns(0).Text)
                    F.DtpTranDate.Value = #6/12/2026# : F.TxtBillNo.Text = "B77" : F.DtpBillDate.Value = #6/10/2026# : F.TxtRemarks.Text = "WANTS LIGHTER CHAIN" : SendKey(F.TxtRemarks, Keys.Enter)
                    Dim Code = Scalar("TRAN", "select EntryCode from CustomerSuggestion where Remarks='WANTS LIGHTER CHAIN'")

@@ -65,12 +65,16 @@ Public Class ItemTests
         Ui.Run(Sub()
                    Exec("MAIN", "insert into Project values (7,'RETAIL','Y')")
                    Dim F = OpenItems()
-                   AddChain(F, "GOLD RING PLAIN", "HSN7113", "NOS")
+                   Try
+                       AddChain(F, "GOLD RING PLAIN", "HSN7113", "NOS")
+                   Finally
+                       Exec("MAIN", "delete from Project where ProjectCode=7") ' the other forms expect the one project
+                   End Try
                    Dim Code = Val(Scalar("MAIN", "select SubCode from SubProduct where SubProName='GOLD RING PLAIN'") & "")
                    Assert.Contains("SubCode = " & Code, Messages)
                    Assert.Equal("HSN7113|GEN|NOS|4|2.5|" & Code & "|GOLD RING", Scalar("MAIN", "select P.ProName+'|'+S.Category+'|'+S.Unit+'|'+cast(S.SOrder as varchar)+'|'+cast(cast(S.DefaultWeight as float) as varchar)+'|'+S.EanCode+'|'+S.SubShName from SubProduct S join Product P on P.ProCode=S.ProCode where S.SubCode=" & Code))
                    Assert.Equal(Code, Val(Scalar("MAIN", "select SubCode from Code") & ""))
-                   Assert.Equal("7|Y", Scalar("MAIN", "select cast(ProjectCode as varchar)+'|'+L.Active from LinkProduct L join Product P on P.ProCode=L.ProCode where P.ProName='HSN7113' and L.ProjectCode=7"))
+                   Assert.Equal("7|Y", Scalar("MAIN", "select cast(L.ProjectCode as varchar)+'|'+L.Active from LinkProduct L join Product P on P.ProCode=L.ProCode where P.ProName='HSN7113' and L.ProjectCode=7"))
                    Assert.Equal(1, Val(Scalar("MAIN", "select count(*) from UOMMaster where UOM='NOS'") & ""))
                    Assert.Equal("", F.TxtSubProName.Text)
                End Sub)
@@ -412,9 +416,17 @@ Public Class ItemTests
         Dim F = OpenHm()
         F.CmdAdd.PerformClick()
         SendKey(F.LstProduct, Keys.F1) : Tick(F.LstProduct, P) : SendKey(F.LstProduct, Keys.Enter)
-        Tick(F.LstSubProduct, P) : SendKey(F.LstSubProduct, Keys.Enter)
+        Tick(F.LstSubProduct, P) : SendKey(F.LstSubProduct, Keys.Enter) : AllLists(F)
         Return F
     End Function
+
+    ''' <summary>The chain ticks ALL in the size, branch and tag lists holding one entry; with more (other tests'
+    ''' masters) it waits on the list, and the user ticks ALL.</summary>
+    Private Shared Sub AllLists(ByVal F As FrmHmchargesMinMax)
+        For Each L In {F.LstSize, F.LstBranch, F.LstTagType}
+            If L.Items.Count > 2 Then L.SetItemChecked(0, True) : SendKey(L, Keys.Enter)
+        Next
+    End Sub
 
     ''' <summary>Types a slab into the Enter chain, from the weights down to the hallmark maximum that saves it.</summary>
     Private Shared Sub SlabChain(ByVal F As FrmHmchargesMinMax, ParamArray V As String())
@@ -432,7 +444,7 @@ Public Class ItemTests
                    Dim F = OpenHm()
                    Assert.Equal("CUSTOMER Wastage / Making Charges / HallMarkCharges", F.LblTrans.Text)
                    Assert.Equal("ALL BRANCH", F.LstBranch.Items(0)) : Assert.Matches("^MAIN BRANCH +`1$", F.LstBranch.Items(1).ToString)
-                   Assert.Matches("^FIXWASTAGE +`1$", F.LstParty.Items(1).ToString)
+                   Assert.Matches("^FIXWASTAGE +`1(\.0*)?$", F.LstParty.Items(1).ToString)
                    Assert.Equal("%", F.CboHm.Text)
                End Sub)
     End Sub
@@ -448,7 +460,7 @@ Public Class ItemTests
                    SendKey(F.LstProduct, Keys.F1) : Tick(F.LstProduct, P) : SendKey(F.LstProduct, Keys.Enter)
                    Assert.Equal(3, F.LstSubProduct.Items.Count)
                    Assert.Equal("FIXWASTAGE|HM ITEM B|0.500|7.000", String.Join("|", F.LstAdd.Items(0).SubItems(1).Text, F.LstAdd.Items(0).SubItems(2).Text, F.LstAdd.Items(0).SubItems(6).Text, F.LstAdd.Items(0).SubItems(24).Text))
-                   Tick(F.LstSubProduct, P) : SendKey(F.LstSubProduct, Keys.Enter)
+                   Tick(F.LstSubProduct, P) : SendKey(F.LstSubProduct, Keys.Enter) : AllLists(F)
                    Assert.Equal(0, F.LstAdd.Items.Count)
                    Assert.True(F.LstSize.GetItemChecked(0) And F.LstBranch.GetItemChecked(0) And F.LstTagType.GetItemChecked(0))
                    Assert.Equal("ALL", F.ListTagType.Items(0).Text)

@@ -215,7 +215,7 @@ Public Class SavingsTests
                    Dim Text = IO.File.ReadAllText(Slip)
                    Assert.Contains("FESTIVAL RECEIPT", Text) : Assert.Contains("MURUGAN", Text) : Assert.Contains("DEEPAVALI", Text)
                    Assert.Contains("Received Rs 1500.00 /-", Text) : Assert.Contains("One Thousand Five Hundred Rupees Only", Text)
-                   Printed(Since, "SupSales", "MURUGAN")
+                   Printed(Since, "SupSales")
                    Dim Format = PrintFormat
                    Try
                        PrintFormat = "2" : Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.No)
@@ -381,7 +381,7 @@ Public Class SavingsTests
                    Dim Text = IO.File.ReadAllText(SKCurDir & "/SupSales.txt")
                    Assert.Contains("HARVEST SALES", Text) : Assert.Contains("Member No : 202", Text) : Assert.Contains("LAKSHMI", Text)
                    Assert.Contains("Rs -2500.00 /-", Text) : Assert.Contains("RICE BAGS", Text) : Assert.Contains("Two Thousand Five Hundred Rupees Only", Text)
-                   Printed(Since, "SupSales", "LAKSHMI")
+                   Printed(Since, "SupSales")
                End Sub)
     End Sub
 

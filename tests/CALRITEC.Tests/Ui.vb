@@ -57,6 +57,8 @@ Public Module Ui
                      End Try
                  End Sub)
         Done.Wait()
+        ' Finalizers (fonts among them) run now, while the UI thread is idle: libgdiplus frees fonts unsafely across threads.
+        GC.Collect() : GC.WaitForPendingFinalizers()
         If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
     End Sub
 

@@ -4,6 +4,9 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+# A large nursery: few collections during a test, so finalizers (fonts, regions) run mostly between tests, when the
+# UI thread is idle (libgdiplus frees them unsafely alongside drawing: "double free" aborts).
+export MONO_GC_PARAMS=nursery-size=128m
 dotnet build stubs/SqlServer -c Release -v q -nologo
 dotnet build stubs/Weighbridge -c Release -v q -nologo
 dotnet build stubs/SmtpServer -c Release -v q -nologo

@@ -415,7 +415,7 @@ Public Class CashTests
                        Printed(Start, "SupSales")
                        SendKey(F.Msf, Keys.Escape) : Assert.False(F.Msf.Visible)
                    Finally
-                       compcode = Was
+                       compcode = Was : Forms.FrmCashCounterReportS.Close() ' opened as FRESH's
                    End Try
                End Sub)
     End Sub

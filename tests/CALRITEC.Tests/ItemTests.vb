@@ -112,7 +112,7 @@ Public Class ItemTests
                    For Each Stmt In Scripts.Concat({"create table Branch (BranchCode int, Branch varchar(50), Active char(1))", "insert into Branch values (1,'MAIN BRANCH','Y')", "insert into Code (SubCode) values (" & Code - 1 & ")", "insert into Category (CategoryCode,CategoryName,Tax,Active) values ('GEN','GENERAL',0,'Y')"})
                        HoQ(Stmt)
                    Next
-                   Dim OldHo = HeadMainStr
+                   Dim OldHo = HeadMainStr, WasHo = HeadOffice
                    Try
                        If VFrmItemMaster Then Forms.FrmItemNameG.Close()
                        HeadOffice = False : HeadMainStr = Ho
@@ -128,7 +128,7 @@ Public Class ItemTests
                        Assert.Equal(Code & "|1", Scalar("MAIN", Both & "'BRANCH ITEM 2'"))
                    Finally
                        Forms.FrmItemNameG.Close()
-                       HeadOffice = True : HeadMainStr = OldHo : HeadMainCon.Close() : HeadMainCon.ConnectionString = OldHo
+                       HeadOffice = WasHo : HeadMainStr = OldHo : HeadMainCon.Close() : HeadMainCon.ConnectionString = OldHo
                    End Try
                End Sub)
     End Sub
@@ -331,7 +331,7 @@ Public Class ItemTests
                        Assert.Contains("Head Office Not Set", Messages)
                        Assert.Equal(0, F.CboCategory.Items.Count)
                    Finally
-                       Forms.FrmItemNameG.Close() : HeadMainStr = Old : HeadMainCon.ConnectionString = Old
+                       Forms.FrmItemNameG.Close() : HeadMainStr = Old : HeadMainCon.Close() : HeadMainCon.ConnectionString = Old
                    End Try
                End Sub)
     End Sub
@@ -428,8 +428,14 @@ Public Class ItemTests
         Next
     End Sub
 
-    ''' <summary>Types a slab into the Enter chain, from the weights down to the hallmark maximum that saves it.</summary>
+    ''' <summary>Types a slab into the Enter chain, from the weights down to the hallmark maximum that saves it: one row,
+    ''' as the user keeps a single entry in each list that holds other tests' masters (the main branch, the first size
+    ''' and tag type).</summary>
     Private Shared Sub SlabChain(ByVal F As FrmHmchargesMinMax, ParamArray V As String())
+        For Each L In {F.LstSize, F.LstBranch, F.LstTagType}.Where(Function(X) X.Items.Count > 1)
+            Dim Keep = If(L Is F.LstBranch, Enumerable.Range(1, L.Items.Count - 1).First(Function(I) L.Items(I).ToString.EndsWith("`1")), 1)
+            For I = 0 To L.Items.Count - 1 : L.SetItemChecked(I, I = Keep) : Next
+        Next
         Dim Boxes = {F.TxtFrWt, F.TxtToWt, F.TxtWasPerMin, F.TxtWasPer, F.TxtMcPerMin, F.TxtMCper, F.TxtHMPerMin, F.TxtHMper}
         For I = 0 To V.Length - 1
             Boxes(I).Text = V(I) : SendKey(Boxes(I), Keys.Enter)

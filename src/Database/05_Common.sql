@@ -19,7 +19,7 @@ CREATE TABLE CustomerDetails (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode decimal
   PersonName varchar(100), DateOfBirth datetime, WeddingDate datetime, Occupation varchar(50), Profile varchar(30), BloodGroup varchar(10),
   Branch int, Updated datetime, UpStaff int, UpTime varchar(10), Edi char(1), De char(1), Transfered varchar(10), BckUp varchar(10),
   DeDated datetime, DeTime varchar(10), DeStaff int)
--- The counters: one row.
+-- The counters: one row (customer 1 is seeded below).
 CREATE TABLE Code (CusCode decimal(20,5), CustCardNo int, SubCode int)
 CREATE TABLE CashCounter (CashCounterCode varchar(20) NOT NULL PRIMARY KEY, CashCounter varchar(100), Active char(1), Node_Id varchar(20),
   BranchCode int, PaymentNo numeric(18,0))
@@ -63,7 +63,7 @@ CREATE TABLE PCounter (Rno int IDENTITY(1,1), CounterCode int, Counter varchar(5
 CREATE TABLE TagType (Rno int IDENTITY(1,1), TagTypeCode int, Type varchar(100), Active char(1), updated datetime, uptime varchar(10), upstaff varchar(50))
 CREATE TABLE SizeMaster (SizeCode int, SizeName varchar(50), SizeValue decimal(10,2), Active char(1))
 GO
-INSERT INTO Code (CusCode, CustCardNo, SubCode) VALUES (0, 0, 0)
+INSERT INTO Code (CusCode, CustCardNo, SubCode) VALUES (1, 0, 0)
 INSERT INTO CashCounter (CashCounterCode, CashCounter, Active, Node_Id, BranchCode, PaymentNo) VALUES ('C1', 'COUNTER 1', 'Y', '1', 1, 0)
 INSERT INTO Project (ProjectCode, ProjectName, Active) VALUES (1, 'GENERAL', 'Y')
 INSERT INTO Scheme (SchemeCode, SchemeName, RecptNo, Active) VALUES (10, 'MONTHLY SAVINGS', 0, 'Y')

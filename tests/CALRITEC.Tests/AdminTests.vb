@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>The admin forms: conversions, pruning bills, spreadsheet imports, collection lines, the
 ''' weighbridge and Form3, each opened from MainForm's menu.</summary>
 Public Class AdminTests

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>The customer forms: the customer master, birth and wedding dates, loyalty cards and remarks.</summary>
 Public Class CustomerTests
     ' The customer master from the menu, started afresh (Add).

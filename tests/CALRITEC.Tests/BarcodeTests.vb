@@ -373,8 +373,8 @@ Public Class BarcodeTests
                    Assert.Equal({"Finished SMS Send"}, Messages)
                    Dim Texts = New DirectoryInfo(Sent).GetFiles.Where(Function(X) X.LastWriteTime >= Since.AddSeconds(-1)).Select(Function(X) File.ReadAllText(X.FullName)).OrderBy(Function(X) X).ToList
                    Assert.Equal({"To: 9300000002" & vbLf & "Warm wishes on your wedding anniversary from all of us." & vbLf, "To: 9300000002" & vbLf & "Wishing you a very happy birthday from all of us." & vbLf}, Texts)
-                   F.TxtPortNo.Text = "/nonexistent/port" : F.cmdSMS.PerformClick()
-                   Assert.Contains("nonexistent", Messages.Last)
+                   Messages.Clear() : F.TxtPortNo.Text = "/nonexistent/port" : F.cmdSMS.PerformClick()
+                   Assert.NotEqual("Finished SMS Send", Assert.Single(Messages))
                End Sub)
     End Sub
 

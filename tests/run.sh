@@ -27,5 +27,6 @@ sms=$!
 trap 'kill $server $weighbridge $mail 2>/dev/null; kill -- -$sms 2>/dev/null || true' EXIT
 for i in $(seq 1 100); do grep -q listening "$log" 2>/dev/null && break; sleep 0.2; done
 grep -q listening "$log" || { cat "$log"; exit 1; }
-xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe \
+nuget=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: *//')
+xvfb-run -a mono "$nuget"xunit.runner.console/2.9.3/tools/net472/xunit.console.exe \
   tests/CALRITEC.Tests/bin/Debug/net48/CALRITEC.Tests.dll -noshadow "$@"

@@ -244,6 +244,7 @@ Partial Public Class FrmConversion
     Dim RsCus As SqlDataReader
     Dim Rs As SqlDataReader
     Dim ConversionData As Boolean
+    Friend upstaff As String
 
     Dim StrCuscode As Double
     Dim SmsDatabase As String

@@ -19,7 +19,6 @@ Public Module conset
     Public DefaultBranch As Double, DefaultBranchName As String, SeleProjectCode As Double
     Public BranchIssueFilter, ProductionReportFilter, ServerDateString As String
     Public ServerDate, FrDate, ToDate As Date
-    Public upstaff As String
 
     ' Shared SQL builders and scratch values; every use assigns them first.
     Public StrColumn, StrInsert, PStrColumn, PStrInsert, StrCompID, ap As String

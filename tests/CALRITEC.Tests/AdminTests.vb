@@ -31,7 +31,7 @@ Public Class AdminTests
         Ui.Run(Sub()
                    Dim F = OpenConversion()
                    Assert.True(F.cmdStart.Enabled)
-                   Assert.Equal("90", upstaff)
+                   Assert.Equal("90", F.upstaff)
                    For Each K In {Keys.X, Keys.Y, Keys.Enter}
                        SendKey(F.TxtOper_Pass, K)
                    Next

@@ -4,6 +4,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
+mkdir -p "$HOME/Desktop"   # where Mono's file dialogs start; they refuse to open without it
 dotnet build stubs/SqlServer -c Release -v q -nologo
 dotnet build src -v q -nologo
 dotnet build stubs/Weighbridge -c Release -v q -nologo

@@ -4,6 +4,7 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+mkdir -p "$HOME/Desktop"   # where Mono's file dialogs start; they refuse to open without it
 # A large nursery: few collections during a test, so finalizers (fonts, regions) run mostly between tests, when the
 # UI thread is idle (libgdiplus frees them unsafely alongside drawing: "double free" aborts).
 export MONO_GC_PARAMS=nursery-size=128m

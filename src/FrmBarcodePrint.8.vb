@@ -3,18 +3,12 @@
 Imports System.Data.SqlClient
 Partial Public Class FrmBarcodePrint
 
-    Private Sub TxtSearch_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtSearch.Leave
+    Private Sub Field_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtSearch.Leave, CmbSubProduct.Leave, TxtMRP.Leave, TxtBarTagNo.Leave
         BackColorSk(sender, 0)
     End Sub
 
-    Private Sub TxtSearch_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtSearch.SelectedIndexChanged
-    End Sub
-
-    Private Sub CmbSubProduct_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbSubProduct.Leave
-        BackColorSk(sender, 0)
-    End Sub
-
-    Private Sub CmbSubProduct_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbSubProduct.SelectedIndexChanged
+    ' Joined, with nothing in the form's code for them to do.
+    Private Sub NoAction(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtSearch.SelectedIndexChanged, CmbSubProduct.SelectedIndexChanged, TxtBarTagNo.TextChanged
     End Sub
 
     Private Sub DtpTranDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DtpTranDate.ValueChanged
@@ -26,10 +20,6 @@ Partial Public Class FrmBarcodePrint
             LblExpDate.Text = "EXP " & Format(DtpExpDate.Value, "dd/MM/yy")
             TxtMRP.Focus()
         End If
-    End Sub
-
-    Private Sub TxtMRP_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMRP.Leave
-        BackColorSk(sender, 0)
     End Sub
 
     Private Sub TxtMRP_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtMRP.TextChanged
@@ -44,13 +34,6 @@ Partial Public Class FrmBarcodePrint
         If e.KeyCode = Keys.Enter Then Button1_Click(Button1, SKClick)
     End Sub
 
-    Private Sub TxtBarTagNo_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtBarTagNo.Leave
-        BackColorSk(sender, 0)
-    End Sub
-
-    Private Sub TxtBarTagNo_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtBarTagNo.TextChanged
-    End Sub
-
     ' The A4 sheet (13 x 5 labels) from label TxtBarTagNo on; the item picked in CmbSubProduct is the record
     ' the per-record layout reads (TxtNo_Tags labels, its active rate and EAN, DtpExpDate when ticked).
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -58,8 +41,7 @@ Partial Public Class FrmBarcodePrint
         Dim Cmd As New SqlCommand("select top 1 @Pcs BarcodePcs,isnull(R.EanCode,S.EanCode) EanCode,S.SubProName,R.SalRate,(select top 1 Type from TagType where TagTypeCode=S.TagType) Brand,@Exp ExpDate from SubProduct S left join RateMaster R on R.SubCode=S.SubCode and isnull(R.Active,'')='Y' where S.SubCode=@SubCode order by R.Rno desc", MainCon)
         Cmd.Parameters.AddWithValue("@Pcs", Val(TxtNo_Tags.Text)) : Cmd.Parameters.AddWithValue("@SubCode", Val(Trim(Mid(CmbSubProduct.Text, InStr(Trim(CmbSubProduct.Text), "`") + 1))))
         Cmd.Parameters.Add("@Exp", SqlDbType.DateTime).Value = IIf(DtpExpDate.Checked, DtpExpDate.Value.Date, DBNull.Value)
-        If MainCon.State <> ConnectionState.Closed Then MainCon.Close()
-        MainCon.Open() : RsBarCode = Cmd.ExecuteReader
+        Reopen(MainCon) : RsBarCode = Cmd.ExecuteReader
         SKPrint.Print()
         RsBarCode.Close()
     End Sub

@@ -68,67 +68,15 @@ Partial Public Class FrmBranchCashTransfer
         e.Handled = True
     End Sub
 
-    Private Sub CboBranch_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboBranch.Enter
+    Private Sub Field_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboBranch.Enter, CboNode.Enter, TxtAmount.Enter, TxtRemarks.Enter
         BackColorSk(sender, 1)
     End Sub
-    Private Sub CboNode_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboNode.Enter
-        BackColorSk(sender, 1)
-    End Sub
-    Private Sub TxtAmount_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtAmount.Enter
-        BackColorSk(sender, 1)
-    End Sub
-    Private Sub TxtRemarks_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtRemarks.Enter
-        BackColorSk(sender, 1)
-    End Sub
-    Private Sub CboBranch_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboBranch.Leave
+
+    Private Sub Field_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboBranch.Leave, CboCashCounter.Leave, CboNode.Leave, CboTranType.Leave, CmbParty.Leave, TxtAmount.Leave, TxtRemarks.Leave, TxtTotal.Leave, cboProject.Leave
         BackColorSk(sender, 0)
     End Sub
-    Private Sub CboCashCounter_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboCashCounter.Leave
-        BackColorSk(sender, 0)
-    End Sub
-    Private Sub CboNode_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboNode.Leave
-        BackColorSk(sender, 0)
-    End Sub
-    Private Sub CboTranType_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboTranType.Leave
-        BackColorSk(sender, 0)
-    End Sub
-    Private Sub CmbParty_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbParty.Leave
-        BackColorSk(sender, 0)
-    End Sub
-    Private Sub TxtAmount_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtAmount.Leave
-        BackColorSk(sender, 0)
-    End Sub
-    Private Sub TxtRemarks_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtRemarks.Leave
-        BackColorSk(sender, 0)
-    End Sub
-    Private Sub TxtTotal_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTotal.Leave
-        BackColorSk(sender, 0)
-    End Sub
-    Private Sub cboProject_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboProject.Leave
-        BackColorSk(sender, 0)
-    End Sub
-    Private Sub CboBranch_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboBranch.SelectedIndexChanged
-    End Sub
-    Private Sub CboCashCounter_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboCashCounter.SelectedIndexChanged
-    End Sub
-    Private Sub CboTranType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboTranType.SelectedIndexChanged
-    End Sub
-    Private Sub cboProject_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboProject.SelectedIndexChanged
-    End Sub
-    Private Sub DtpDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DtpDate.ValueChanged
-    End Sub
-    Private Sub DtpFrDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DtpFrDate.ValueChanged
-    End Sub
-    Private Sub DtpToDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DtpToDate.ValueChanged
-    End Sub
-    Private Sub TxtAmount_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtAmount.TextChanged
-    End Sub
-    Private Sub TxtRemarks_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtRemarks.TextChanged
-    End Sub
-    Private Sub Label4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.Click
-    End Sub
-    Private Sub Label12_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label12.Click
-    End Sub
-    Private Sub cmdMaster_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdMaster.Click
+
+    ' Joined, with nothing in the form's code for them to do.
+    Private Sub NoAction(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboBranch.SelectedIndexChanged, CboCashCounter.SelectedIndexChanged, CboTranType.SelectedIndexChanged, cboProject.SelectedIndexChanged, DtpDate.ValueChanged, DtpFrDate.ValueChanged, DtpToDate.ValueChanged, TxtAmount.TextChanged, TxtRemarks.TextChanged, Label4.Click, Label12.Click, cmdMaster.Click
     End Sub
 End Class

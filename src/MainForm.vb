@@ -32,7 +32,7 @@ Public Class MainForm
 
     ''' <summary>Shows a child form once, guarded by its open flag, and brings it up.</summary>
     Private Sub OpenChild(ByVal Frm As Form, ByRef Flag As Boolean)
-        Picture1.Visible = False : VISIBLES()
+        VISIBLES()
         If Frm.MdiParent Is Nothing Then Frm.MdiParent = Me
         If Flag = False Then Frm.Show()
         Flag = True : Frm.WindowState = FormWindowState.Normal : Frm.Activate()
@@ -40,10 +40,6 @@ Public Class MainForm
 
     Private Sub OpenChild(ByVal Frm As Form)
         OpenChild(Frm, False)
-    End Sub
-
-    Private Sub NotYet(ByVal Item As ToolStripItem)
-        MsgBox(Item.Text & " is not in this build yet", MsgBoxStyle.Information, CompName)
     End Sub
 
     Private Sub Menu_Click(ByVal sender As Object, ByVal e As EventArgs)

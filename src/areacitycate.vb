@@ -3,10 +3,15 @@
 ''' blood groups, family members), on whichever open customer form holds that list.
 ''' </summary>
 Public Module areacitycate
+    ''' <summary>The combo filled with the distinct active values of the Params column.</summary>
+    Friend Function ParamsBox(ByVal Cbo As ComboBox, ByVal Column As String) As ComboBox
+        Return FillComboBoxNormal(Cbo, "select distinct " & Column & " from Params where isnull(" & Column & ",'')<>'' and isnull(Active,'')<>'N' order by " & Column, MainCon, "")
+    End Function
+
     Private Sub Fill(ByVal ComboName As String, ByVal Column As String)
         For Each F As Form In Application.OpenForms
             For Each C As Control In F.Controls.Find(ComboName, True)
-                If TypeOf C Is ComboBox Then FillComboBoxNormal(C, "select distinct " & Column & " from Params where isnull(" & Column & ",'')<>'' and isnull(Active,'')<>'N' order by " & Column, MainCon, "")
+                If TypeOf C Is ComboBox Then ParamsBox(C, Column)
             Next
         Next
     End Sub

@@ -87,8 +87,7 @@ Public Module conset
     Public Function SignIn(ByVal OperName As String, ByVal OperPass As String) As Boolean
         Dim Cmd As New SqlCommand("select Oper_Code,OperName from Operator where OperName=@OperName and OperPass=@OperPass and isnull(de,'')<>'Y' and isnull(Active,'')<>'N'", MainCon)
         Cmd.Parameters.AddWithValue("@OperName", Trim(OperName)) : Cmd.Parameters.AddWithValue("@OperPass", OperPass)
-        If MainCon.State <> ConnectionState.Closed Then MainCon.Close()
-        MainCon.Open()
+        Reopen(MainCon)
         Dim Name As String
         Using Rd As SqlDataReader = Cmd.ExecuteReader
             If Not Rd.Read Then Return False
@@ -98,11 +97,16 @@ Public Module conset
         Return True
     End Function
 
+    ''' <summary>Closes the connection if it is open (a reader left open on it closes with it) and opens it.</summary>
+    Public Sub Reopen(ByVal Con As SqlConnection)
+        If Con.State <> ConnectionState.Closed Then Con.Close()
+        Con.Open()
+    End Sub
+
     ''' <summary>Runs a query on the connection, which it (re)opens first; a reader left open on it is
     ''' closed with it. The connection stays open after the reader closes.</summary>
     Public Function SKDATA(ByVal Sql As String, ByVal Con As SqlConnection) As SqlDataReader
-        If Con.State <> ConnectionState.Closed Then Con.Close()
-        Con.Open()
+        Reopen(Con)
         Dim Cmd As New SqlCommand(Sql, Con)
         Cmd.CommandTimeout = Val(SqlTimeOut)
         Return Cmd.ExecuteReader()
@@ -111,8 +115,7 @@ Public Module conset
     ''' <summary>Runs a statement on the (re)opened connection; False when it fails.</summary>
     Public Function SKCREATE(ByVal Sql As String, ByVal Con As SqlConnection) As Boolean
         Try
-            If Con.State <> ConnectionState.Closed Then Con.Close()
-            Con.Open()
+            Reopen(Con)
             Dim Cmd As New SqlCommand(Sql, Con)
             Cmd.CommandTimeout = Val(SqlTimeOut)
             Cmd.ExecuteNonQuery()
@@ -124,8 +127,7 @@ Public Module conset
 
     ''' <summary>Drops the table from the connection's database if it is there.</summary>
     Public Sub SKCLEAR(ByVal TableName As String, ByVal Con As SqlConnection)
-        If Con.State <> ConnectionState.Closed Then Con.Close()
-        Con.Open()
+        Reopen(Con)
         Dim Cmd As New SqlCommand("select count(*) from sysobjects where name=@Name and xtype='U'", Con)
         Cmd.Parameters.AddWithValue("@Name", Trim(TableName))
         If Val(Cmd.ExecuteScalar & "") > 0 Then
@@ -133,15 +135,20 @@ Public Module conset
         End If
     End Sub
 
+    ''' <summary>The first value of a query with parameters, on a connection of its own to the main database.</summary>
+    Private Function MainScalar(ByVal Sql As String, ByVal ParamArray Params() As SqlParameter) As Object
+        Using Con As New SqlConnection(MainStr)
+            Con.Open()
+            Dim Cmd As New SqlCommand(Sql, Con)
+            Cmd.Parameters.AddRange(Params)
+            Return Cmd.ExecuteScalar()
+        End Using
+    End Function
+
     ''' <summary>One column (ParamLong, ParamText, ParamDouble ...) of a ParamControl row of the main
     ''' database; "" when the row or the value is missing.</summary>
     Public Function SKPARAMCONTROL(ByVal ParamCode As String, ByVal Column As String) As String
-        Using Con As New SqlConnection(MainStr)
-            Con.Open()
-            Dim Cmd As New SqlCommand("select " & Column & " from ParamControl where ParamCode=@ParamCode", Con)
-            Cmd.Parameters.AddWithValue("@ParamCode", ParamCode)
-            Return Cmd.ExecuteScalar() & ""
-        End Using
+        Return MainScalar("select " & Column & " from ParamControl where ParamCode=@ParamCode", New SqlParameter("@ParamCode", ParamCode)) & ""
     End Function
 
     ''' <summary>The table's columns as a comma list, in table order; N=1 leaves out the identity column.</summary>
@@ -158,22 +165,13 @@ Public Module conset
     ''' <summary>The day's bullion rate (BullionRate of the main database) of the metal, "G" gold or
     ''' "S" silver, at the purity; 0 when that day has none.</summary>
     Public Function bullion(ByVal DateText As String, ByVal Purity As Double, ByVal Metal As String) As Double
-        Using Con As New SqlConnection(MainStr)
-            Con.Open()
-            Dim Cmd As New SqlCommand("select top 1 Rate from BullionRate where RDate=@RDate and Metal=@Metal and Purity=@Purity", Con)
-            Cmd.Parameters.AddWithValue("@RDate", CDate(DateText)) : Cmd.Parameters.AddWithValue("@Metal", Metal) : Cmd.Parameters.AddWithValue("@Purity", Purity)
-            Return Val(Cmd.ExecuteScalar() & "")
-        End Using
+        Return Val(MainScalar("select top 1 Rate from BullionRate where RDate=@RDate and Metal=@Metal and Purity=@Purity",
+                              New SqlParameter("@RDate", CDate(DateText)), New SqlParameter("@Metal", Metal), New SqlParameter("@Purity", Purity)) & "")
     End Function
 
     ''' <summary>True when the operator holds the access right: the right's column of Operator is 'Y'.</summary>
     Public Function SKAccess(ByVal Right As String, ByVal OperCode As Double) As Boolean
-        Using Con As New SqlConnection(MainStr)
-            Con.Open()
-            Dim Cmd As New SqlCommand("select isnull(" & Right & ",'') from Operator where Oper_Code=@Code", Con)
-            Cmd.Parameters.AddWithValue("@Code", OperCode)
-            Return UCase(Trim(Cmd.ExecuteScalar() & "")) = "Y"
-        End Using
+        Return UCase(Trim(MainScalar("select isnull(" & Right & ",'') from Operator where Oper_Code=@Code", New SqlParameter("@Code", OperCode)) & "")) = "Y"
     End Function
 
     ' List helpers: items are "Name`Code" with the name padded, so the code sits out of sight; the
@@ -222,11 +220,11 @@ Public Module conset
     End Function
 
     Public Function AreaBox(ByVal Cbo As ComboBox) As ComboBox
-        Return FillComboBoxNormal(Cbo, "select distinct Area from Params where isnull(Area,'')<>'' and isnull(Active,'')<>'N' order by Area", MainCon, "")
+        Return ParamsBox(Cbo, "Area")
     End Function
 
     Public Function CityBox(ByVal Cbo As ComboBox) As ComboBox
-        Return FillComboBoxNormal(Cbo, "select distinct City from Params where isnull(City,'')<>'' and isnull(Active,'')<>'N' order by City", MainCon, "")
+        Return ParamsBox(Cbo, "City")
     End Function
 
     ''' <summary>Colours the control that gains (1) or loses (0, 2) the focus.</summary>

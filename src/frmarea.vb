@@ -20,8 +20,7 @@ Public Class frmarea
         Dim Col As String = IIf(CustSearch = "CUSTOMERCITY", "City", "Area")
         Dim Cmd As New SqlCommand("if not exists(select * from Params where " & Col & "=@Name and isnull(Active,'')<>'N') insert into Params(" & Col & ",Active) values(@Name,'Y')", MainCon)
         Cmd.Parameters.AddWithValue("@Name", Trim(TxtName.Text))
-        If MainCon.State <> ConnectionState.Closed Then MainCon.Close()
-        MainCon.Open() : Cmd.ExecuteNonQuery()
+        Reopen(MainCon) : Cmd.ExecuteNonQuery()
         MsgBox("Saved") : TxtName.Text = "" : TxtName.Focus()
     End Sub
 

@@ -3,17 +3,12 @@
 Imports System.Data.SqlClient
 Partial Class reportform
 
-    Private Sub DtpFrDate_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DtpFrDate.Enter
+    ' Joined, with nothing in the form's code for them to do.
+    Private Sub NoAction(ByVal sender As Object, ByVal e As System.EventArgs) Handles DtpFrDate.Enter, DtpToDate.Enter, DtpToDate.ValueChanged
     End Sub
 
     Private Sub DtpFrDate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DtpFrDate.KeyDown
         If e.KeyCode = Keys.Enter Then DtpToDate.Focus()
-    End Sub
-
-    Private Sub DtpToDate_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DtpToDate.Enter
-    End Sub
-
-    Private Sub DtpToDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DtpToDate.ValueChanged
     End Sub
 
     ' Enter lists the customers whose field (the one rep names, as fill lists it) holds the picked value; ALL lists all.
@@ -22,8 +17,7 @@ Partial Class reportform
         Dim Col As String = Split("category,cusname,sof,cof,doorno,add1,add2,add3,area,city,phone,cell,category", ",")(IIf(MainForm.rep = 18, 1, MainForm.rep))
         Dim Cmd As New SqlCommand("select * from customer where isnull(de,'')<>'Y'" & IIf(LstName.FocusedItem.Index = 0, "", " and " & Col & "=@Value") & " order by cusname", MainCon)
         Cmd.Parameters.AddWithValue("@Value", LstName.FocusedItem.Text)
-        If MainCon.State <> ConnectionState.Closed Then MainCon.Close()
-        MainCon.Open()
+        Reopen(MainCon)
         ' The columns of the date lists, so e-mail (10), stickers (12) and SMS (9) read the same places.
         LstAll.Clear()
         Dim Widths() As Integer = {50, 250, 120, 120, 150, 120, 120, 0, 0, 85, 150, 100, 60, 85, 0}

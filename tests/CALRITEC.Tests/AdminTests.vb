@@ -472,9 +472,7 @@ Public Class AdminTests
     <Fact>
     Public Sub ExcelImportSavesTamilProductNamesForItsCompany()
         Ui.Run(Sub()
-                   Dim Comp As String = compcode
-                   compcode = "SRRB0"
-                   Try
+                   AsCompany("SRRB0", Sub()
                        Exec("MAIN", "delete from SubProduct where SubCode in (7002,7003) or SubProName in ('RING','CHAIN')", "insert into SubProduct (SubCode,SubProName) values (7003,'CHAIN')")
                        Dim Code = Scalar("MAIN", "select cuscode from Code")
                        Ui.OpenFromMenu("MnuExcel")
@@ -484,18 +482,14 @@ Public Class AdminTests
                        Assert.Contains("This Product Already Exist Code : 7003 ProdcutName : CHAIN TamilName : சங்கிலி", Messages)
                        Assert.Equal("RING மோதிரம்", Scalar("MAIN", "select SubProName+' '+SubProNameT from SubProduct where SubCode=7002"))
                        Assert.Equal(Code, Scalar("MAIN", "select cuscode from Code"))
-                   Finally
-                       compcode = Comp
-                   End Try
+                   End Sub)
                End Sub)
     End Sub
 
     <Fact>
     Public Sub Form3OpensWithItsItemsForItsCompany()
         Ui.Run(Sub()
-                   Dim Comp As String = compcode
-                   compcode = "SOLRERA"
-                   Try
+                   AsCompany("SOLRERA", Sub()
                        Ui.OpenFromMenu("MnuForm3")
                        Dim F = Forms.Form3
                        F.SKTimer.Enabled = False
@@ -505,9 +499,7 @@ Public Class AdminTests
                        Assert.True(VFrmGolusu)
                        F.Close()
                        Assert.False(VFrmGolusu)
-                   Finally
-                       compcode = Comp
-                   End Try
+                   End Sub)
                End Sub)
     End Sub
 End Class

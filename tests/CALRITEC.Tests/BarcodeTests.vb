@@ -69,24 +69,26 @@ Public Class BarcodeTests
     <Fact>
     Public Sub SmallLabelsGoToTheLabelPrinter()
         Ui.Run(Sub()
-                   Dim Comp = compcode, Dir = SKCurDir
+                   Dim Dir = SKCurDir
                    Try
-                       compcode = "SRRAC" : SKCurDir = Scratch()
-                       Dim F = PickedItem("PISTA 100G")
-                       SendKey(F.TxtNo_Tags, Keys.Enter)
-                       Assert.False(File.Exists(Path.Combine(SKCurDir, "SupBarPrint.Bat")))
-                       Dim Since = Date.Now
-                       F.TxtMRP.Text = "99" : F.TxtNo_Tags.Text = "6"
-                       SendKey(F.TxtNo_Tags, Keys.Enter)
-                       Dim Lines = File.ReadAllLines(Path.Combine(SKCurDir, "SupBarPrint.txt"))
-                       Assert.Equal(2, Lines.Count(Function(L) L = "E"))
-                       Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("BQ,") And L.EndsWith(",8901000091011")))
-                       Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("AA,") And L.EndsWith(",Roasted & Salted Cas")))
-                       Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("AB,") And L.EndsWith(",Rs.99.00")))
-                       Assert.Contains("SupBarPrint.txt>prn", File.ReadAllText(Path.Combine(SKCurDir, "SupBarPrint.Bat")))
-                       Printed(Since, "SupBarPrint.txt")
+                       SKCurDir = Scratch()
+                       AsCompany("SRRAC", Sub()
+                           Dim F = PickedItem("PISTA 100G")
+                           SendKey(F.TxtNo_Tags, Keys.Enter)
+                           Assert.False(File.Exists(Path.Combine(SKCurDir, "SupBarPrint.Bat")))
+                           Dim Since = Date.Now
+                           F.TxtMRP.Text = "99" : F.TxtNo_Tags.Text = "6"
+                           SendKey(F.TxtNo_Tags, Keys.Enter)
+                           Dim Lines = File.ReadAllLines(Path.Combine(SKCurDir, "SupBarPrint.txt"))
+                           Assert.Equal(2, Lines.Count(Function(L) L = "E"))
+                           Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("BQ,") And L.EndsWith(",8901000091011")))
+                           Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("AA,") And L.EndsWith(",Roasted & Salted Cas")))
+                           Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("AB,") And L.EndsWith(",Rs.99.00")))
+                           Assert.Contains("SupBarPrint.txt>prn", File.ReadAllText(Path.Combine(SKCurDir, "SupBarPrint.Bat")))
+                           Printed(Since, "SupBarPrint.txt")
+                       End Sub)
                    Finally
-                       compcode = Comp : SKCurDir = Dir
+                       SKCurDir = Dir
                    End Try
                End Sub)
     End Sub
@@ -95,18 +97,14 @@ Public Class BarcodeTests
     <Fact>
     Public Sub SheetOfLabelsPrintsFromTheFirstFreeLabel()
         Ui.Run(Sub()
-                   Dim Comp = compcode
-                   Try
-                       compcode = "SRR64"
+                   AsCompany("SRR64", Sub()
                        Dim F = PickedItem("WALNUT 200G")
                        F.TxtNo_Tags.Text = "5" : F.TxtBarTagNo.Text = "63"
                        Dim Since = Date.Now
                        SendKey(F.TxtBarTagNo, Keys.Enter)
                        Dim Pdf = Printed(Since, "Untitled", "WALNUT 200G")
                        Assert.Contains("NUTTY", Pdf) : Assert.Contains("Rs.240.00", Pdf) : Assert.Equal(2, Pdf.Count(Function(C) C = vbFormFeed))
-                   Finally
-                       compcode = Comp
-                   End Try
+                   End Sub)
                End Sub)
     End Sub
 

@@ -106,7 +106,7 @@ Public Class CashTests
                    F.DataProduct.CurrentCell = F.DataProduct.Rows(0).Cells(0)
                    SendKey(F.DataProduct, Keys.F3)
                    Assert.Equal(Now.ToString("dd/MM/yyyy"), F.DataProduct.Rows(0).Cells("AuditDates").Value)
-                   Assert.Equal("900,C,500.00,VOUCHER SHOP EXPENSES,,N,A".Replace("500.00", "300.00"), Amounts("Flag='C' and Branch=1"))
+                   Assert.Equal("900,C,300.00,VOUCHER SHOP EXPENSES,,N,A", Amounts("Flag='C' and Branch=1"))
                    F.RadioWOAudit.Checked = True : F.CmdView.PerformClick()
                    Assert.Equal({"TOTAL,,0.00"}, Grid(F))
                    F.RadioAudit.Checked = True : F.CmdView.PerformClick()
@@ -212,9 +212,8 @@ Public Class CashTests
     Public Sub TransferOfAPettyCashCompanyNumbersByCounterAndWritesCollTran()
         Ui.Run(Sub()
                    TransferMasters()
-                   Dim Was = compcode
-                   Try
-                       compcode = "SRR90" : Exec("MAIN", "update CashCounter set PaymentNo=20 where CashCounterCode='C1'")
+                   AsCompany("SRR90", Sub()
+                       Exec("MAIN", "update CashCounter set PaymentNo=20 where CashCounterCode='C1'")
                        Dim F = NewTransfer("PAYMENT")
                        F.ChkPettyCash.Checked = True
                        AddLine(F, "75", "SHOP EXPENSES", "BUS FARE")
@@ -224,9 +223,7 @@ Public Class CashTests
                        Assert.Equal("101,PA,75.00,Y,PA,N", CStr(Scalar("TRAN", "select cast(cast(CusCode as int) as varchar(10))+','+Flag+','+cast(Amount as varchar(10))+','+PettyCash+','+BillType+','+CashCounterReport from CollTran")))
                        Assert.Equal(4, CInt(Scalar("TRAN", "select count(*) from Collection where CashCounterReport='N' and RecIssNo=21")))
                        F.CmdExit.PerformClick() : Assert.Equal(FormWindowState.Minimized, F.WindowState)
-                   Finally
-                       compcode = Was
-                   End Try
+                   End Sub)
                End Sub)
     End Sub
 
@@ -400,22 +397,24 @@ Public Class CashTests
     Public Sub SalesViewOfCompanyFreshShowsPrintsAndExportsTaxWise()
         Ui.Run(Sub()
                    ReportData()
-                   Dim Was = compcode, File = IO.Path.GetTempFileName() & ".xls"
+                   Dim File = IO.Path.GetTempFileName() & ".xls"
                    Try
-                       compcode = "FRESH" : Forms.FrmCashCounterReportS.Close()
-                       Dim F = OpenReport()
-                       F.CmdSalesView.PerformClick()
-                       Assert.Contains("Process Finished", Messages)
-                       Dim G = Cells(F.Msf)
-                       Assert.EndsWith("|SALES 5.00%||2525.00", G.First(Function(R) R.Contains("SALES 5.00%")))
-                       Assert.EndsWith("|Day Total|6.0|2650.00", G.First(Function(R) R.Contains("Day Total")))
-                       Inputs.Enqueue(File) : SendKey(F.Msf, Keys.F4)
-                       Assert.Contains("Day Total", IO.File.ReadAllText(File))
-                       Dim Start = Now : Answers.Enqueue(DialogResult.No) : SendKey(F.Msf, Keys.P Or Keys.Control)
-                       Printed(Start, "SupSales")
-                       SendKey(F.Msf, Keys.Escape) : Assert.False(F.Msf.Visible)
+                       AsCompany("FRESH", Sub()
+                           Forms.FrmCashCounterReportS.Close()
+                           Dim F = OpenReport()
+                           F.CmdSalesView.PerformClick()
+                           Assert.Contains("Process Finished", Messages)
+                           Dim G = Cells(F.Msf)
+                           Assert.EndsWith("|SALES 5.00%||2525.00", G.First(Function(R) R.Contains("SALES 5.00%")))
+                           Assert.EndsWith("|Day Total|6.0|2650.00", G.First(Function(R) R.Contains("Day Total")))
+                           Inputs.Enqueue(File) : SendKey(F.Msf, Keys.F4)
+                           Assert.Contains("Day Total", IO.File.ReadAllText(File))
+                           Dim Start = Now : Answers.Enqueue(DialogResult.No) : SendKey(F.Msf, Keys.P Or Keys.Control)
+                           Printed(Start, "SupSales")
+                           SendKey(F.Msf, Keys.Escape) : Assert.False(F.Msf.Visible)
+                       End Sub)
                    Finally
-                       compcode = Was : Forms.FrmCashCounterReportS.Close() ' opened as FRESH's
+                       Forms.FrmCashCounterReportS.Close() ' opened as FRESH's
                    End Try
                End Sub)
     End Sub

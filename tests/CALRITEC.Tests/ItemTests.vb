@@ -276,17 +276,17 @@ Public Class ItemTests
         Ui.Run(Sub()
                    Dim Code = NewItem("BERYL TIKKA")
                    Exec("MAIN", "update RateMaster set Active='N' where SubCode=" & Code)
-                   Dim Old = compcode
                    Try
                        If VFrmItemMaster Then Forms.FrmItemNameG.Close()
-                       compcode = "SRR71"
-                       Dim F = OpenItems()
-                       Assert.True(F.ButEanCode.Visible)
-                       F.ButEanCode.PerformClick()
-                       Assert.Contains("UpDate Success", Messages)
-                       Assert.Equal(Code & "|" & Code, Scalar("MAIN", "select cast(ProCode as varchar)+'|'+EanCode from RateMaster where Active='Y' and SubCode=" & Code))
+                       AsCompany("SRR71", Sub()
+                           Dim F = OpenItems()
+                           Assert.True(F.ButEanCode.Visible)
+                           F.ButEanCode.PerformClick()
+                           Assert.Contains("UpDate Success", Messages)
+                           Assert.Equal(Code & "|" & Code, Scalar("MAIN", "select cast(ProCode as varchar)+'|'+EanCode from RateMaster where Active='Y' and SubCode=" & Code))
+                       End Sub)
                    Finally
-                       compcode = Old : Forms.FrmItemNameG.Close()
+                       Forms.FrmItemNameG.Close()
                    End Try
                End Sub)
     End Sub

@@ -409,10 +409,9 @@ Public Class SavingsTests
     Public Sub HarvestIssueChangesTheBranchAndTheTypeForTheGroupCompanies()
         Ui.Run(Sub()
                    Exec("MAIN", "delete from Branch where BranchCode=2 insert into Branch (BranchCode,Branch,Active) values (2,'SECOND BRANCH','Y')")
-                   Dim F = OpenHarvest(), Code = compcode
+                   Dim F = OpenHarvest()
                    Issue(F, "2500") : ViewHarvest(F) : F.cmdSummary.PerformClick()
-                   Try
-                       compcode = "ANNAI"
+                   AsCompany("ANNAI", Sub()
                        SendKey(F.MsfReport, Keys.B)
                        Assert.True(F.PanelFind.Visible)
                        F.CboFind.SelectedIndex = F.CboFind.Items.Cast(Of String).ToList.FindIndex(Function(S) S.EndsWith("`2"))
@@ -425,9 +424,7 @@ Public Class SavingsTests
                        Assert.Contains("UpDate Success", Messages)
                        Assert.Equal({"PB|Type Change : HARV"}, Rows("select Flag,DelReason from OutStanding"))
                        Assert.Equal(1, F.MsfReport.Rows.Count) ' no longer a harvest entry
-                   Finally
-                       compcode = Code
-                   End Try
+                   End Sub)
                End Sub)
     End Sub
 

@@ -79,6 +79,17 @@ Public Module Ui
         End Get
     End Property
 
+    ''' <summary>Runs the body as the company of the code (compcode), the shipped company given back after.</summary>
+    Public Sub AsCompany(ByVal Code As String, ByVal Body As Action)
+        Dim Was As String = compcode
+        compcode = Code
+        Try
+            Body()
+        Finally
+            compcode = Was
+        End Try
+    End Sub
+
     ''' <summary>Opens a form as MainForm's menu does: clicks the menu item of that name.</summary>
     Public Sub OpenFromMenu(ByVal ItemName As String)
         For Each Top As ToolStripMenuItem In Forms.MainForm.MenuStrip1.Items

@@ -22,8 +22,8 @@ CREATE TABLE CollectionTmp (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(1
   YearControl varchar(10), Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), EntryPoint varchar(50),
   CashCounterReport char(1), OrderNo varchar(30), DelReason varchar(200), UpDated datetime, UpStaff int, UpTime varchar(12), De char(1))
 CREATE TABLE SalesReturn (Rno int IDENTITY(1,1) PRIMARY KEY, TCusCode numeric(18,0), RDate datetime, SubCode int, Pieces decimal(10,1),
-  Amount decimal(14,2), Tax decimal(14,2), Total decimal(14,2), RefNo numeric(18,0), RecIssNo numeric(18,0), YearControl varchar(10),
-  Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpTime datetime, De char(1))
+  MRP decimal(14,2), Free char(1), Rate decimal(14,2), Amount decimal(14,2), Tax decimal(14,2), Total decimal(14,2), RefNo numeric(18,0),
+  RecIssNo numeric(18,0), YearControl varchar(10), Node_Id varchar(20), CashCounterCode varchar(20), Branch int, RecIss char(1), UpStaff int, UpTime datetime, De char(1))
 CREATE TABLE CardTrans (Rno int IDENTITY(1,1) PRIMARY KEY, RDate datetime, CardAmount decimal(14,2), Pieces decimal(10,1), Amount decimal(14,2),
   RecIss char(1), CashCounterCode varchar(20), Branch int, UpStaff int, De char(1))
 CREATE TABLE DPurchase (Rno int IDENTITY(1,1) PRIMARY KEY, CusCode numeric(18,0), RDate datetime, BillNo varchar(30), BillType varchar(5),

@@ -3,7 +3,7 @@
 # program on the display ($DISPLAY, or a new Xvfb display when there is none).
 set -euo pipefail
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
+export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/fonts.conf"   # the forms' font, Microsoft Sans Serif, as Liberation Sans
 mkdir -p "$HOME/Desktop"   # where Mono's file dialogs start; they refuse to open without it
 dotnet build stubs/SqlServer -c Release -v q -nologo
 dotnet build src -v q -nologo

@@ -3,7 +3,7 @@
 # folder and the weighbridge stand-in, and runs the tests under Mono inside Xvfb.
 set -euo pipefail
 cd "$(dirname "$0")/.."
-export MONO_IOMAP=all
+export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/fonts.conf"   # the forms' font, Microsoft Sans Serif, as Liberation Sans
 mkdir -p "$HOME/Desktop"   # where Mono's file dialogs start; they refuse to open without it
 # A large nursery: few collections during a test, so finalizers (fonts, regions) run mostly between tests, when the
 # UI thread is idle (libgdiplus frees them unsafely alongside drawing: "double free" aborts).

@@ -85,8 +85,14 @@ Public Module conset
     ''' <summary>Checks an operator's name and password against Operator; on success the operator's
     ''' code and name become the session's and MainForm shows them.</summary>
     Public Function SignIn(ByVal OperName As String, ByVal OperPass As String) As Boolean
+        ' OperPass keeps the password as FrmConversion builds it from the keys typed: each key's code + 138, a top-row
+        ' digit's + 186 (a letter's key code is its capital's).
+        Dim Stored As String = ""
+        For Each C As Char In UCase(OperPass)
+            Stored &= ChrW(AscW(C) + If(C >= "0"c And C <= "9"c, 186, 138))
+        Next
         Dim Cmd As New SqlCommand("select Oper_Code,OperName from Operator where OperName=@OperName and OperPass=@OperPass and isnull(de,'')<>'Y' and isnull(Active,'')<>'N'", MainCon)
-        Cmd.Parameters.AddWithValue("@OperName", Trim(OperName)) : Cmd.Parameters.AddWithValue("@OperPass", OperPass)
+        Cmd.Parameters.AddWithValue("@OperName", Trim(OperName)) : Cmd.Parameters.AddWithValue("@OperPass", Stored)
         Reopen(MainCon)
         Dim Name As String
         Using Rd As SqlDataReader = Cmd.ExecuteReader

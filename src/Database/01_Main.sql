@@ -11,7 +11,9 @@ CREATE TABLE Params (Rno int IDENTITY(1,1) PRIMARY KEY, Code int, Area varchar(5
   IssBranch varchar(50), Active char(1))
 CREATE TABLE Branch (BranchCode int NOT NULL PRIMARY KEY, Branch varchar(50), Active char(1), de char(1), CompCode varchar(10), ServerName varchar(100))
 GO
-INSERT INTO Operator (Oper_Code, OperName, Oper_ShName, OperPass, Active, AUser, OperLevel, SK6, SK20) VALUES (1, 'ADMIN', 'ADM', 'admin', 'Y', 'Y', 'Y', 'Y', 'Y')
+-- ADMIN's password (README) in the stored form that FrmConversion and the sign-in build from the keys typed.
+INSERT INTO Operator (Oper_Code, OperName, Oper_ShName, OperPass, Active, AUser, OperLevel, SK6, SK20)
+  VALUES (1, 'ADMIN', 'ADM', NCHAR(203) + NCHAR(206) + NCHAR(215) + NCHAR(211) + NCHAR(216), 'Y', 'Y', 'Y', 'Y', 'Y')
 INSERT INTO Branch (BranchCode, Branch, Active) VALUES (1, 'MAIN BRANCH', 'Y')
 INSERT INTO ParamControl (ParamCode, ParamLong, ParamText) VALUES ('DEFAULTBRANCHCODE', 1, NULL)
 INSERT INTO ParamControl (ParamCode, ParamLong, ParamText) VALUES ('MULTYBRANCHCODE', NULL, '1')

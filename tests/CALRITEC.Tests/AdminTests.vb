@@ -1,21 +1,12 @@
 ''' <summary>The admin forms: conversions, pruning bills, spreadsheet imports, collection lines, the
 ''' weighbridge and Form3, each opened from MainForm's menu.</summary>
 Public Class AdminTests
-    ''' <summary>The password as FrmConversion builds it from the keys typed: digits of the top row
-    ''' become Chr(code+186), other keys Chr(code+138).</summary>
-    Private Shared Function Disguised(ByVal Typed As Keys()) As String
-        Return String.Concat(Typed.Select(Function(K) Chr(K + If(K >= Keys.D0 And K <= Keys.D9, 186, 138))))
-    End Function
-
-    ''' <summary>Opens FrmConversion from the menu and unlocks it with operator 90, whose password the
-    ''' operator master keeps as the form disguises it.</summary>
+    ''' <summary>Opens FrmConversion from the menu and unlocks it with the shipped operator's password, admin.</summary>
     Private Shared Function OpenConversion() As FrmConversion
-        Dim Typed = {Keys.C, Keys.O, Keys.N, Keys.V, Keys.D9}
-        Exec("MAIN", "delete from Operator where Oper_Code=90", "insert into Operator (Oper_Code,OperName,OperPass,Active,AUser) values (90,'CONVERTER',N'" & Disguised(Typed) & "','Y','Y')")
         Ui.OpenFromMenu("MnuConversion")
         Dim F = Forms.FrmConversion
         F.SkTimer.Enabled = False
-        For Each K In Typed.Concat({Keys.Enter})
+        For Each K In {Keys.A, Keys.D, Keys.M, Keys.I, Keys.N, Keys.Enter}
             SendKey(F.TxtOper_Pass, K)
         Next
         Return F
@@ -31,7 +22,7 @@ Public Class AdminTests
         Ui.Run(Sub()
                    Dim F = OpenConversion()
                    Assert.True(F.cmdStart.Enabled)
-                   Assert.Equal("90", F.upstaff)
+                   Assert.Equal("1", F.upstaff)
                    For Each K In {Keys.X, Keys.Y, Keys.Enter}
                        SendKey(F.TxtOper_Pass, K)
                    Next

@@ -50,15 +50,15 @@ Public Class CashTests
                    Dim F = NewTransfer("PAYMENT")
                    Assert.Contains("CASH IN HAND", F.CboBank.Text)
                    AddLine(F, "300", "SHOP EXPENSES", "TEA")
-                   AddLine(F, "200", "STAFF WELFARE", "TEA")
+                   AddLine(F, "200", "STAFF WELFARE", "SNACKS")
                    Assert.Equal(2, F.LstAdd.Items.Count) : Assert.Equal("500.00", F.TxtTotal.Text)
                    F.CmdSave.PerformClick()
                    Assert.Contains("ReceiptNo : 5", Messages)
-                   Dim Rows = New SqlDataAdapter("select cast(CusCode as int),cast(TCusCode as int),Flag,RecIss,Branch,BillNo,Amount,RefNo,RecIssNo from Collection where EntryPoint='BRANCHCASHTRANSFER' order by Rno", TranStr)
+                   Dim Rows = New SqlDataAdapter("select cast(CusCode as int),cast(TCusCode as int),Flag,RecIss,Branch,BillNo,Amount,RefNo,RecIssNo,Remarks from Collection where EntryPoint='BRANCHCASHTRANSFER' order by Rno", TranStr)
                    Dim T As New DataTable : Rows.Fill(T)
                    Dim Got = T.Rows.Cast(Of DataRow).Select(Function(R) String.Join(",", R.ItemArray.Select(Function(V) CStr(V)))).ToList()
-                   Assert.Equal({"101,900,PA,I,1,PA5,300.00,11,5", "101,900,RE,R,2,RE5,300.00,11,5", "102,900,PA,I,1,PA5,200.00,11,5", "102,900,RE,R,2,RE5,200.00,11,5",
-                                 "900,101,C,R,1,PA5,500.00,11,5", "900,101,C,I,2,RE5,500.00,11,5"}, Got)
+                   Assert.Equal({"101,900,PA,I,1,PA5,300.00,11,5,TEA", "101,900,RE,R,2,RE5,300.00,11,5,TEA", "102,900,PA,I,1,PA5,200.00,11,5,SNACKS",
+                                 "102,900,RE,R,2,RE5,200.00,11,5,SNACKS", "900,101,C,R,1,PA5,500.00,11,5,TEA", "900,101,C,I,2,RE5,500.00,11,5,TEA"}, Got)
                    Assert.Equal(5, CInt(Scalar("TRAN", "select CPayNo from BControl")))
                    Assert.Equal(0, F.LstAdd.Items.Count)
                End Sub)
@@ -250,7 +250,7 @@ Public Class CashTests
              "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De) values (" & D & ",'SA4',4,4,'2026',1,'C1','1',1,202,1,'CR','I',200,'N')",
              "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De) values (" & D & ",'SA6',6,6,'2026',1,'C1','1',2,202,1,'C','I',700,'N')",
              "insert into Collection " & Cols & "CusCode,Flag,RecIss,Amount,De,Remarks,EntryPoint) values (" & D & ",'PA7',7,7,'2026',1,'C1','1',1,900,101,'PA','I',120,'N','TEA','BRANCHCASHTRANSFER')",
-             "insert into SalesReturn (RDate,RefNo,RecIssNo,YearControl,Branch,CashCounterCode,Node_Id,UpStaff,TCusCode,SubCode,Pieces,Amount,Tax,Total,RecIss,UpTime,De) values (" & D & ",8,8,'2026',1,'C1','1',1,201,1,1,95,5,100,'R'," & D & ",'N')",
+             "insert into SalesReturn (RDate,RefNo,RecIssNo,YearControl,Branch,CashCounterCode,Node_Id,UpStaff,TCusCode,SubCode,Pieces,MRP,Rate,Amount,Tax,Total,RecIss,UpTime,De) values (" & D & ",8,8,'2026',1,'C1','1',1,201,1,1,100,95,95,5,100,'R'," & D & ",'N')",
              "insert into CardTrans (RDate,CardAmount,Pieces,Amount,RecIss,CashCounterCode,Branch,UpStaff,De) values (" & D & ",0,0,1000,'R','C1',1,1,'N')",
              "insert into CardTrans (RDate,CardAmount,Pieces,Amount,RecIss,CashCounterCode,Branch,UpStaff,De) values (" & D & ",500,3,1500,'I','C1',1,1,'N')")
     End Sub
@@ -328,6 +328,7 @@ Public Class CashTests
     Public Sub ReportDrillsFromTheSummaryIntoBillsAndOneBill()
         Ui.Run(Sub()
                    ReportData()
+                   Exec("TRAN", "insert into SalesReturn (RDate,RefNo,RecIssNo,YearControl,Branch,CashCounterCode,Node_Id,UpStaff,TCusCode,SubCode,Pieces,Free,Amount,Tax,Total,RecIss,De) values ('" & Today.ToString("dd/MMM/yyyy") & "',8,8,'2026',1,'C1','1',1,201,1,1,'Y',0,0,0,'R','N')")
                    Dim F = OpenReport()
                    SendKey(F, Keys.F5)
                    Cell(F, "CASH SALES")
@@ -338,7 +339,9 @@ Public Class CashTests
                    Assert.Contains("|RING|2|500.00|475.00|950.00", Cells(F.C1FlexGrid1))
                    SendKey(F.C1FlexGrid3, Keys.Escape) : Assert.False(F.C1FlexGrid3.Visible)
                    Cell(F, "SALES RETURN")
-                   Assert.Contains("RAVI|8|" & Today.ToString("dd/MMM/yyyy") & "|1|1|1|95.00|5.00|100.00|8|2026|201|1|C1|SR|", Cells(F.C1FlexGrid3))
+                   Assert.Contains("RAVI|8|" & Today.ToString("dd/MMM/yyyy") & "|1|2|2|95.00|5.00|100.00|8|2026|201|1|C1|SR|", Cells(F.C1FlexGrid3))
+                   F.C1FlexGrid3.Row = Cells(F.C1FlexGrid3).FindIndex(Function(R) R.StartsWith("RAVI|8|"))
+                   Assert.Contains("|RING|1|100.00|95.00|100.00", Cells(F.C1FlexGrid1)) : Assert.Contains("|RING|1|FREE||", Cells(F.C1FlexGrid1))
                    Assert.StartsWith("SITA|9|", Cells(F.C1FlexGrid3)(2))
                    F.C1FlexGrid3.Row = 2
                    Assert.Contains("|RING|1|100.00|100.00|100.00", Cells(F.C1FlexGrid1))

@@ -298,9 +298,9 @@ L1:
                 ' Choosing Yes reruns everything from L10, including rereading BControl and
                 ' rebuilding the insert; SN is 1 only after BeginTransaction, so the rollback
                 ' above runs only for a transaction that was begun.
-                GoTo L10
+                Resume L10
             Else
-                StockTran.Rollback()
+                If SN = 1 Then StockTran.Rollback()
                 Err.Description = ""
             End If
         Else

@@ -34,7 +34,7 @@ Partial Public Class FrmBarcodePrint
         TxtSearch.Visible = True
         ' Only the trimmed text before the first backtick is copied, e.g. "Cashew 250g`A12" gives
         ' "Cashew 250g". Without a backtick the search box keeps its current text.
-        If InStr(Trim(CmbSubProduct.Text), "`") > 0 Then TxtSearch.Text = Trim(Mid(CmbSubProduct.Text, 1, InStr(Trim(CmbSubProduct.Text), "`") - 1))
+        If InStr(Trim(CmbSubProduct.Text), "`") > 0 Then TxtSearch.Text = Trim(Mid(Trim(CmbSubProduct.Text), 1, InStr(Trim(CmbSubProduct.Text), "`") - 1))
         TxtSearch.Focus()
     End Sub
 

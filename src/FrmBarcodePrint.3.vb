@@ -55,6 +55,7 @@ Partial Public Class FrmBarcodePrint
             Drd1 = SKDATA("Select * from RateMaster where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & " and (isnull(WholeSale1Per,0)<>0 or isnull(WholeSale1Amt,0)<>0) Order By Rno desc", MainCon)
 
             If Drd1.Read = True Then
+                Drd1.Close()
                 SKCREATE("Update RateMaster set active='N' where eancode='" & Replace(TxtEanCode.Text, "'", "''") & "' and subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & " and MRP=" & Val(TxtMRP.Text) & " and SalRate=" & Val(TxtRate.Text) & "", MainCon)
                 SKCREATE("Update SubProduct set eancode='" & Replace(TxtEanCode.Text, "'", "''") & "' where subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & "", MainCon)
 
@@ -64,11 +65,13 @@ Partial Public Class FrmBarcodePrint
                 SKCREATE("Update RateMaster Set PerAmt=B.PerAmt,MrpAmt=B.MrpAmt, MrpPer=B.MrpPer, SalRateAmt=B.SalRateAmt, SalRatePer=B.SalRatePer, WholeSale1Amt=B.WholeSale1Amt, WholeSale1Per=B.WholeSale1Per, WholeSale2amt=B.WholeSale2amt, WholeSale2Per=B.WholeSale2Per, WholeSale3Amt=B.WholeSale3Amt, WholeSale3Per=B.WholeSale3Per, WholeSale4Amt=B.WholeSale4Amt, WholeSale4Per=B.WholeSale4Per, WholeSale5Amt=B.WholeSale5Amt, WholeSale5Per=B.WholeSale5Per " & _
                 "from RateMaster A,(Select Top 1 * from RateMaster where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & " and (isnull(WholeSale1Per,0)<>0 or isnull(WholeSale1Amt,0)<>0) Order By Rno desc) B where A.Subcode=B.Subcode and isnull(a.active,'')<>'N' and a.subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & "", MainCon)
             Else
+                Drd1.Close()
 
 
                 Drd1 = SKDATA("Select * from SubRateMaster where Procode =(select top 1 procode from SubProduct where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ") and (isnull(WholeSale1Per,0)<>0 or isnull(WholeSale1Amt,0)<>0) Order By Rno desc", MainCon)
 
                 If Drd1.Read = True Then
+                    Drd1.Close()
                     SKCREATE("Update RateMaster set active='N' where eancode='" & Replace(TxtEanCode.Text, "'", "''") & "' and subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & " and MRP=" & Val(TxtMRP.Text) & " and SalRate=" & Val(TxtRate.Text) & "", MainCon)
                     SKCREATE("Update SubProduct set eancode='" & Replace(TxtEanCode.Text, "'", "''") & "' where subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & "", MainCon)
 
@@ -78,6 +81,7 @@ Partial Public Class FrmBarcodePrint
                     SKCREATE("Update RateMaster Set PerAmt=B.PerAmt,MrpAmt=B.MrpAmt, MrpPer=B.MrpPer, SalRateAmt=B.SalRateAmt, SalRatePer=B.SalRatePer, WholeSale1Amt=B.WholeSale1Amt, WholeSale1Per=B.WholeSale1Per, WholeSale2amt=B.WholeSale2amt, WholeSale2Per=B.WholeSale2Per, WholeSale3Amt=B.WholeSale3Amt, WholeSale3Per=B.WholeSale3Per, WholeSale4Amt=B.WholeSale4Amt, WholeSale4Per=B.WholeSale4Per, WholeSale5Amt=B.WholeSale5Amt, WholeSale5Per=B.WholeSale5Per " & _
                     "from RateMaster A,(Select Top 1 * from SubRateMaster where Procode =(select top 1 procode from SubProduct where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ") and (isnull(WholeSale1Per,0)<>0 or isnull(WholeSale1Amt,0)<>0) Order By Rno desc) B where isnull(a.active,'')<>'N'  and a.subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & "", MainCon)
                 Else
+                    Drd1.Close()
 
 
                     SKCREATE("Insert into RateMaster (Procode,SubCode,EanCode,MRP,SalRate,Active) values(" & Val(Trim("" & DataSearch.Item("ProCode", DataSearch.CurrentRow.Index).Value & "")) & "," & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ",'" & Replace(Trim(TxtEanCode.Text), "'", "''") & "'," & TxtMRP.Text & "," & TxtRate.Text & ",'Y')", MainCon)
@@ -85,6 +89,7 @@ Partial Public Class FrmBarcodePrint
                     Drd1 = SKDATA("Select * from Product where Procode =(select top 1 procode from SubProduct where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ")", MainCon)
 
                     MsgBox("SubDivision[" & IIf(Drd1.Read, "" & Drd1!ProName & "", "") & "] RateMaster Not Fix")
+                    Drd1.Close()
 
 
 
@@ -135,6 +140,7 @@ Partial Public Class FrmBarcodePrint
             Drd1 = SKDATA("Select * from RateMaster where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & " and (isnull(WholeSale1Per,0)<>0 or isnull(WholeSale1Amt,0)<>0) Order By Rno desc", MainCon)
 
             If Drd1.Read = True Then
+                Drd1.Close()
                 SKCREATE("Update RateMaster set active='N' where eancode='" & Replace(Trim("" & DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & ""), "'", "''") & "' and subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & "", MainCon)
                 SKCREATE("Update SubProduct set eancode='" & Replace(TxtEanCode.Text, "'", "''") & "' where subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & "", MainCon)
 
@@ -144,9 +150,11 @@ Partial Public Class FrmBarcodePrint
                 SKCREATE("Update RateMaster Set PerAmt=B.PerAmt,MrpAmt=B.MrpAmt, MrpPer=B.MrpPer, SalRateAmt=B.SalRateAmt, SalRatePer=B.SalRatePer, WholeSale1Amt=B.WholeSale1Amt, WholeSale1Per=B.WholeSale1Per, WholeSale2amt=B.WholeSale2amt, WholeSale2Per=B.WholeSale2Per, WholeSale3Amt=B.WholeSale3Amt, WholeSale3Per=B.WholeSale3Per, WholeSale4Amt=B.WholeSale4Amt, WholeSale4Per=B.WholeSale4Per, WholeSale5Amt=B.WholeSale5Amt, WholeSale5Per=B.WholeSale5Per " & _
                 "from RateMaster A,(Select Top 1 * from RateMaster where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & " and (isnull(WholeSale1Per,0)<>0 or isnull(WholeSale1Amt,0)<>0) Order By Rno desc) B where A.Subcode=B.Subcode and isnull(a.active,'')<>'N' and a.subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & "", MainCon)
             Else
+                Drd1.Close()
                 Drd1 = SKDATA("Select * from SubRateMaster where Procode =(select top 1 procode from SubProduct where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ") and (isnull(WholeSale1Per,0)<>0 or isnull(WholeSale1Amt,0)<>0) Order By Rno desc", MainCon)
 
                 If Drd1.Read = True Then
+                    Drd1.Close()
                     SKCREATE("Update RateMaster set active='N' where eancode='" & Replace(Trim("" & DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & ""), "'", "''") & "' and subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & "", MainCon)
                     SKCREATE("Update SubProduct set eancode='" & Replace(TxtEanCode.Text, "'", "''") & "' where subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & "", MainCon)
 
@@ -156,6 +164,7 @@ Partial Public Class FrmBarcodePrint
                     SKCREATE("Update RateMaster Set PerAmt=B.PerAmt,MrpAmt=B.MrpAmt, MrpPer=B.MrpPer, SalRateAmt=B.SalRateAmt, SalRatePer=B.SalRatePer, WholeSale1Amt=B.WholeSale1Amt, WholeSale1Per=B.WholeSale1Per, WholeSale2amt=B.WholeSale2amt, WholeSale2Per=B.WholeSale2Per, WholeSale3Amt=B.WholeSale3Amt, WholeSale3Per=B.WholeSale3Per, WholeSale4Amt=B.WholeSale4Amt, WholeSale4Per=B.WholeSale4Per, WholeSale5Amt=B.WholeSale5Amt, WholeSale5Per=B.WholeSale5Per " & _
                     "from RateMaster A,(Select Top 1 * from SubRateMaster where Procode =(select top 1 procode from SubProduct where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ") and (isnull(WholeSale1Per,0)<>0 or isnull(WholeSale1Amt,0)<>0) Order By Rno desc) B where isnull(a.active,'')<>'N'  and a.subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & "", MainCon)
                 Else
+                    Drd1.Close()
 
 
                     SKCREATE("Insert into RateMaster (Procode,SubCode,EanCode,MRP,SalRate,Active) values(" & Val(Trim("" & DataSearch.Item("ProCode", DataSearch.CurrentRow.Index).Value & "")) & "," & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ",'" & Replace(Trim(TxtEanCode.Text), "'", "''") & "'," & TxtMRP.Text & "," & TxtRate.Text & ",'Y')", MainCon)
@@ -163,6 +172,7 @@ Partial Public Class FrmBarcodePrint
                     Drd1 = SKDATA("Select * from Product where Procode =(select top 1 procode from SubProduct where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ")", MainCon)
 
                     MsgBox("SubDivision[" & IIf(Drd1.Read, "" & Drd1!ProName & "", "") & "] RateMaster Not Fix")
+                    Drd1.Close()
 
 
 
@@ -184,7 +194,7 @@ Partial Public Class FrmBarcodePrint
                 TxtSearch.Focus()
             End If
         ElseIf e.KeyCode = Keys.Enter Then
-            If Val(DataSearch.CurrentRow.Index) < 0 Then Exit Sub
+            If DataSearch.CurrentRow Is Nothing OrElse Val(DataSearch.CurrentRow.Index) < 0 Then Exit Sub
             CmbSubProduct.Text = Trim("" & DataSearch.Item("SubProName", DataSearch.CurrentRow.Index).Value & "") & "`" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & ""))
             lblprocode.Text = Trim("" & DataSearch.Item("EanCode", DataSearch.CurrentRow.Index).Value & "")
             TxtSearch.Text = ""

@@ -45,6 +45,7 @@ Partial Public Class FrmBarcodePrint
                 MainForm.RSS = MainForm.StrSql.ExecuteReader
                 If MainForm.RSS.Read = False Then
                     MsgBox("SubProduct Name Invalid")
+                    If MainForm.StrSql.Connection.State <> ConnectionState.Closed Then MainForm.StrSql.Connection.Close()
                     cmbSubProduct.Focus()
                     Exit Sub
                 End If
@@ -93,9 +94,10 @@ Partial Public Class FrmBarcodePrint
                 Do While MainForm.RSS.Read = True
                     ' This builds entries in the "name`code" form that the Enter branch parses
                     ' back into a subcode.
-                    .Items.Add(IIf(MainForm.RSS.Item("SubProName") & "" = "", "", Trim(MainForm.RSS.Item("SubProName"))) & "`" & IIf(MainForm.RSS.Item("SubCode") & "" = "", "", MainForm.RSS.Item("SubCode")))
+                    .Items.Add(IIf(MainForm.RSS.Item("SubProName") & "" = "", "", Trim(MainForm.RSS.Item("SubProName") & "")) & "`" & IIf(MainForm.RSS.Item("SubCode") & "" = "", "", MainForm.RSS.Item("SubCode")))
                     R = R + 1
                 Loop
+                If MainForm.StrSql.Connection.State <> ConnectionState.Closed Then MainForm.StrSql.Connection.Close()
                 If R > 0 Then
                     .Text = .Items.Item(0)
                     .Focus()

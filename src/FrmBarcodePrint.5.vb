@@ -10,6 +10,7 @@ Partial Public Class FrmBarcodePrint
 
         Dim MyBrush As New SolidBrush(Color.Black)
 
+        Try
         If UCase(Trim(compcode)) = "SRR64" Or UCase(Trim(compcode)) = "SRR65" Or UCase(Trim(compcode)) = "SRR77" Or UCase(Trim(compcode)) = "SRR78" Then
 
             ' Resumes a record cut off at the previous page end. The labels still hold that
@@ -47,13 +48,13 @@ Partial Public Class FrmBarcodePrint
                 ' Row index is ceil(StartTagPosition / 5) - 1, taken from the text of the
                 ' quotient. For position 7, "1.40" gives 1, the fraction 40 adds 1, so the row is
                 ' 1. For position 10, "2.00" gives 2 with no fraction, so the row is also 1.
-                i = Val(Mid(Format(StartTagPosition / 5, "0.00"), 1, InStr(Format(StartTagPosition / 5, "0.00"), ".") - 1))
-                If Val(Mid(Format(StartTagPosition / 5, "0.00"), InStr(Format(StartTagPosition / 5, "0.00"), ".") + 1)) > 0 Then
+                i = Val(Mid((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), 1, InStr((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), ".") - 1))
+                If Val(Mid((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), InStr((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), ".") + 1)) > 0 Then
                     i = i + 1
                 End If
                 i = i - 1
 
-                k = Val(Mid(Format(StartTagPosition / 5, "0.00"), 1, InStr(Format(StartTagPosition / 5, "0.00"), ".") - 1))
+                k = Val(Mid((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), 1, InStr((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), ".") - 1))
 
                 ' Column index is (StartTagPosition - 1) mod 5. For position 7 this is 7 - 5 = 2,
                 ' so column 1. For position 10 it is 10 - 10 = 0, which becomes 5, so column 4.
@@ -61,12 +62,14 @@ Partial Public Class FrmBarcodePrint
                 If k <= 0 Then k = 5
                 k = k - 1
 
+                PrintFont.Dispose()
                 PrintFont = New Font("Lucida Console", 8, FontStyle.Bold)
                 With e.Graphics
                     ' Page units are hundredths of an inch, so columns are 1.62 inches apart and
                     ' rows 0.85 inch apart, starting 0.3 inch from the top.
                     .DrawString(lblcompname.Text, PrintFont, MyBrush, (k * 162) + 2, (i * 85) + 10 + 20)
                 End With
+                PrintFont.Dispose()
                 PrintFont = New Font("Lucida Console", 6, FontStyle.Bold)
                 e.Graphics.DrawImage(_c1BarCode.Image, ((k * 162) + 2), ((i * 85) + 25 + 20), 70, 24)
 
@@ -77,9 +80,11 @@ Partial Public Class FrmBarcodePrint
                     .DrawString(lblPKD.Text, PrintFont, MyBrush, (k * 162) + 2 + 70, (i * 85) + 38 + 20)
                     .DrawString(lblMRP.Text, PrintFont, MyBrush, (k * 162) + 2 + 70, (i * 85) + 25 + 20)
 
+                    PrintFont.Dispose()
                     PrintFont = New Font("Lucida Console", 7, FontStyle.Bold)
                     .DrawString(lblRs.Text, PrintFont, MyBrush, (k * 162) + 2, (i * 85) + 73 + 20)
 
+                    PrintFont.Dispose()
                     PrintFont = New Font("Lucida Console", 6, FontStyle.Bold)
                     .DrawString(lbltax.Text, PrintFont, MyBrush, (k * 162) + 2 + 70, (i * 85) + 73 + 20)
                 End With
@@ -126,13 +131,13 @@ Partial Public Class FrmBarcodePrint
             ' tags typed, and always prints at least one label.
             _c1BarCode.Visible = True
             _c1BarCode.Refresh()
-3:          i = Val(Mid(Format(StartTagPosition / 5, "0.00"), 1, InStr(Format(StartTagPosition / 5, "0.00"), ".") - 1))
-            If Val(Mid(Format(StartTagPosition / 5, "0.00"), InStr(Format(StartTagPosition / 5, "0.00"), ".") + 1)) > 0 Then
+3:          i = Val(Mid((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), 1, InStr((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), ".") - 1))
+            If Val(Mid((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), InStr((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), ".") + 1)) > 0 Then
                 i = i + 1
             End If
             i = i - 1
 
-            k = Val(Mid(Format(StartTagPosition / 5, "0.00"), 1, InStr(Format(StartTagPosition / 5, "0.00"), ".") - 1))
+            k = Val(Mid((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), 1, InStr((StartTagPosition / 5).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), ".") - 1))
             k = StartTagPosition - (k * 5)
             If k <= 0 Then k = 5
             k = k - 1
@@ -159,11 +164,11 @@ Partial Public Class FrmBarcodePrint
 
             StartTagPosition = StartTagPosition + 1
             TxtNo_Tags.Text = Val(TxtNo_Tags.Text) - 1
-            ' Continues on a new page from position 1 with the remaining count.
+            ' Continues on a new page from position 1 with the remaining count, if any remain.
             If StartTagPosition > 65 Then
                 StartTagPosition = 1
                 PrintF = True
-                e.HasMorePages = True
+                e.HasMorePages = Val(TxtNo_Tags.Text) > 0
                 Exit Sub
             End If
             If Val(TxtNo_Tags.Text) > 0 Then GoTo 3
@@ -233,6 +238,10 @@ Partial Public Class FrmBarcodePrint
 
             e.HasMorePages = False
         End If
+        Finally
+            PrintFont.Dispose()
+            MyBrush.Dispose()
+        End Try
     End Sub
 
     Private Sub DtpTranDate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DtpTranDate.KeyDown
@@ -264,6 +273,9 @@ Partial Public Class FrmBarcodePrint
         SKPrint.PrinterSettings.Copies = 1
         Dim intCounter As Integer
         ' The combo shows PaperName while each item keeps the whole PaperSize object.
+        comboPaperSize.Items.Clear()
+        comboPaperSource.Items.Clear()
+        comboPrintResolution.Items.Clear()
         comboPaperSize.DisplayMember = "PaperName"
         For intCounter = 0 To SKPrint.PrinterSettings.PaperSizes.Count - 1
             Dim objPaperSize As PaperSize

@@ -227,14 +227,14 @@ Partial Public Class FrmBarcodePrint
         If FileSystem.Dir(conset.SKCurDir & "\SupBarPrint.Bat", FileAttribute.Normal) = "" Then
             FileOpen(1, conset.SKCurDir & "\SupBarPrint.Bat", OpenMode.Output, OpenAccess.Write, OpenShare.Default, Len(1))
             ' Copies the label file to the PRN device, which is where the printer is expected.
-            PrintLine(1, "type " & conset.SKCurDir & "\SupBarPrint.txt>prn")
+            PrintLine(1, "type """ & conset.SKCurDir & "\SupBarPrint.txt"">prn")
             PrintLine(1, "Exit")
             FileClose(1)
         End If
 
 
         ' Shell starts the batch and returns without waiting for printing to finish.
-        Shell(conset.SKCurDir & "\SupBarPrint.Bat")
+        Shell("""" & conset.SKCurDir & "\SupBarPrint.Bat""")
 
     End Sub
 

@@ -84,7 +84,7 @@ Public Class BarcodeTests
                            Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("BQ,") And L.EndsWith(",8901000091011")))
                            Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("AA,") And L.EndsWith(",Roasted & Salted Cas")))
                            Assert.Equal(6, Lines.Count(Function(L) L.StartsWith("AB,") And L.EndsWith(",Rs.99.00")))
-                           Assert.Contains("SupBarPrint.txt>prn", File.ReadAllText(Path.Combine(SKCurDir, "SupBarPrint.Bat")))
+                           Assert.Contains("SupBarPrint.txt"">prn", File.ReadAllText(Path.Combine(SKCurDir, "SupBarPrint.Bat")))
                            Printed(Since, "SupBarPrint.txt")
                        End Sub)
                    Finally

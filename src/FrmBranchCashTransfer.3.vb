@@ -31,10 +31,15 @@ Partial Public Class FrmBranchCashTransfer
         BrnCode = 0
         StrCompID = ""
 
+        If InStr(Trim(CboBranch.Text), "`") <= 0 Then
+            MsgBox("Invalid Branch")
+            Exit Sub
+        End If
         rss = conset.SKDATA("SELECT * FROM Branch  with (nolock) WHERE Branch='" & Replace(Mid(Trim(CboBranch.Text), 1, InStr(Trim(CboBranch.Text), "`") - 1), "'", "''") & "'", conset.MainCon)
         If rss.Read Then
             StrCompID = Trim(rss.Item("CompCode") & "")
         End If
+        rss.Close()
         If Trim(StrCompID) <> "" Then
             StrCompID = Trim(StrCompID) & Mid(Trim(conset.TRANDB), 6) & ".Dbo."
         Else
@@ -71,6 +76,7 @@ Partial Public Class FrmBranchCashTransfer
                 CashCode = rss.Item("ParamLong")
             End If
         End If
+        rss.Close()
 
         If Val(CashCode) = 0 Then
             MsgBox("Invalid Reverse Branch A/C Code")
@@ -593,10 +599,12 @@ L1:
                         TRANS.Rollback()
                         conset.ADOMainCon.RollbackTrans()
                     End If
-                    GoTo L0
+                    Resume L0
                 Else
-                    TRANS.Rollback()
-                    conset.ADOMainCon.RollbackTrans()
+                    If flg = 1 Then
+                        TRANS.Rollback()
+                        conset.ADOMainCon.RollbackTrans()
+                    End If
                 End If
             Else
                 TRANS.Commit()

@@ -178,6 +178,7 @@ Partial Public Class FrmBranchCashTransfer
         Condt = Condt & " Order by Sno,RDate,CashcounterCode,RecIssNo"
         Cn = New SqlClient.SqlConnection
         Cn.ConnectionString = TranStr
+        Try
         Cn.Open()
         Da = New SqlClient.SqlDataAdapter(Condt, Cn)
         ' The parameter is added every time, but the query refers to it only when a node other
@@ -186,6 +187,9 @@ Partial Public Class FrmBranchCashTransfer
         DS = New DataSet
         ' The table name carries Node_Id, and the binding below has to use the same name.
         Da.Fill(DS, "SKCashTrans" & Node_Id)
+        Finally
+            Cn.Dispose()
+        End Try
         With DataProduct
             .Visible = True
             .DataSource = Nothing

@@ -62,9 +62,9 @@ Partial Public Class FrmCashCounterReportS
         qry = qry & " Left join " & MAINDB & ".Dbo.SubProduct S On S.SubCode=D.SubCode "
         qry = qry & " Where isnull(D.De,'')<>'Y' and D.RDate between @FrDate and @ToDate "
         qry = qry & " group by RDate "
-        ' Range totals are added only when the two picker values differ, so a single-day report
+        ' Range totals are added only when the two picker dates differ, so a single-day report
         ' ends at its day total.
-        If DtpFrDate.Value <> DtpToDate.Value Then
+        If DtpFrDate.Value.Date <> DtpToDate.Value.Date Then
             qry = qry & " union all "
             qry = qry & " select TaxPer,6 Rno,2 Sno,0 SubCode,Null RDate,'Sales Total '+ cast(TaxPer as varchar(10)) + '%' SubProName,Null Pieces,Sum(AMOUNT) Amount from Sales D "
             qry = qry & " Left join " & MAINDB & ".Dbo.SubProduct S On S.SubCode=D.SubCode "
@@ -97,6 +97,7 @@ Partial Public Class FrmCashCounterReportS
         DaSales.SelectCommand.Parameters.Add("@ToDate", SqlDbType.DateTime).Value = DtpToDate.Value.Date
         DsSales = New DataSet
         DaSales.Fill(DsSales, "SKSalRepView" & Node_Id)
+        ConSales.Close()
 
         With Msf
             ' Clearing the source first drops the old binding before the new table is bound.

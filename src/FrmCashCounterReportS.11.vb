@@ -125,6 +125,7 @@ Partial Public Class FrmCashCounterReportS
             Shell(SKCurDir & "\" & "SupSalPrint.Bat", AppWinStyle.MinimizedFocus)
             Exit Sub
 ERR1:
+            FileClose(1)
             MsgBox(Err.Description)
             Err.Description = ""
         ElseIf e.KeyCode = Keys.F4 Then

@@ -823,6 +823,7 @@ Partial Public Class FrmCashCounterReportS
                 ' the grid.
                 ViewColl()
             Loop
+            If SKSqlConn.State Then SKSqlConn.Close()
             If Val(StrPayTotalC) <> 0 Or Val(StrPayTotalD) <> 0 Then
                 Ds(0) = "Total"
                 Ds(1) = ""
@@ -968,6 +969,7 @@ Partial Public Class FrmCashCounterReportS
                 ' Each cheque bill's keys are in the file when ViewCheque is called.
                 ViewCheque()
             Loop
+            If SKSqlConn.State Then SKSqlConn.Close()
             ' Same two total rows as the payment list: the separate figures, then C minus D.
             If Val(StrPayTotalC) <> 0 Or Val(StrPayTotalD) <> 0 Then
                 Ds(0) = "Total"
@@ -1108,6 +1110,7 @@ Partial Public Class FrmCashCounterReportS
                 RecIssFlag = "R"
                 ViewCollR()
             Loop
+            If SKSqlConn.State Then SKSqlConn.Close()
             ' Only one total row is added here. The credit branches have no C-minus-D row.
             If Val(StrPayTotalC) <> 0 Or Val(StrPayTotalD) <> 0 Then
                 Ds(0) = "Total"
@@ -1227,6 +1230,7 @@ Partial Public Class FrmCashCounterReportS
                 RecIssFlag = "I"
                 ViewCollR()
             Loop
+            If SKSqlConn.State Then SKSqlConn.Close()
             If Val(StrPayTotalC) <> 0 Or Val(StrPayTotalD) <> 0 Then
                 Ds(0) = "Total"
                 Ds(1) = ""

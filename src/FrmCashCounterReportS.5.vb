@@ -63,9 +63,11 @@ Partial Public Class FrmCashCounterReportS
                 Temp(0) = "Select * from BranchInventoryTrans I where isnull(i.de,'')<>'Y' and I.Trandate<='" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and RecIss='R' and isnull(Recd,'')<>'Y' and branch=" & Val(Trim(SKPARAMCONTROL("DEFAULTBRANCHCODE", "PARAMLONG"))) & " "
                 SQLCNP = SKDATA(Temp(0), TranCon)
                 If SQLCNP.Read Then
+                    SQLCNP.Close()
                     MsgBox("Branch Receipts is Pending")
                     Exit Sub
                 End If
+                SQLCNP.Close()
                 If UCase(Trim(OFFLINESERVER)) = "Y" Then
                     Cont = "CASH COUNTER REPORT - OFFLINE [" & Trim(DefaultBranchName) & "]"
                 Else
@@ -143,7 +145,7 @@ Partial Public Class FrmCashCounterReportS
                 ' CashReport.Bat is run as it stands. It sends CashReport.txt to PRN.
                 If Dir(SKCurDir & "\CashReport.Bat", FileAttribute.Normal) = "" Then
                     FileOpen(1, SKCurDir & "\CashReport.Bat", OpenMode.Output, OpenAccess.Write, , Len(1))
-                    PrintLine(1, "type " & SKCurDir & "\CashReport.txt>Prn")
+                    PrintLine(1, "type """ & SKCurDir & "\CashReport.txt"">Prn")
                     PrintLine(1, "Exit")
                     FileClose(1)
                 End If
@@ -187,9 +189,11 @@ Partial Public Class FrmCashCounterReportS
                 Temp(0) = "Select * from BranchInventoryTrans I where isnull(i.de,'')<>'Y' and I.Trandate<='" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and RecIss='R' and isnull(Recd,'')<>'Y' and branch=" & Val(Trim(SKPARAMCONTROL("DEFAULTBRANCHCODE", "PARAMLONG"))) & " "
                 SQLCNP = SKDATA(Temp(0), TranCon)
                 If SQLCNP.Read Then
+                    SQLCNP.Close()
                     MsgBox("Branch Receipts is Pending")
                 Else
-                    Shell(SKCurDir & "\CashReport.Bat", vbMinimizedFocus)
+                    SQLCNP.Close()
+                    Shell("""" & SKCurDir & "\CashReport.Bat""", vbMinimizedFocus)
                     MsgBox("Print Over")
                 End If
 ' Every path that reaches here reopens CashReport.txt for output, which leaves it empty.

@@ -219,6 +219,8 @@ Partial Public Class FrmCashCounterReportS
             .SetCellStyle(.Rows.Count - 1, 4, cs2)
             .SetCellStyle(.Rows.Count - 1, 5, cs2)
 
+            dataread.Close()
+
             ' A blank row sets the customer block apart from the footer.
             .Rows.Count = .Rows.Count + 1
 

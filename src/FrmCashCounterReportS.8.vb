@@ -223,6 +223,7 @@ Partial Public Class FrmCashCounterReportS
                 .Item(.Rows.Count - 1, 4) = SrStr1(3)
                 .Item(.Rows.Count - 1, 5) = SrStr1(4)
             End While
+            RdSR.Close()
             I = I + 1
             SrStr1(0) = "Tot.Items: "
             SrStr1(1) = FsumAmt

@@ -552,11 +552,12 @@ Partial Public Class FrmCashCounterReportS
                             .SetCellStyle(.Row, i, csr)
                         Next
                     End If
-                    ' Only the column totals restart at a mode change. Tot1, the bill count,
-                    ' carries on, so the counts are cumulative: 3 cash bills then 2 card bills
-                    ' print Total ( 3 ) and then Total ( 5 ).
+                    ' All totals restart at a mode change, including Tot1, the bill count, so
+                    ' each mode shows its own count: 3 cash bills then 2 card bills
+                    ' print Total ( 3 ) and then Total ( 2 ).
                     GTot = 0
                     Tot2 = 0
+                    Tot1 = 0
                     .Rows.Count = .Rows.Count + 2
                     .Item(.Rows.Count - 2, 2) = "*"
                     .Row = .Rows.Count - 1

@@ -28,7 +28,7 @@ Partial Public Class FrmConversion
                             If Trim(Dt1.Rows(R).Item("Ac_Key") & "") = "" And _
                                 UCase(Trim(Dt1.Rows(R).Item("Ac_Name") & "")) = "" Then
                             Else
-                                If SKCREATE("Insert Into DBACCTMAST(Ac_Page,Ac_Key,Ac_No,Ac_Name,CusCode,Amount) values(" & Val(Dt1.Rows(R).Item("Ac_Page") & "") & ",'" & Dt1.Rows(R).Item("Ac_Key") & "','" & Dt1.Rows(R).Item("Ac_No") & "','" & Dt1.Rows(R).Item("Ac_Name") & "',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
+                                If SKCREATE("Insert Into DBACCTMAST(Ac_Page,Ac_Key,Ac_No,Ac_Name,CusCode,Amount) values(" & Val(Dt1.Rows(R).Item("Ac_Page") & "") & ",'" & Replace(Dt1.Rows(R).Item("Ac_Key") & "", "'", "") & "','" & Replace(Dt1.Rows(R).Item("Ac_No") & "", "'", "") & "','" & Dt1.Rows(R).Item("Ac_Name") & "',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
                                 Else
                                     If InStr(UCase(Trim(Dt1.Rows(R).Item("Ac_Name") & "")), "'") > 0 Then
                                         Str = Mid$(UCase(Trim(Dt1.Rows(R).Item("Ac_Name") & "")), 1, InStr(UCase(Trim(Dt1.Rows(R).Item("Ac_Name") & "")), "'") - 1) & Mid$(UCase(Trim(Dt1.Rows(R).Item("Ac_Name") & "")), InStr(UCase(Trim(Dt1.Rows(R).Item("Ac_Name") & "")), "'") + 1)
@@ -37,11 +37,11 @@ Partial Public Class FrmConversion
                                     End If
 
                                     If Not Trim(Str) = "" Then
-                                        If SKCREATE("Insert Into DBACCTMAST(Ac_Page,Ac_Key,Ac_No,Ac_Name,CusCode,Amount) values(" & Val(Dt1.Rows(R).Item("Ac_Page") & "") & ",'" & Dt1.Rows(R).Item("Ac_Key") & "','" & Dt1.Rows(R).Item("Ac_No") & "','" & Trim(Str) & "',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
+                                        If SKCREATE("Insert Into DBACCTMAST(Ac_Page,Ac_Key,Ac_No,Ac_Name,CusCode,Amount) values(" & Val(Dt1.Rows(R).Item("Ac_Page") & "") & ",'" & Replace(Dt1.Rows(R).Item("Ac_Key") & "", "'", "") & "','" & Replace(Dt1.Rows(R).Item("Ac_No") & "", "'", "") & "','" & Trim(Str) & "',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
 
                                         Else
                                             Str = InputBox("Error At Line [Key] " & Dt1.Rows(R).Item("Ac_Key") & " [Name] " & Trim(Str), " Are You ReTry  S.Solsatro", Trim(Str))
-                                            If SKCREATE("Insert Into DBACCTMAST(Ac_Key,Ac_No,Ac_Name,CusCode,Amount) values('" & Dt1.Rows(R).Item("Ac_Key") & "','" & Dt1.Rows(R).Item("Ac_No") & "','" & Trim(Str) & "',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
+                                            If SKCREATE("Insert Into DBACCTMAST(Ac_Page,Ac_Key,Ac_No,Ac_Name,CusCode,Amount) values(" & Val(Dt1.Rows(R).Item("Ac_Page") & "") & ",'" & Replace(Dt1.Rows(R).Item("Ac_Key") & "", "'", "") & "','" & Replace(Dt1.Rows(R).Item("Ac_No") & "", "'", "") & "','" & Trim(Str) & "',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
 
                                             Else
                                                 MsgBox("error")
@@ -82,14 +82,14 @@ Partial Public Class FrmConversion
                                 If SKCREATE("Insert Into DBSLACCT(Ac_Key,Sa_GLCode,Ac_Name,CusCode,Amount) values('" & Dt1.Rows(R).Item("Sa_code") & "','" & Dt1.Rows(R).Item("Sa_GLCode") & "','',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
 
                                 Else
-                                    Str = ""
+                                    Str = Trim(Dt1.Rows(R).Item("Sa_code") & "")
 
                                     If Not Trim(Str) = "" Then
-                                        If SKCREATE("Insert Into DBSLACCT(Ac_Key,Sa_GLCode,Ac_Name,CusCode,Amount) values('" & Dt1.Rows(R).Item("Sa_code") & "','" & Dt1.Rows(R).Item("Sa_GLCode") & "','" & Trim(Str) & "',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
+                                        If SKCREATE("Insert Into DBSLACCT(Ac_Key,Sa_GLCode,Ac_Name,CusCode,Amount) values('" & Replace(Trim(Str), "'", "''") & "','" & Dt1.Rows(R).Item("Sa_GLCode") & "','',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
 
                                         Else
                                             Str = InputBox("Error At Line [Key] " & Dt1.Rows(R).Item("Sa_code") & " [Name] " & Trim(Str), " Are You ReTry  S.Solsatro", Trim(Str))
-                                            If SKCREATE("Insert Into DBSLACCT(Ac_Key,Sa_GLCode,Ac_Name,CusCode,Amount) values('" & Dt1.Rows(R).Item("Sa_code") & "','" & Dt1.Rows(R).Item("Sa_GLCode") & "','" & Trim(Str) & "',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
+                                            If SKCREATE("Insert Into DBSLACCT(Ac_Key,Sa_GLCode,Ac_Name,CusCode,Amount) values('" & Replace(Trim(Str), "'", "''") & "','" & Dt1.Rows(R).Item("Sa_GLCode") & "','',0," & Val(Dt1.Rows(R).Item("Amount") & "") & ")", MainCon) = True Then
 
                                             Else
                                                 MsgBox("error")
@@ -185,7 +185,7 @@ Partial Public Class FrmConversion
                                         If SKCREATE("Insert Into DBProduct(Pr_code,Pr_name,Pr_taxcd,Pr_pfdistb,Pr_comdity,Pr_mfr,Pr_type,pr_generic,Pr_applitn,Pr_markby,pr_schedule,Pr_rack,pr_shelf,Pr_PurPer,SubCode) values('" & Dt1.Rows(R).Item("Pr_code") & "','" & Trim(Str1) & "','" & Dt1.Rows(R).Item("Pr_taxcd") & "','" & Dt1.Rows(R).Item("Pr_pfdistb") & "','" & Dt1.Rows(R).Item("Pr_comdity") & "','DEYS','" & Dt1.Rows(R).Item("Pr_type") & "','" & Dt1.Rows(R).Item("pr_generic") & "','" & Dt1.Rows(R).Item("Pr_applitn") & "','DEYS','" & Dt1.Rows(R).Item("pr_schdule") & "','" & Dt1.Rows(R).Item("Pr_rack") & "','" & Dt1.Rows(R).Item("pr_shelf") & "'," & Val(Dt1.Rows(R).Item("Pr_PurPer") & "") & ",0)", MainCon) = True Then
                                             GoTo loop7
                                         End If
-                                        If SKCREATE("Insert Into DBProduct(Pr_code,Pr_name,Pr_taxcd,Pr_pfdistb,Pr_comdity,Pr_mfr,Pr_type,pr_generic,Pr_applitn,Pr_markby,pr_schedule,Pr_rack,pr_shelf,Pr_PurPer,SubCode) values('" & Dt1.Rows(R).Item("Pr_code") & "','SOLACID-170ML,ANTACID','" & Dt1.Rows(R).Item("Pr_taxcd") & "','" & Dt1.Rows(R).Item("Pr_pfdistb") & "','" & Dt1.Rows(R).Item("Pr_comdity") & "','DEYS','" & Dt1.Rows(R).Item("Pr_type") & "','" & Dt1.Rows(R).Item("pr_generic") & "','" & Dt1.Rows(R).Item("Pr_applitn") & "','DEYS','" & Dt1.Rows(R).Item("pr_schdule") & "','" & Dt1.Rows(R).Item("Pr_rack") & "','" & Dt1.Rows(R).Item("pr_shelf") & "'," & Val(Dt1.Rows(R).Item("Pr_PurPer") & "") & ",0)", MainCon) = True Then
+                                        If SKCREATE("Insert Into DBProduct(Pr_code,Pr_name,Pr_taxcd,Pr_pfdistb,Pr_comdity,Pr_mfr,Pr_type,pr_generic,Pr_applitn,Pr_markby,pr_schedule,Pr_rack,pr_shelf,Pr_PurPer,SubCode) values('" & Dt1.Rows(R).Item("Pr_code") & "','" & Replace(Trim(Str1), "'", "") & "','" & Dt1.Rows(R).Item("Pr_taxcd") & "','" & Dt1.Rows(R).Item("Pr_pfdistb") & "','" & Dt1.Rows(R).Item("Pr_comdity") & "','DEYS','" & Dt1.Rows(R).Item("Pr_type") & "','" & Dt1.Rows(R).Item("pr_generic") & "','" & Dt1.Rows(R).Item("Pr_applitn") & "','DEYS','" & Dt1.Rows(R).Item("pr_schdule") & "','" & Dt1.Rows(R).Item("Pr_rack") & "','" & Dt1.Rows(R).Item("pr_shelf") & "'," & Val(Dt1.Rows(R).Item("Pr_PurPer") & "") & ",0)", MainCon) = True Then
                                             GoTo loop7
                                         End If
                                     Else
@@ -237,7 +237,7 @@ loop2:
                                         If SKCREATE("Insert Into DBProduct(Pr_code,Pr_name,Pr_taxcd,Pr_pfdistb,Pr_comdity,Pr_mfr,Pr_type,pr_generic,Pr_applitn,Pr_markby,pr_schedule,Pr_rack,pr_shelf,Pr_PurPer,SubCode) values('" & Dt1.Rows(R).Item("Pr_code") & "','" & Trim(Str) & "','" & Dt1.Rows(R).Item("Pr_taxcd") & "','" & Dt1.Rows(R).Item("Pr_pfdistb") & "','" & Dt1.Rows(R).Item("Pr_comdity") & "','" & Dt1.Rows(R).Item("Pr_mfr") & "','" & Dt1.Rows(R).Item("Pr_type") & "','" & Trim(Str2) & "','" & Dt1.Rows(R).Item("Pr_applitn") & "','" & Dt1.Rows(R).Item("Pr_markby") & "','" & Dt1.Rows(R).Item("pr_schdule") & "','" & Dt1.Rows(R).Item("Pr_rack") & "','" & Dt1.Rows(R).Item("pr_shelf") & "'," & Val(Dt1.Rows(R).Item("Pr_PurPer") & "") & ",0)", MainCon) = True Then
                                             GoTo loop7
                                         End If
-                                        GoTo loop1
+                                        GoTo loop8
 
 loop8:
                                         Dim Str3 As String
@@ -297,6 +297,7 @@ loop7:
         Dim Cmd1 As New SqlCommandBuilder(Adp1)
         Dt1.Clear()
         Adp1.Fill(Dt1)
+        Cnn.Close()
         If Not SKCREATE("truncate table TagType", MainCon) Then
             MsgBox("TagType Create Error")
             Exit Sub
@@ -335,6 +336,7 @@ loop7:
         Dim Cmd2 As New SqlCommandBuilder(Adp2)
         Dt2.Clear()
         Adp2.Fill(Dt2)
+        Cnn2.Close()
         If Not SKCREATE("truncate table PDepartment", MainCon) Then
             MsgBox("PDepartment Create Error")
             Exit Sub
@@ -372,6 +374,7 @@ loop7:
         Dim CMd6 As New SqlCommandBuilder(Adp4)
         Dt3.Clear()
         Adp4.Fill(Dt3)
+        Cnn3.Close()
         If Not SKCREATE("truncate table Division", MainCon) Then
             MsgBox("Division Create Error")
             Exit Sub
@@ -651,6 +654,7 @@ loop25:
         Cmd6 = New SqlCommandBuilder(Adp6)
         Dt1.Clear()
         Adp6.Fill(Dt1)
+        Cnn4.Close()
 
         If Not SKCREATE("truncate table Product", MainCon) Then
             MsgBox("Product Create Error")
@@ -691,6 +695,7 @@ loop25:
         Dim Cmd3 As New SqlCommandBuilder(Adp3)
         Dt1.Clear()
         Adp3.Fill(Dt1)
+        Cnn5.Close()
         If Not SKCREATE("truncate table SubProduct", MainCon) Then
             MsgBox("ItemMaster Create Error")
             Exit Sub
@@ -731,6 +736,7 @@ loop25:
         Dim Cmd4 As New SqlCommandBuilder(Adp8)
         Dt1.Clear()
         Adp8.Fill(Dt1)
+        Cnn6.Close()
         If Not SKCREATE("truncate table RateMaster", MainCon) Then
             MsgBox("RateMaster Create Error")
             Exit Sub
@@ -778,6 +784,7 @@ loop25:
         Dim Cmd5 As New SqlCommandBuilder(Adp5)
         Dt1.Clear()
         Adp5.Fill(Dt1)
+        Cnn7.Close()
 
 
         If Not SKCREATE("truncate table AreaMaster", MainCon) Then
@@ -827,6 +834,7 @@ loop25:
         Dim Cmd7 As New SqlCommandBuilder(Adp7)
         Dt1.Clear()
         Adp7.Fill(Dt1)
+        Cnn8.Close()
         If Not SKCREATE("Delete from Customer where (de='C' or de='X') ", MainCon) Then
             MsgBox("AcHeadMaster Create Error")
             Exit Sub
@@ -851,7 +859,7 @@ loop25:
                 MsgBox("AcHeadMaster Error")
                 Exit Sub
             End If
-            If Not SKCREATE("Insert Into AcHeadMaster(acgroup,dealerseal,category,CusCode,de,TnGstNo,LicenceName1,LicenceName2,LicenceNo1,LicenceNo2,LicenceNo3,LicenceNo4,LicenceNo5,LicenceNo6,LocalOutState) values('ASSETS','" & UCase(Trim(Dt1.Rows(R).Item("Sl_code") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_type") & "")) & "'," & Val(Ano) & ",'C','" & UCase(Trim(Dt1.Rows(R).Item("Sl_tngst") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lnoname") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lnonam2") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno1") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno2") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno3") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno4") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno5") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno6") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_istate") & "")) & "')", TranCon) Then
+            If Not SKCREATE("Insert Into AcHeadMaster(acgroup,dealerseal,category,CusCode,de,TnGstNo,LicenceName1,LicenceName2,LicenceNo1,LicenceNo2,LicenceNo3,LicenceNo4,LicenceNo5,LicenceNo6,LocalOutState) values('ASSETS','" & UCase(Trim(Replace(Dt1.Rows(R).Item("Sl_code") & "", "'", "''"))) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_type") & "")) & "'," & Val(Ano) & ",'C','" & UCase(Trim(Dt1.Rows(R).Item("Sl_tngst") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lnoname") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lnonam2") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno1") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno2") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno3") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno4") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno5") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_lno6") & "")) & "','" & UCase(Trim(Dt1.Rows(R).Item("Sl_istate") & "")) & "')", TranCon) Then
                 MsgBox("AcHeadMaster Error")
                 Exit Sub
             End If
@@ -873,6 +881,7 @@ loop25:
         Cmd7 = New SqlCommandBuilder(Adp7)
         Dt1.Clear()
         Adp7.Fill(Dt1)
+        Cnn8.Close()
 
         R = 0
         Do While R < Dt1.Rows.Count

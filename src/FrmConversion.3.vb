@@ -104,6 +104,8 @@ StLop1:
                     GoTo StLop1
                 Else
                     MsgBox("Sorry this Record Not Save")
+                    msyscon.Close()
+                    Trnscon.Close()
                     Exit Sub
                 End If
             End If
@@ -405,6 +407,7 @@ StLop1:
                     PurVal = Val(PurVal) + Val(SDR.Item("Sales_Amount") & "")
                     SaleVal = Val(SaleVal) + Val(SDR.Item("tax_amount") & "")
                 End While
+                If SDR.IsClosed = False Then SDR.Close()
                 '********sales return
                 SDR = conset.SKDATA("Select * from JewelCare1.Dbo.Sales_Det3 with (nolock) where Sales_Code=" & Val(eAP_dt.Rows(R)("Sales_Code") & ""), SrystaConnection)
                 While SDR.Read
@@ -599,6 +602,7 @@ StLop1:
                     sararte = Val(sararte) + Val(SDR.Item("Sr_Amount") & "")
                     saramt = Val(saramt) + Val(SDR.Item("tax_amount") & "")
                 End While
+                If SDR.IsClosed = False Then SDR.Close()
                 SDR = conset.SKDATA("Select * from JewelCare1.Dbo.Purc_det with (nolock) where Purc_Code=" & Val(eAP_dt.Rows(R)("Purc_Code") & ""), SrystaConnection)
                 ' Purchase lines are read only when the bill has a non-zero Purc_Code.
                 If Val(eAP_dt.Rows(R)("Purc_Code") & "") <> 0 Then
@@ -801,6 +805,7 @@ StLop1:
                         x = Val(x) + Val(SDR.Item("total_Amount") & "")
                     End While
                 End If
+                If SDR.IsClosed = False Then SDR.Close()
                 J = 0
                 If Val(PurVal) <> 0 Then
                     ' The shared row variables are cleared before each collection row, so weights
@@ -1383,9 +1388,9 @@ StLop1:
                 ' This is the tally check. J is sales amount plus sales tax, minus card,
                 ' savings-scheme, old-gold purchase, sales-return amount, sales-return tax and
                 ' discount. For example 10000 + 300 - 2000 - 1500 = 6800, so cash_amount must be
-                ' 6800. The comparison is exact on doubles, so even a 0.01 difference warns. A
-                ' mismatch only shows a message; the bill is still written.
-                If Not Val(eAP_dt.Rows(R)("cash_amount") & "") = Val(J) Then
+                ' 6800. Both sides are rounded to the cent before comparing, so a 0.01 difference
+                ' still warns. A mismatch only shows a message; the bill is still written.
+                If Not Math.Round(Val(eAP_dt.Rows(R)("cash_amount") & ""), 2) = Math.Round(Val(J), 2) Then
                     MsgBox("Cash Amount Not Tally")
                 End If
                 ' The cash row is written only when the bill's cash_amount is non-zero. Its Amount
@@ -1492,6 +1497,9 @@ m1:
             sTrans.Commit()
             MsgBox("Process Finished")
         End If
+        If SrystaConnection IsNot Nothing Then SrystaConnection.Close()
+        If Trnscon IsNot Nothing Then Trnscon.Close()
+        If msyscon IsNot Nothing Then msyscon.Close()
 
     End Sub
 

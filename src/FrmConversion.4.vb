@@ -16,6 +16,7 @@ Partial Public Class FrmConversion
         ODBCAdp = New SqlClient.SqlDataAdapter("Select distinct 0 mid_pur_Rate,mid_eancode,mid_max_rate,mid_mrp,mid_item_code from RateTest where isnull(mid_eancode,'')<>'' order by mid_item_code,mid_eancode", MNTCON)
         objDataSet = New DataSet
         ODBCAdp.Fill(objDataSet, "SKSuperConversion" & conset.Node_Id)
+        MNTCON.Close()
         With DataProduct
             ' The loops read cells by column name, so the aliases in the SELECT above must keep
             ' these exact names.
@@ -180,6 +181,7 @@ ERRH:
         ODBCAdp = New SqlClient.SqlDataAdapter("Select distinct category,departmentcode from inventory order by category", MNTCON)
         objDataSet = New DataSet
         ODBCAdp.Fill(objDataSet, "SKSuperConversion" & conset.Node_Id)
+        MNTCON.Close()
         With DataProduct
             .DataSource = objDataSet.Tables("SKSuperConversion" & conset.Node_Id)
             .Refresh()
@@ -193,8 +195,8 @@ ERRH:
                     SkPrgBar.Refresh()
                     Label1.Text = "PDepartment " & "Processing " & .Rows.Count & " - " & i & " = " & .Rows.Count - i
                     Label1.Refresh()
-                    strDep = Trim(.Item("category", i).Value)
-                    STRPDep = Trim(.Item("departmentcode", i).Value)
+                    strDep = Trim(.Item("category", i).Value & "")
+                    STRPDep = Trim(.Item("departmentcode", i).Value & "")
                     ' Pairs with a blank category or department are skipped, so no department is
                     ' created for them and their inventory rows are left unchanged.
                     If Trim(strDep) = "" Or Trim(STRPDep) = "" Then GoTo SKIP
@@ -262,6 +264,7 @@ SKIP:
         ODBCAdp = New SqlClient.SqlDataAdapter("Select distinct BrandCode from inventory order by BrandCode", MNTCON)
         objDataSet = New DataSet
         ODBCAdp.Fill(objDataSet, "SKSuperConversion" & conset.Node_Id)
+        MNTCON.Close()
         With DataProduct
             .DataSource = objDataSet.Tables("SKSuperConversion" & conset.Node_Id)
             .Refresh()
@@ -275,7 +278,7 @@ SKIP:
                     SkPrgBar.Refresh()
                     Label1.Text = "Brand " & "Processing " & .Rows.Count & " - " & i & " = " & .Rows.Count - i
                     Label1.Refresh()
-                    strBrand = Trim(.Item("BrandCode", i).Value)
+                    strBrand = Trim(.Item("BrandCode", i).Value & "")
                     If Trim(strBrand) = "" Then GoTo SKIP
                     ' Brand values reach the SQL below without their quotes being doubled. Any
                     ' brand containing an apostrophe is reported to the user and skipped, so no
@@ -342,6 +345,7 @@ SKIP:
         ODBCAdp = New SqlClient.SqlDataAdapter("Select distinct SubCategoryCode,Category from inventory order by SubCategoryCode", MNTCON)
         objDataSet = New DataSet
         ODBCAdp.Fill(objDataSet, "SKSuperConversion" & conset.Node_Id)
+        MNTCON.Close()
         With DataProduct
             .DataSource = objDataSet.Tables("SKSuperConversion" & conset.Node_Id)
             .Refresh()
@@ -356,8 +360,8 @@ SKIP:
                     SkPrgBar.Refresh()
                     Label1.Text = "Product " & "Processing " & .Rows.Count & " - " & i & " = " & .Rows.Count - i
                     Label1.Refresh()
-                    strSubCat = Trim(.Item("SubCategoryCode", i).Value)
-                    StrCat = Trim(.Item("Category", i).Value)
+                    strSubCat = Trim(.Item("SubCategoryCode", i).Value & "")
+                    StrCat = Trim(.Item("Category", i).Value & "")
                     If Trim(strSubCat) = "" Then GoTo SKIP
 
                     ' Products are matched by name only. When a product already exists, its

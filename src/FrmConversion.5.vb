@@ -25,6 +25,7 @@ Partial Public Class FrmConversion
         TadaAdapter = New SqlClient.SqlDataAdapter("Select distinct * from inventory order by InventoryCode", ScoCon)
         tadadataset = New DataSet
         TadaAdapter.Fill(tadadataset, "SKSuperConversion" & Node_Id)
+        ScoCon.Close()
 
         With DataProduct
             .DataSource = tadadataset.Tables("SKSuperConversion" & Node_Id)
@@ -48,8 +49,8 @@ Partial Public Class FrmConversion
                     ' reads "50 - 10 = 40".
                     Label1.Text = "SubProduct Processing " & DataProduct.Rows.Count & " - " & Counter & " = " & DataProduct.Rows.Count - Counter
                     Label1.Refresh()
-                    StrCompName = Trim(DataProduct.Item("description", Counter).Value)
-                    StrShortName = Trim(DataProduct.Item("Shortdescription", Counter).Value)
+                    StrCompName = Trim(DataProduct.Item("description", Counter).Value & "")
+                    StrShortName = Trim(DataProduct.Item("Shortdescription", Counter).Value & "")
                     ' subshname is written below without doubling quotes. Short names containing
                     ' an apostrophe are reported for manual entry and skipped.
                     If InStr(Trim(StrShortName), "'", CompareMethod.Text) > 0 Then
@@ -214,6 +215,7 @@ SKError:
         TadaAdapter = New SqlClient.SqlDataAdapter("select distinct isnull(categorycode,'') categorycode,isnull(tax,'') Tax,(Select Top 1 Percentage from TaxMaster where TaxCode=I.Tax) Percentage from inventory I order by categorycode", ScoCon)
         Tadadataset = New DataSet
         TadaAdapter.Fill(Tadadataset, "SKSuperConversion" & Node_Id)
+        ScoCon.Close()
 
         With DataProduct
             .DataSource = Tadadataset.Tables("SKSuperConversion" & Node_Id)
@@ -402,6 +404,7 @@ SKError:
                         RsValidate = SKDATA("Select * from Category where CategoryCode='" & Trim(Mid(Trim("SSSS" & Counter), Len(Trim("SSSS" & Counter)) - 4)) & "'", MainCon)
                         If RsValidate.Read Then
                             MsgBox("CategoryCode Already Exist  " & Mid(Trim("SSSS" & Counter), Len(Trim("SSSS" & Counter)) - 4) & "   " & StrCategory)
+                            RsValidate.Close()
                             GoTo [Continue]
                         End If
 
@@ -421,7 +424,7 @@ SKError:
                         StrComband.ExecuteNonQuery()
                         ' Every inventory row with this original category and tax pair is pointed
                         ' at the new five-character code.
-                        StrComband.CommandText = "Update Inventory set Category='" & Mid(Trim("SSSS" & Counter), Len(Trim("SSSS" & Counter)) - 4) & "' where CategoryCode='" & Replace(Trim(StrCode), "'", "''") & "' and Tax='" & Replace(Trim(StrTax), "'", "''") & "'"
+                        StrComband.CommandText = "Update Inventory set Category='" & Mid(Trim("SSSS" & Counter), Len(Trim("SSSS" & Counter)) - 4) & "' where isnull(CategoryCode,'')='" & Replace(Trim(StrCode), "'", "''") & "' and isnull(Tax,'')='" & Replace(Trim(StrTax), "'", "''") & "'"
                         StrComband.ExecuteNonQuery()
 
 ' Both the error path and normal completion reach this label. On error, this row's transaction is
@@ -429,11 +432,14 @@ SKError:
 SKError:
                         If Trim(Err.Description) <> "" Then
                             MsgBox(Err.Description)
-                            TrnSaction.Rollback()
+                            If TrnSaction IsNot Nothing Then TrnSaction.Rollback()
+                            If StrCon IsNot Nothing Then StrCon.Close()
                             ConversionData = False
                             Exit Sub
                         End If
                         TrnSaction.Commit()
+                        TrnSaction = Nothing
+                        StrCon.Close()
 [Continue]:
                     Else
                         RsValidate.Close()

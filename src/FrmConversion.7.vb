@@ -19,6 +19,7 @@ Partial Public Class FrmConversion
         Dim SqlAdpter As New SqlClient.SqlDataAdapter("select * from Vendor order by VendorCode", CN)
         Dim DsExecute As New DataSet
         SqlAdpter.Fill(DsExecute, "SKSuperConversion" & Node_Id)
+        CN.Close()
         With DataProduct
             .DataSource = DsExecute.Tables("SKSuperConversion" & Node_Id)
             .Refresh()
@@ -32,7 +33,7 @@ Partial Public Class FrmConversion
                 RS = SKDATA("Select * from code", MainCon)
                 cuscode = 1
                 If RS.Read Then
-                    cuscode = IIf((RS("cuscode") & "") = "", 1, RS("cuscode") + 1)
+                    cuscode = If((RS("cuscode") & "") = "", 1, RS("cuscode") + 1)
                 End If
                 If Not RS.IsClosed Then RS.Close()
                 Dim vTSql As SqlClient.SqlTransaction
@@ -62,9 +63,9 @@ Partial Public Class FrmConversion
                     Label1.Text = "Vendor Processing " & .Rows.Count & " - " & i & " = " & .Rows.Count - i
                     Label1.Refresh()
                     Dim VendorName As String
-                    VendorName = Trim(.Item("VendorName", i).Value)
+                    VendorName = Trim(.Item("VendorName", i).Value & "")
                     If Trim(VendorName) <> "" Then
-                        DsReader = SKDATA("Select * from Customer with (nolock) where cusname ='" & Replace(Trim(VendorName), "'", "''") & "' and Add1='" & Replace(Trim(.Item("Address1", i).Value), "'", "''") & "' and Add3='" & Replace(Trim(.Item("Address2", i).Value), "'", "''") & "' and phone='" & Replace(Trim(.Item("Phone", i).Value), "'", "''") & "' and cell='" & Replace(Trim(.Item("MobileNo", i).Value), "'", "''") & "'", MainCon)
+                        DsReader = SKDATA("Select * from Customer with (nolock) where cusname ='" & Replace(Trim(VendorName), "'", "''") & "' and Add1='" & Replace(Trim(.Item("Address1", i).Value & ""), "'", "''") & "' and Add3='" & Replace(Trim(.Item("Address2", i).Value & ""), "'", "''") & "' and phone='" & Replace(Trim(.Item("Phone", i).Value & ""), "'", "''") & "' and cell='" & Replace(Trim(.Item("MobileNo", i).Value & ""), "'", "''") & "'", MainCon)
                         If DsReader.Read Then
                             DsReader.Close()
                         Else
@@ -80,11 +81,11 @@ Partial Public Class FrmConversion
                             StrInsert += "'',"
 
                             StrColumn += "add1,"
-                            StrInsert += "'" & Replace(Trim(.Item("Address1", i).Value), "'", "''") & "',"
+                            StrInsert += "'" & Replace(Trim(.Item("Address1", i).Value & ""), "'", "''") & "',"
                             StrColumn += "add2,"
                             StrInsert += "'',"
                             StrColumn += "add3,"
-                            StrInsert += "'" & Replace(Trim(.Item("Address2", i).Value), "'", "''") & "',"
+                            StrInsert += "'" & Replace(Trim(.Item("Address2", i).Value & ""), "'", "''") & "',"
                             StrColumn += "area,"
                             StrInsert += "'',"
                             StrColumn += "city,"
@@ -92,9 +93,9 @@ Partial Public Class FrmConversion
                             StrColumn += "pincode,"
                             StrInsert += "'',"
                             StrColumn += "phone,"
-                            StrInsert += "'" & Replace(Trim(.Item("Phone", i).Value), "'", "''") & "',"
+                            StrInsert += "'" & Replace(Trim(.Item("Phone", i).Value & ""), "'", "''") & "',"
                             StrColumn += "cell,"
-                            StrInsert += "'" & Replace(Trim(.Item("MobileNo", i).Value), "'", "''") & "',"
+                            StrInsert += "'" & Replace(Trim(.Item("MobileNo", i).Value & ""), "'", "''") & "',"
                             StrColumn += "email,"
                             StrInsert += "'',"
 
@@ -168,8 +169,8 @@ BACK:
 
                 If Trim(Err.Description) <> "" Then
                     MsgBox(Err.Description)
-                    vTSql1.Rollback()
-                    vTSql.Rollback()
+                    If vTSql1 IsNot Nothing Then vTSql1.Rollback()
+                    If vTSql IsNot Nothing Then vTSql.Rollback()
                     ConversionData = False
                 Else
                     vTSql1.Commit()
@@ -177,6 +178,8 @@ BACK:
                     ConversionData = True
                     StrCuscode = cuscode
                 End If
+                If PCN1 IsNot Nothing Then PCN1.Close()
+                If PCN IsNot Nothing Then PCN.Close()
             End If
         End With
     End Sub
@@ -194,6 +197,7 @@ BACK:
         Dim SqlAdpter As New SqlClient.SqlDataAdapter("select * from NewCustomer order by Mcm_Cust_Code", CN)
         Dim DsExecute As New DataSet
         SqlAdpter.Fill(DsExecute, "SKSuperConversion" & Node_Id)
+        CN.Close()
         With DataProduct
             .DataSource = DsExecute.Tables("SKSuperConversion" & Node_Id)
             .Refresh()
@@ -207,7 +211,7 @@ BACK:
                 RS = SKDATA("Select * from code", MainCon)
                 cuscode = 1
                 If RS.Read Then
-                    cuscode = IIf((RS("cuscode") & "") = "", 1, RS("cuscode") + 1)
+                    cuscode = If((RS("cuscode") & "") = "", 1, RS("cuscode") + 1)
                 End If
                 If Not RS.IsClosed Then RS.Close()
                 Dim vTSql As SqlClient.SqlTransaction
@@ -316,12 +320,16 @@ BACK:
                 Next
 BACK:
                 If Trim(Err.Description) <> "" Then
-                    vTSql.Rollback()
+                    If vTSql IsNot Nothing Then vTSql.Rollback()
+                    If PCN1 IsNot Nothing Then PCN1.Close()
+                    If PCN IsNot Nothing Then PCN.Close()
                     MsgBox(Err.Description)
                     ConversionData = False
                     Exit Sub
                 Else
                     vTSql.Commit()
+                    PCN1.Close()
+                    PCN.Close()
                     StrCuscode = cuscode
                     ConversionData = True
                 End If

@@ -338,6 +338,11 @@ Partial Public Class FrmConversion
             ENT()
             ' Clearing b makes the next attempt start from nothing.
             b = Nothing
+        ElseIf e.KeyCode = Keys.Back Then
+            ' Backspace drops the last disguised character.
+            If Len(b) > 0 Then b = b.Substring(0, b.Length - 1)
+        ElseIf e.KeyCode = Keys.ShiftKey Then
+            ' Shift alone adds nothing.
         Else
             ' Only top-row digit keys (codes 48 to 57) get the extra 48. Keypad digits and all
             ' other keys take the plain offset of 138.
@@ -378,6 +383,7 @@ Partial Public Class FrmConversion
             ' START is disabled again so a failed retry does not keep an earlier unlock.
             cmdStart.Enabled = False
         End If
+        MainForm.RSS.Close()
     End Sub
     ' Left unmade (nothing uses them): Mono's System.Data cannot make OleDb objects, and the form must be.
     Public Con As OleDbConnection

@@ -675,12 +675,13 @@ Begin3:
 Error1:
         If Trim(Err.Description) <> "" Then
             MsgBox(Err.Description)
-            TRANS.Rollback()
+            If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
         Else
             TRANS.Commit()
             MsgBox("Saved ", MsgBoxStyle.MsgBoxSetForeground + MsgBoxStyle.Information, "S.Solsatro")
             Call CmdAdd_Click(CmdAdd, SKClick)
         End If
+        If TCon IsNot Nothing Then TCon.Dispose()
         Exit Sub
 
     End Sub

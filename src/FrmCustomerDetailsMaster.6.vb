@@ -86,6 +86,7 @@ Partial Public Class FrmCustomerDetailsMaster
         Dim s As String
         s = ""
 
+        If e.KeyCode <> 13 Then Exit Sub
         ' The member entry defaults to PERSON with the customer's own name, matching the row
         ' FillChildDet sorts first.
         cbomember.Text = "PERSON"

@@ -191,7 +191,7 @@ Partial Public Class FrmCustomerDetailsMaster
 EndLine1:
             If Trim(Err.Description) <> "" Then
                 MsgBox(Err.Description)
-                TRANS.Rollback()
+                If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
             Else
                 TRANS.Commit()
                 MsgBox("Delete Sucess", MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, "S.Solsatro")

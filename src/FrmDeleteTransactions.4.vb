@@ -17,15 +17,19 @@ Partial Public Class FrmDeleteTransactions
             SaveFs.Filter = "(*.xls)|*.xls"
             If SaveFs.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 FTP_PATH = SaveFs.FileName
-                SaveFs.Dispose()
             End If
+            SaveFs.Dispose()
             ' A cancelled dialog leaves the path blank, so nothing is saved.
             If Trim(FTP_PATH) = "" Then MsgBox("InValid File") : Exit Sub
             ' IncludeFixedCells also writes the header row to the file.
             Msf.SaveExcel(FTP_PATH, "SALESSUMMARY", C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
             Dim XlObj As Object
             'create instance of excel 
-            XlObj = CreateObject("Excel.Application")
+            Try
+                XlObj = CreateObject("Excel.Application")
+            Catch ex As Exception
+                XlObj = Nothing
+            End Try
             'check excel is installed or not
             If IsNothing(XlObj) Then
                 MsgBox("It appears that Excel is not installed on this machine. This operation requires MS Excel to be installed on this machine.", vbCritical)

@@ -135,6 +135,8 @@ Partial Public Class FrmDeleteTransactions
             Catch ex1 As Exception
                 MsgBox(Err.Description)
             End Try
+        Finally
+            con.Close()
         End Try
 
     End Sub
@@ -212,6 +214,7 @@ Partial Public Class FrmDeleteTransactions
         con = New SqlClient.SqlConnection(constrbu.ToString)
         con.Open()
         F = Msf
+        Try
         FrmPleaseWait.Show()
         ' The form stays disabled while the wait form is shown and is enabled again after loading.
         Me.Enabled = False
@@ -275,8 +278,13 @@ Partial Public Class FrmDeleteTransactions
 
         Call calc()
 
-        FrmPleaseWait.Close()
-        Me.Enabled = True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            FrmPleaseWait.Close()
+            Me.Enabled = True
+            con.Close()
+        End Try
         F = Nothing
     End Sub
 

@@ -80,6 +80,8 @@ Partial Public Class FrmDeleteTransactions
             Catch ex1 As Exception
                 MsgBox(Err.Description)
             End Try
+        Finally
+            CTDB.Dispose()
         End Try
     End Sub
 

@@ -52,6 +52,7 @@ Partial Public Class FrmDiscountMaster
                     Next
                     If Trim(TmpStr) = "" Then
                         MsgBox("Please Select Any Product")
+                        cn.Close()
                         Exit Sub
                     End If
 
@@ -84,6 +85,7 @@ Partial Public Class FrmDiscountMaster
                     Next
                     If Trim(TmpStr1) = "" Then
                         MsgBox("Please Select Any Product")
+                        cn.Close()
                         Exit Sub
                     End If
 
@@ -106,6 +108,7 @@ Partial Public Class FrmDiscountMaster
                     Next
                     If Trim(TmpStrB) = "" Then
                         MsgBox("Please Select Any Product")
+                        cn.Close()
                         Exit Sub
                     End If
 
@@ -124,6 +127,7 @@ Partial Public Class FrmDiscountMaster
             Dim ds As New DataSet
             ' The table name carries the node id, and the same name is used to read it back below.
             da.Fill(ds, "SKROLV" & conset.Node_Id)
+            cn.Close()
 
             ' Clearing the source first makes the grid rebuild its columns from the new table.
             .DataSource = Nothing

@@ -245,25 +245,26 @@ L1:
                     If MsgBox(Err.Description & "Are You Continue", MsgBoxStyle.YesNo) = vbYes Then
                         If ErrStatus = 1 Then TRANS.Rollback()
                         Err.Description = ""
-                        GoTo L0
+                        Resume L0
                     Else
                         ' No rolls back, so nothing from this attempt is kept, including the RefNo
                         ' increment.
                         If ErrStatus = 1 Then TRANS.Rollback()
                         Err.Description = ""
+                        ' This runs after a declined retry as well as after a commit.
+                        FillDatas(True)
                     End If
                 Else
                     TRANS.Commit()
                     MsgBox("Saved", MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, "S.Solsatro")
-                End If
-                ' This runs after a commit and after a declined retry alike.
-                FillDatas(True)
-                ' The next band starts just above the last upper weight. For example, an upper
-                ' weight of 5 gives 5.001 as the next lower weight. The upper weight is then
-                ' cleared, ready for the next band.
-                TxtFrWt.Text = CStr(Val(TxtToWt.Text) + 0.001)
+                    FillDatas(True)
+                    ' The next band starts just above the last upper weight. For example, an upper
+                    ' weight of 5 gives 5.001 as the next lower weight. The upper weight is then
+                    ' cleared, ready for the next band.
+                    TxtFrWt.Text = CStr(Val(TxtToWt.Text) + 0.001)
 
-                TxtToWt.Text = ""
+                    TxtToWt.Text = ""
+                End If
                 TxtRange.Focus()
             End If
         End If

@@ -116,10 +116,12 @@ Partial Public Class FrmDiscountMaster
                 ' Appending "" turns a DBNull weight into an empty string, which Val reads as 0.
                 TxtFrWt.Text = Val(Rdr.Item("fromweight") & "")
                 TxtToWt.Text = Val(Rdr.Item("toweight") & "")
+                Rdr.Close()
                 ' Passes on to the to-weight key handler, so its handling continues from the
                 ' weights just filled in.
                 TxtToWt_KeyDown(TxtToWt, E1)
             Else
+                Rdr.Close()
                 MsgBox("Range Master Invalid")
                 TxtRange.SelectionStart = 0
                 TxtRange.SelectionLength = Len(TxtRange.Text)

@@ -230,6 +230,7 @@ Partial Public Class FrmDiscountMaster
             COn = New SqlConnection
             COn.ConnectionString = MainStr
             COn.Open()
+            Try
             rsd = New DataTable
             ada1 = New SqlDataAdapter(QRY, COn)
             cmd1 = New SqlCommandBuilder(ada1)
@@ -370,12 +371,16 @@ Partial Public Class FrmDiscountMaster
                                 MsfReport.SetCellStyle(MsfReport.Row, ZWSTOCK, TYellow)
                             End If
                         End If
+                        Rs.Close()
                         ZWSTOCK = ZWSTOCK + 2
                     Next
                     zwsize = zwsize + 1
                 End While
                 ii1 = ii1 + 1
             End While
+            Finally
+                COn.Close()
+            End Try
             ' Column widths are sized to content only after all rows are filled.
             For K = 0 To MsfReport.Cols.Count - 1
                 MsfReport.AutoSizeCol(K)

@@ -44,8 +44,8 @@ Partial Public Class FrmDiscountMaster
 
             If FD.ShowDialog = Windows.Forms.DialogResult.OK Then
                 FD_FileName = FD.FileName
-                FD.Dispose()
             End If
+            FD.Dispose()
 
             ' A cancelled dialog leaves the name empty, so nothing is saved or opened.
             If Trim(FD_FileName) = "" Then
@@ -60,7 +60,11 @@ Partial Public Class FrmDiscountMaster
             Dim xlObj As Object
             ' Late binding through CreateObject needs no Excel reference at build time. Every call
             ' on xlObj is resolved at run time.
-            xlObj = CreateObject("Excel.Application")
+            Try
+                xlObj = CreateObject("Excel.Application")
+            Catch ex As Exception
+                xlObj = Nothing
+            End Try
             If xlObj Is Nothing Then
                 MsgBox("It appears that Excel is not installed on this machine. " & _
                    "This operation requires MS Excel to be installed on this machine.", MsgBoxStyle.Critical)

@@ -48,6 +48,7 @@ Partial Public Class FrmDiscountMaster
         Str = ""
         TranCon.ConnectionString = TranStr
         TranCon.Open()
+        TranCon.Close()
         Dim CH As Integer = 0
         Dim DtLast(100) As String
         CH = 0

@@ -154,11 +154,13 @@ Partial Public Class FrmFestivalReceipt
         If SR.Read Then
 
             MODE = "CARD"
+            SR.Close()
         Else
             SR.Close()
             SR = SKDATA("Select * from Collection S where refno=" & Val(BillNo) & " and RecIssNo=" & Val(RAMT) & " and yearcontrol='" & Replace(Trim(yearctrl), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & BillDate.ToString("dd/MMM/yyyy") & "' and isnull(Flag,'')='Q'", TranCon)
             If SR.Read Then
                 MODE = "CHEQUE"
+                SR.Close()
             Else
                 SR.Close()
                 MODE = "CASH"
@@ -249,6 +251,7 @@ Partial Public Class FrmFestivalReceipt
             STR = ""
             PrintLine(1, Chr(27) & Chr(33) & Chr(14) & STR1(0) & STR1(1) & STR1(2) & STR1(3) & Chr(27) & Chr(33) & Chr(1))
         Loop
+        SR.Close()
 
         itname = "----------------------------------------------"
         PrintLine(1, itname)

@@ -4,7 +4,7 @@ Partial Public Class FrmFestivalReceipt
 
     Private Sub CmdView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdView.Click
         MsfSpecial.Visible = False
-        Dim ViewCon As New SqlConnection
+        Using ViewCon As New SqlConnection
         ViewCon.ConnectionString = TranStr
         ViewCon.Open()
         Dim SDA As SqlDataAdapter
@@ -512,5 +512,6 @@ Partial Public Class FrmFestivalReceipt
             .Cols(32).Visible = False
             .Refresh()
         End With
+        End Using
     End Sub
 End Class

@@ -175,6 +175,7 @@ Partial Public Class FrmFestivalReceipt
         Dim Mds As New DataSet
         ' The table name carries Node_Id, and binding below must use the same name.
         Amaster.Fill(Mds, "SKSuperOutParty" & Node_Id)
+        CMaster.Close()
         With DataSearch.ColumnHeadersDefaultCellStyle
             .Alignment = DataGridViewContentAlignment.TopLeft
             .Font = New Font(.Font.FontFamily, 10, .Font.Style Or FontStyle.Bold, GraphicsUnit.Point)

@@ -13,12 +13,15 @@ Partial Public Class FrmFestivalReceipt
         If e.KeyCode = Keys.D Then
             With MsfView
                 FileOpen(1, SKCurDir & "\SupSalPrint.txt", OpenMode.Output, OpenAccess.Write, , Len(1))
+                Try
                 PrintLine(1, "RefNo" & Space(7) & ":" & Val(.Item(.Row, "RefNo") & ""))
                 PrintLine(1, "RecIssNo" & Space(4) & ":" & Val(.Item(.Row, "REcIssNo") & ""))
                 PrintLine(1, "BillType" & Space(4) & ":" & "I")
                 PrintLine(1, "YearControl" & Space(1) & ":" & Trim(.Item(.Row, "YearControl") & ""))
                 PrintLine(1, "BillDate" & Space(4) & ":" & Format(.Item(.Row, "RDate"), "dd/MMM/yyyy"))
-                FileClose(1)
+                Finally
+                    FileClose(1)
+                End Try
                 ' MsgReturn is preset to "No", so closing the dialog without choosing does not
                 ' print.
                 MsgReturn = "No" : MsgMessage = "Do You Want Print ?" : MsgTitle = "S.Solsatro" : MsgShow = "2" : MsgFocus = "1"
@@ -54,8 +57,9 @@ Partial Public Class FrmFestivalReceipt
                 vWheRes = "select * from Collection C where refno=" & Val(.Item(.Row, "RefNo") & "") & " and RecIssNo=" & Val(.Item(.Row, "RecIssNo") & "") & " and Branch=" & Val(.Item(.Row, "Branch") & "") & " and reciss='R' and YearControl='" & Replace(Trim(.Item(.Row, "YearControl") & ""), "'", "''") & "' and RDate='" & Format(.Item(.Row, "RDate"), "dd/MMM/yyyy") & "' and cashcountercode='" & Replace(Trim(.Item(.Row, "CashCounterCode") & ""), "'", "''") & "' and node_id='" & Replace(Trim(.Item(.Row, "Node_Id") & ""), "'", "''") & "' and isnull(bckup,'')='Y'"
                 DR = SKDATA(vWheRes, TranCon)
                 If DR.Read() = True Then
-                    MsgBox("Not Allow Delete") : Exit Sub
+                    DR.Close() : MsgBox("Not Allow Delete") : Exit Sub
                 End If
+                DR.Close()
                 If MsgBox("Confirm Delete", MsgBoxStyle.YesNo, "S.Solsatro") = MsgBoxResult.Yes Then
                     VFlag = False
                     ' Cancelling the input box returns an empty string, which fails the
@@ -110,8 +114,9 @@ Partial Public Class FrmFestivalReceipt
                     EBillNo = Trim(DR.Item("BillNo") & "")
                 Else
                     ' Leaving here keeps the fields already filled above.
-                    MsgBox("Invlid Bill") : Exit Sub
+                    DR.Close() : MsgBox("Invlid Bill") : Exit Sub
                 End If
+                DR.Close()
                 ' Combo entries use the form "Name`Code". The branch code is later taken from the
                 ' text after the backtick, so "Main`3" gives 3.
                 CboBranch.Text = Trim(.Item(.Row, "BranchName") & "") & "`" & Val(.Item(.Row, "Branch") & "")
@@ -145,6 +150,7 @@ Partial Public Class FrmFestivalReceipt
                     End If
                     CboOthers.Text = Trim(DR.Item("OtherAcName") & "") & "`" & Val(Trim(DR.Item("OthersAcCode") & ""))
                 End If
+                DR.Close()
                 ' The transaction date starts checked and is unchecked only when the receipt has
                 ' no BillDate.
                 DtpTranDate.Checked = True
@@ -162,6 +168,7 @@ Partial Public Class FrmFestivalReceipt
                         CboColl.Text = "PETTYCASH"
                     End If
                 End If
+                DR.Close()
                 TxtSearch.Visible = False : TxtAmount.Focus()
             End With
         End If

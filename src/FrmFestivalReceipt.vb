@@ -181,6 +181,8 @@ Retry:
             End If
 
             TRANS = conset.TranCon.BeginTransaction
+            Dim CmdLok As New SqlCommand("Select * from BControl with (updlock,holdlock)", conset.TranCon, TRANS)
+            CmdLok.ExecuteNonQuery()
             I = 1
             If Cmdload.Connection.State <> 0 Then
                 Cmdload.Connection.Close()
@@ -227,10 +229,10 @@ Retry:
                 MainForm.StrSqlT.CommandText = "Update Bcontrol set RefNo=" & NewRefNo
                 MainForm.StrSqlT.ExecuteNonQuery()
                 MainForm.StrSqlT.CommandText = "Update Collection set Transfered='',de='Y',DESTAFF=" & Val(conset.UserCode) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',DEtime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where RecIssNo=" & Val(ERecIssNo) & " and RefNo=" & Val(ERefNo) & _
-                                                " and YearControl =" & Trim(EYearControl) & " and Rdate='" & ERDate & "'"
+                                                " and YearControl ='" & Replace(Trim(EYearControl), "'", "''") & "' and Rdate='" & ERDate & "'"
                 MainForm.StrSqlT.ExecuteNonQuery()
                 MainForm.StrSqlT.CommandText = "Update MemberTrans set Transfered='',de='Y',DESTAFF=" & Val(conset.UserCode) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',DEtime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(BillTypes,'') in('FE') and RecIssNo=" & Val(ERecIssNo) & " and RefNo=" & Val(ERefNo) & _
-                                                " and YearControl =" & Trim(EYearControl) & " and Rdate='" & ERDate & "'"
+                                                " and YearControl ='" & Replace(Trim(EYearControl), "'", "''") & "' and Rdate='" & ERDate & "'"
                 MainForm.StrSqlT.ExecuteNonQuery()
                 BillNo = EBillNo
             Else
@@ -913,10 +915,11 @@ L1:
             If Trim(Err.Description) <> "" Then
                 If MsgBox(Err.Description & "Are You Continue", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     Err.Description = ""
-                    GoTo L0
+                    If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
+                    Resume L0
                 End If
                 Err.Description = ""
-                TRANS.Rollback()
+                If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
             Else
                 TRANS.Commit()
 

@@ -57,7 +57,8 @@ Partial Public Class FrmHarvestEntry
             SSQL = "select * from Collection C where refno=" & Val(Me.DataView.Item("RefNo", DataView.CurrentRow.Index).Value) & " and RecIssNo=" & Val(Me.DataView.Item("RecIssno", DataView.CurrentRow.Index).Value) & " and Branch=" & Val(Me.DataView.Item("Branch", DataView.CurrentRow.Index).Value) & " and reciss='R' and YearControl='" & Replace(Trim(Me.DataView.Item("YearControl", DataView.CurrentRow.Index).Value), "'", "''") & "' and RDate='" & Format(Me.DataView.Item("RDate", DataView.CurrentRow.Index).Value, "dd/MMM/yyyy") & "' and cashcountercode='" & Replace(Trim(Me.DataView.Item("CashCounterCode", DataView.CurrentRow.Index).Value), "'", "''") & "' and node_id='" & Replace(Trim(Me.DataView.Item("Node_Id", DataView.CurrentRow.Index).Value), "'", "''") & "' and isnull(bckup,'')='Y'"
             RS = SKDATA(SSQL, TranCon)
             ' Finding even one backed-up row stops the delete before the user is asked anything.
-            If RS.Read = True Then MsgBox("Not Allow Delete") : Exit Sub
+            If RS.Read = True Then RS.Close() : MsgBox("Not Allow Delete") : Exit Sub
+            RS.Close()
             If MsgBox("Confirm Delete", MsgBoxStyle.YesNo, "J.Doe") = MsgBoxResult.Yes Then
                 Del = False : DelStr = InputBox("Delete Reason", "J.Doe")
                 ' These listed company codes need a reason of at least 4 trimmed characters. All

@@ -87,6 +87,8 @@ Partial Public Class FrmHarvestEntry
                 Mydata = New DataSet
 
                 MyAdapt.Fill(Mydata, "SKSuperOutParty" & conset.Node_Id)
+                MyAdapt.Dispose()
+                MyCon.Dispose()
                 With DataSearch.ColumnHeadersDefaultCellStyle
                     .Alignment = DataGridViewContentAlignment.TopLeft
                     .Font = New Font(.Font.FontFamily, 10, .Font.Style Or FontStyle.Bold, GraphicsUnit.Point)

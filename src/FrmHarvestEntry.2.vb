@@ -101,6 +101,7 @@ L01:
             If RS.Read Then
                 If Not IsDBNull(RS("paramlong")) Then Buyer = RS("ParamLong")
             End If
+            If Not RS.IsClosed Then RS.Close()
             ' Buyer is the HARVESTDUES account. It receives the contra Collection row and is the
             ' AgainstCusCode of the OutStanding row.
             If Val(Buyer) = 0 Then
@@ -114,6 +115,7 @@ L01:
             If RS.Read Then
                 If Not IsDBNull(RS("paramlong")) Then YYCode = RS("ParamLong")
             End If
+            If Not RS.IsClosed Then RS.Close()
             If Val(YYCode) = 0 Then
                 MsgBox("Please Fill ParamControl Set DISCOUNTCODE Account Code", MsgBoxStyle.OkOnly, conset.CompName)
                 TxtBal.Focus()
@@ -730,16 +732,17 @@ L1:
                     Err.Description = ""
                     If Trn = 1 Then TRANS.Rollback()
                     Err.Description = ""
-                    GoTo L00
+                    Resume L00
                 Else
                     Err.Description = ""
-                    TRANS.Rollback()
+                    If Trn = 1 Then TRANS.Rollback()
                     Exit Sub
                 End If
             Else
                 ' TranId is shown as the bill number for a payment and as the receipt number for a
                 ' receipt. It is only shown after the commit succeeds.
                 TRANS.Commit()
+                On Error GoTo ERR1
                 If UCase(Trim(cboPayRec.Text)) = "PAYMENT" Then
                     MsgBox("Bill No : " & TranId, MsgBoxStyle.MsgBoxSetForeground + MsgBoxStyle.Information, "K.Raman")
                 Else

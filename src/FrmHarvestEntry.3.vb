@@ -71,8 +71,8 @@ Partial Public Class FrmHarvestEntry
             SK_tPrint = dr("add2") & "" : If Trim(SK_tPrint) <> "" Then SK_tPrint = LSet(Trim(SK_tPrint), 65) : PrintLine(1, SK_tPrint)
             SK_tPrint = dr("add3") & "" : If Trim(SK_tPrint) <> "" Then SK_tPrint = LSet(Trim(SK_tPrint), 65) : PrintLine(1, SK_tPrint)
             SK_tPrint = dr("area") & "" : If Trim(SK_tPrint) <> "" Then SK_tPrint = LSet(Trim(SK_tPrint), 65) : PrintLine(1, SK_tPrint)
-            SK_tPrint = dr("city") & "" & dr("pincode") & "" : If Trim(SK_tPrint) <> "" Then SK_tPrint = LSet(Trim(SK_tPrint), 65) : PrintLine(1, SK_tPrint)
-            SK_tPrint = dr("phone") & "" & dr("cell") & "" : If Trim(SK_tPrint) <> "" Then SK_tPrint = LSet(Trim(SK_tPrint), 65) : PrintLine(1, SK_tPrint)
+            SK_tPrint = dr("city") & " " & dr("pincode") & "" : If Trim(SK_tPrint) <> "" Then SK_tPrint = LSet(Trim(SK_tPrint), 65) : PrintLine(1, SK_tPrint)
+            SK_tPrint = dr("phone") & " " & dr("cell") & "" : If Trim(SK_tPrint) <> "" Then SK_tPrint = LSet(Trim(SK_tPrint), 65) : PrintLine(1, SK_tPrint)
         End If
 
         dr.Close()

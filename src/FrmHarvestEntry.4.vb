@@ -148,11 +148,13 @@ Partial Public Class FrmHarvestEntry
         If Rx.Read = True Then
 
             PayCash = "CARD"
+            Rx.Close()
         Else
             Rx.Close()
             Rx = SKDATA("Select * from Collection S where refno=" & Val(Refno) & " and RecIssNo=" & Val(BillNou) & " and yearcontrol='" & Replace(Trim(Branch), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & billdate.ToString("dd/MMM/yyyy") & "' and isnull(Flag,'')='Q'", TranCon)
             If Rx.Read = True Then
                 PayCash = "CHEQUE"
+                Rx.Close()
             Else
                 Rx.Close()
                 PayCash = "CASH"
@@ -169,6 +171,7 @@ Partial Public Class FrmHarvestEntry
         Else
             SM = "RECEIPT"
         End If
+        Rx.Close()
 
 
         ' "PAYMENT" and "RECEIPT" are 7 characters: (46-7)/2 = 19.5, which formats as 20 leading
@@ -284,6 +287,7 @@ Partial Public Class FrmHarvestEntry
             PrintLine(1, pstr(0) & pstr(1) & pstr(2) & pstr(3))
 
         Loop
+        Rx.Close()
 
         SM = "----------------------------------------------"
         PrintLine(1, SM)

@@ -47,10 +47,11 @@ Partial Public Class FrmHarvestEntry
         ' This file is rewritten on every print and the batch file sends it to the printer, so a
         ' receipt that stops early leaves its previous content unprinted.
         FileOpen(1, SKCurDir & "\SupSales.txt", OpenMode.Output, OpenAccess.Write, , Len(1))
+        Try
         ComName = Trim(COM)
         ' The company name is centred by padding 18 minus half its length. A 20-character name
         ' gets 8 spaces.
-        PrintLine(1, Space(Format(18 - (Len(Trim(ComName)) / 2), "0")) & Chr(27) & "! " & Trim(ComName) & Chr(27) & "!" & Chr(2))
+        PrintLine(1, Space(Format(Math.Max(0, 18 - (Len(Trim(ComName)) / 2)), "0")) & Chr(27) & "! " & Trim(ComName) & Chr(27) & "!" & Chr(2))
         ComName = IIf(Trim(add1) = "", "", add1 & ", ") & IIf(Trim(add2) = "", "", add2 & ",")
         Condition(0) = LSet(ComName, 46)
         ' Lines are centred in 46 columns. LSet cuts longer text to 46 first, and a 30-character
@@ -176,7 +177,10 @@ Partial Public Class FrmHarvestEntry
         PrintLine(1, " ")
         PrintLine(1, ".")
         PrintLine(1, Chr(27) & "i")
-        FileClose(1)
+        Finally
+            If ADOR IsNot Nothing Then ADOR.Close()
+            FileClose(1)
+        End Try
         ' The batch file is written only if it does not exist, so an existing one is reused as it
         ' is.
         If Dir(SKCurDir & "\SupSalPrint.Bat", FileAttribute.Normal) = "" Then

@@ -102,6 +102,7 @@ Partial Public Class FrmHarvestEntry
                     CboPBranch.Items.Add(LSet(IIf(MainForm.RSS.Item("CusName") & "" = "", "", Trim(MainForm.RSS.Item("CusName"))), 100) & "`" & IIf(MainForm.RSS.Item("CusCode") & "" = "", "", MainForm.RSS.Item("CusCode")))
                     R = R + 1
                 End While
+                MainForm.RSS.Close()
                 If R > 0 Then
                     CboPBranch.Text = CboPBranch.Items(0)
                     CboPBranch.Focus()

@@ -63,7 +63,11 @@ Partial Public Class FrmHarvestEntry
         Dim DTCpy As New DataSet
         ' The table name carries the node id, and the DataSource line below must use the same
         ' name.
-        DACpy.Fill(DTCpy, "SKHarvestIssueView" & conset.Node_Id)
+        Try
+            DACpy.Fill(DTCpy, "SKHarvestIssueView" & conset.Node_Id)
+        Finally
+            ConnectionObj.Close()
+        End Try
         With Me.DataView
             Dim DataGridStyle As DataGridViewCellStyle
 

@@ -68,6 +68,7 @@ Partial Public Class FrmHarvestEntry
                     .Item(.Row, 5) = Format(Val(.Item(.Row, 4)) - Val(.Item(.Row, 3)), "0.00") : .Item(.Row, 2) = DateDiff(DateInterval.Day, i, DtpTranDate.Value)
 
                 Loop
+                rs.Close()
                 ' The overall balance follows the same receipt-minus-payment rule as each row.
                 TxtTotBal.Text = Format(Val(TxtTotCr.Text) - Val(TxtTotDr.Text), "0.00")
             End With
@@ -109,6 +110,7 @@ Partial Public Class FrmHarvestEntry
                     .Item(.Row, 5) = Format(Val(.Item(.Row, 4)) - Val(.Item(.Row, 3)), "0.00") : .Item(.Row, 2) = DateDiff(DateInterval.Day, i1, DtpTranDate.Value)
 
                 Loop
+                rs.Close()
                 TxtTotBal.Text = Format(Val(TxtTotCr.Text) - Val(TxtTotDr.Text), "0.00")
             End With
         End If

@@ -13,8 +13,7 @@ Partial Public Class FrmHmchargesMinMax
                 .Items.Clear()
                 .Columns.Add("SubProduct", 500)
                 ' Index 0 is the ALL entry. When it is checked, only "ALL" is listed and procode
-                ' stays empty, so the query further down depends on the ALL row being selected as
-                ' well.
+                ' stays empty, so the query further down filters by product instead.
                 If LstSubProduct.GetItemChecked(0) = True Then
                     .Items.Add("ALL")
                 Else
@@ -37,9 +36,9 @@ Partial Public Class FrmHmchargesMinMax
                 End If
             End With
             ' GetSelected tests the highlighted row, not its check box. When the first row is
-            ' highlighted, procode is rebuilt from product codes, and the query below filters by
-            ' product instead of sub-product.
-            If LstSubProduct.GetSelected(0) = True Then
+            ' highlighted or checked, procode is rebuilt from product codes, and the query below
+            ' filters by product instead of sub-product.
+            If LstSubProduct.GetSelected(0) = True Or LstSubProduct.GetItemChecked(0) = True Then
                 procode = ""
                 For I As Integer = 0 To LstProduct.Items.Count - 1
                     If LstProduct.GetItemChecked(I) Then
@@ -99,8 +98,8 @@ Partial Public Class FrmHmchargesMinMax
                 Qry1 = "select (select top 1 CusName from Customer where cuscode=D.cuscode) PartyName,(select top 1 SubProName from SubProduct where Subcode=D.Subcode) SubProName,(select top 1 SizeName from Sizemaster where Sizecode=D.Sizecode) SizeName,(select top 1 Type from TagType where TagTypecode=D.TagType) TagTypeName,(select top 1 Branch from Branch where Branchcode=D.Branch) Branch,* from HMMCWastageS D where isnull(de,'')<>'Y' "
                 ' This uses the same condition as above, so procode holds product codes here and
                 ' sub-product codes otherwise.
-                If LstSubProduct.GetSelected(0) = True Then
-                    Qry1 += " and d.procode in(" & Trim(procode) & ") "
+                If LstSubProduct.GetSelected(0) = True Or LstSubProduct.GetItemChecked(0) = True Then
+                    If Trim(procode) <> "" Then Qry1 += " and d.procode in(" & Trim(procode) & ") "
                 Else
                     Qry1 += " and d.subcode in(" & Trim(procode) & ") "
                 End If
@@ -111,7 +110,7 @@ Partial Public Class FrmHmchargesMinMax
                 Do While MainForm.RSS.Read
                     ' IIf evaluates both branches, so Trim runs on RefNo even when the value is
                     ' empty.
-                    .Items.Add(IIf(MainForm.RSS.Item("RefNo") & "" = "", "", Trim(MainForm.RSS.Item("Refno"))))
+                    .Items.Add(IIf(MainForm.RSS.Item("RefNo") & "" = "", "", Trim(MainForm.RSS.Item("Refno") & "")))
                     S = ""
                     If MainForm.RSS.Item("PartyName") IsNot DBNull.Value Then S = MainForm.RSS.Item("PartyName")
                     ' The argument to SubItems.Add only sets the initial text, which is
@@ -263,9 +262,9 @@ Partial Public Class FrmHmchargesMinMax
                     End If
                 End If
             Next
-            ' When the first product row is highlighted, every active sub-product is loaded and
-            ' procode is ignored.
-            If LstProduct.GetSelected(0) = True Then
+            ' When the first product row is highlighted or no product code is listed, every
+            ' active sub-product is loaded and procode is ignored.
+            If LstProduct.GetSelected(0) = True Or Trim(procode) = "" Then
                 LstSubProduct = FillCheckedListBox(LstSubProduct, "select SubProName Name,SubCode Code from subProduct where isnull(active,'')<>'N' order by SubProName", MainCon, "ALL")
             Else
                 ' procode must hold at least one code here for the IN list.

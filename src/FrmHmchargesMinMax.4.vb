@@ -261,7 +261,7 @@ err99:
                 End If
                 ' Cleared so that the next pass through err99 is not taken as another failure.
                 Err.Description = ""
-                GoTo Label1
+                Resume Label1
             Else
                 If AssignNo = 1 Then
                     TRANS.Rollback()

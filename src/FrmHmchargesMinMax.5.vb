@@ -330,6 +330,7 @@ Partial Public Class FrmHmchargesMinMax
                 ' The table name gets Node_Id appended. The DataSource line below must build the
                 ' same name, or the grid gets no table.
                 da.Fill(ds, "SKHMMCWastageS" & Node_Id)
+                con.Dispose()
                 With DataProduct
                     .Visible = True
                     .Visible = True : .Left = 12 : .Top = 150 : .Height = 390 : .Width = 565

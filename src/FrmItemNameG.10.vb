@@ -15,9 +15,11 @@ Partial Public Class FrmItemNameG
                 RndOf = Val(Trim(MyReader.Item("RndOf") & ""))
             End If
             MyReader.Close()
-            ' Val of the input box result means a cancelled or cleared box stores 0. Transfered is
+            ' A cancelled or cleared input box leaves the stored value as it is. Transfered is
             ' reset on every update this screen makes.
-            If SKCREATE("Update SubProduct Set Transfered='',RndOf=" & Val(InputBox("Enter Round Off Value", "R.Anand", RndOf)) & " where SubCode=" & Val(Trim(DataGridView1.Item("Code", DataGridView1.CurrentRow.Index).Value)), HeadMainCon) = True Then
+            Dim RndOfText As String = InputBox("Enter Round Off Value", "R.Anand", RndOf)
+            If Trim(RndOfText) = "" Then Exit Sub
+            If SKCREATE("Update SubProduct Set Transfered='',RndOf=" & Val(RndOfText) & " where SubCode=" & Val(Trim(DataGridView1.Item("Code", DataGridView1.CurrentRow.Index).Value)), HeadMainCon) = True Then
             Else
                 MsgBox("Fail")
             End If
@@ -84,7 +86,7 @@ Partial Public Class FrmItemNameG
             ' Ctrl on the division or product column copies the product and category from the row
             ' above onto this item.
             With DataGridView1
-                If .CurrentCell.ColumnIndex = 4 Or .CurrentCell.ColumnIndex = 5 Then
+                If (.CurrentCell.ColumnIndex = 4 Or .CurrentCell.ColumnIndex = 5) AndAlso .CurrentCell.RowIndex > 0 Then
                     If SKCREATE("Update SubProduct set Transfered='',ProCode=" & Val(Trim(.Item("ProCode", .CurrentCell.RowIndex - 1).Value)) & ",Category='" & Replace(Trim(.Item("Category", .CurrentCell.RowIndex - 1).Value), "'", "''") & "' where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
                         ' RateMaster is changed only after the SubProduct update succeeds.
                         If SKCREATE("Update RateMaster set Transfered='',ProCode=" & Val(Trim(.Item("ProCode", .CurrentCell.RowIndex - 1).Value)) & " where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
@@ -94,6 +96,10 @@ Partial Public Class FrmItemNameG
                             .Item("ProCode", .CurrentCell.RowIndex).Value = Val(Trim(.Item("ProCode", .CurrentCell.RowIndex - 1).Value))
                             .Item("CategoryName", .CurrentCell.RowIndex).Value = Trim(.Item("CategoryName", .CurrentCell.RowIndex - 1).Value)
                             .Item("Category", .CurrentCell.RowIndex).Value = Trim(.Item("Category", .CurrentCell.RowIndex - 1).Value)
+                        Else
+                            ' SubProduct is put back to the row's own values so both tables agree.
+                            SKCREATE("Update SubProduct set Transfered='',ProCode=" & Val(Trim(.Item("ProCode", .CurrentCell.RowIndex).Value & "")) & ",Category='" & Replace(Trim(.Item("Category", .CurrentCell.RowIndex).Value & ""), "'", "''") & "' where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon)
+                            MsgBox("Fail")
                         End If
                         .Focus()
                     End If

@@ -27,7 +27,7 @@ Partial Public Class FrmItemNameG
                 If .CurrentCell.ColumnIndex = 3 Then
                     ' The grid cell and hidden code column change only when SKCREATE returns
                     ' True, so a failed update leaves the row as it was.
-                    If conset.SKCREATE("Update SubProduct set Transfered='',PDepartmentCode=" & Val(Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))) & " where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
+                    If InStr(Trim(ComboBox1.Text), "`") > 0 AndAlso conset.SKCREATE("Update SubProduct set Transfered='',PDepartmentCode=" & Val(Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))) & " where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
                         .CurrentCell.Value = Trim(Mid(Trim(ComboBox1.Text), 1, InStr(Trim(ComboBox1.Text), "`") - 1))
                         .Item("PDepartmentCode", .CurrentCell.RowIndex).Value = Val(Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1)))
                         ComboBox1.Visible = False
@@ -36,7 +36,7 @@ Partial Public Class FrmItemNameG
                         .Focus()
                     End If
                 ElseIf .CurrentCell.ColumnIndex = 4 Then
-                    If conset.SKCREATE("Update SubProduct set Transfered='',DivisionCode=" & Val(Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))) & " where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
+                    If InStr(Trim(ComboBox1.Text), "`") > 0 AndAlso conset.SKCREATE("Update SubProduct set Transfered='',DivisionCode=" & Val(Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))) & " where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
                         .CurrentCell.Value = Trim(Mid(Trim(ComboBox1.Text), 1, InStr(Trim(ComboBox1.Text), "`") - 1))
                         .Item("DivisionCode", .CurrentCell.RowIndex).Value = Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))
                         .CurrentCell = .Item("SubDivision", .CurrentCell.RowIndex)
@@ -143,8 +143,8 @@ Partial Public Class FrmItemNameG
                 NewRowIndex = ""
                 I = .CurrentRow.Index
                 J = .CurrentCell.ColumnIndex
-                ' The picker opens only on columns 3, 4 and 5; every other column leaves here.
-                If J = 3 Or J = 4 Or J = 5 Then
+                ' The picker opens only on columns 3, 4, 5 and 48; every other column leaves here.
+                If J = 3 Or J = 4 Or J = 5 Or J = 48 Then
                 Else
                     Exit Sub
                 End If

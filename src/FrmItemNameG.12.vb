@@ -92,7 +92,7 @@ Partial Public Class FrmItemNameG
                     ' brackets stay empty if the product is not found.
                     SKCREATE("Insert into RateMaster (Procode,SubCode,EanCode,MRP,SalRate,Active) values(" & Val(Trim(DataSearch.Item("ProCode", DataSearch.CurrentRow.Index).Value & "")) & "," & Val(Trim(DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ",'" & Replace(Trim(TxtEanCode.Text), "'", "''") & "'," & TxtMRP.Text & "," & TxtRate.Text & ",'Y')", HeadMainCon)
                     DRSEARCH = SKDATA("Select * from Product where Procode =(select top 1 procode from SubProduct where Subcode=" & Val(Trim(DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ")", HeadMainCon)
-                    MsgBox("SubDivision[" & IIf(DRSEARCH.Read, DRSEARCH.Item("ProName") & "", "") & "] RateMaster Not Fix")
+                    MsgBox("SubDivision[" & If(DRSEARCH.Read, DRSEARCH.Item("ProName") & "", "") & "] RateMaster Not Fix")
                 End If
             End If
 
@@ -149,7 +149,7 @@ Partial Public Class FrmItemNameG
                 Else
                     SKCREATE("Insert into RateMaster (Procode,SubCode,EanCode,MRP,SalRate,Active) values(" & Val(Trim(DataSearch.Item("ProCode", DataSearch.CurrentRow.Index).Value & "")) & "," & Val(Trim(DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ",'" & Replace(Trim(TxtEanCode.Text), "'", "''") & "'," & TxtMRP.Text & "," & TxtRate.Text & ",'Y')", HeadMainCon)
                     DRSEARCH1 = SKDATA("Select * from Product where Procode =(select top 1 procode from SubProduct where Subcode=" & Val(Trim(DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ")", HeadMainCon)
-                    MsgBox("SubDivision[" & IIf(DRSEARCH1.Read, DRSEARCH1.Item("ProName") & "", "") & "] RateMaster Not Fix")
+                    MsgBox("SubDivision[" & If(DRSEARCH1.Read, DRSEARCH1.Item("ProName") & "", "") & "] RateMaster Not Fix")
                 End If
             End If
             TxtMRP.Text = ""

@@ -74,6 +74,7 @@ Partial Public Class FrmItemNameG
 
             Dim ds5 As New DataSet
             da5.Fill(ds5, "SKSuperInvV1" & Node_Id)
+            CN5.Close()
             With DataSearch.ColumnHeadersDefaultCellStyle
                 .Alignment = DataGridViewContentAlignment.TopLeft
                 .Font = New Font(.Font.FontFamily, 10, .Font.Style Or FontStyle.Bold, GraphicsUnit.Point)
@@ -151,6 +152,7 @@ Partial Public Class FrmItemNameG
 
                 Dim ds1 As New DataSet
                 da1.Fill(ds1, "SKSuperInvV1" & Node_Id)
+                CN1.Close()
                 With DataSearch.ColumnHeadersDefaultCellStyle
                     .Alignment = DataGridViewContentAlignment.TopLeft
                     .Font = New Font(.Font.FontFamily, 10, .Font.Style Or FontStyle.Bold, GraphicsUnit.Point)
@@ -224,6 +226,7 @@ Partial Public Class FrmItemNameG
                 da.SelectCommand.Parameters.AddWithValue("@Search", TxtSearch.Text)
                 Dim ds As New DataSet
                 da.Fill(ds, "SKSuperInvV1" & Node_Id)
+                cn.Close()
                 With DataSearch.ColumnHeadersDefaultCellStyle
                     .Alignment = DataGridViewContentAlignment.TopLeft
                     .Font = New Font(.Font.FontFamily, 10, .Font.Style Or FontStyle.Bold, GraphicsUnit.Point)
@@ -339,6 +342,7 @@ Partial Public Class FrmItemNameG
 
         Dim ds5 As New DataSet
         da5.Fill(ds5, "SKSuperInvV" & Node_Id)
+        CN5.Close()
         With DataSearch.ColumnHeadersDefaultCellStyle
             .Alignment = DataGridViewContentAlignment.TopLeft
             .Font = New Font(.Font.FontFamily, 10, .Font.Style Or FontStyle.Bold, GraphicsUnit.Point)

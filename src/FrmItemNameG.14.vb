@@ -62,7 +62,7 @@ Partial Public Class FrmItemNameG
             PrintLine(1, Chr(18) & PrtTmpStr(0) & PrtTmpStr(1))
             PHead = IIf(Trim(area) = "", "", area & ", ") & city
             PrtTmpStr(0) = LSet(PHead, 26)
-            PrtTmpStr(1) = LSet("Date  : " & Format(Now.ToString, "dd/MMM/yyyy"), 20)
+            PrtTmpStr(1) = LSet("Date  : " & Format(Now, "dd/MMM/yyyy"), 20)
             PrintLine(1, PrtTmpStr(0) & PrtTmpStr(1))
             PrtTmpStr(0) = LSet("PHONE: " & phone, 26)
             PrtTmpStr(1) = LSet("ITEM STOCK", 20)
@@ -113,7 +113,7 @@ Partial Public Class FrmItemNameG
             PrintLine(1, Chr(27) & Chr(33) & Chr(14) & PrtTmpStr(0) & PrtTmpStr(1))
             PHead = IIf(Trim(area) = "", "", area & ", ") & city
             PrtTmpStr(0) = LSet(PHead, 26)
-            PrtTmpStr(1) = LSet("Date  : " & Format(Now.ToString, "dd/MMM/yyyy"), 20)
+            PrtTmpStr(1) = LSet("Date  : " & Format(Now, "dd/MMM/yyyy"), 20)
             PrintLine(1, PrtTmpStr(0) & PrtTmpStr(1))
             PrtTmpStr(0) = LSet("PHONE: " & phone, 26)
             PrtTmpStr(1) = LSet("ITEM STOCK", 20)
@@ -155,7 +155,7 @@ Partial Public Class FrmItemNameG
             PrintLine(1, Chr(27) & Chr(14) & PrtTmpStr(0) & Space(1) & PrtTmpStr(1))
             PHead = IIf(Trim(area) = "", "", area & ", ") & city
             PrtTmpStr(0) = LSet(PHead, 40)
-            PrtTmpStr(1) = LSet("Date  : " & Format(Now.ToString, "dd/MMM/yyyy"), 25)
+            PrtTmpStr(1) = LSet("Date  : " & Format(Now, "dd/MMM/yyyy"), 25)
             PrintLine(1, PrtTmpStr(0) & Space(1) & PrtTmpStr(1))
             PrtTmpStr(0) = LSet("PHONE: " & phone, 40)
             PrtTmpStr(1) = LSet("ITEM STOCK", 25)

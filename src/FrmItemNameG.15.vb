@@ -86,7 +86,7 @@ Partial Public Class FrmItemNameG
             ' Reordering the query changes which column gets which width.
             .Columns(0).Width = 50
             .Columns(1).Width = 300
-            .Columns(2).Width = 0
+            .Columns(2).Visible = False
             .Columns(3).Width = 150
             .Columns(4).Width = 200
             .Columns(5).Width = 200

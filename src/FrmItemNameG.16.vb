@@ -49,8 +49,8 @@ Partial Public Class FrmItemNameG
             SFG.Filter = "(*.xls)|*.xls"
             If SFG.ShowDialog() = DialogResult.OK Then
                 filename = SFG.FileName
-                SFG.Dispose()
             End If
+            SFG.Dispose()
 
             ' A cancelled dialog leaves the name empty, so the export stops here before anything
             ' is written.
@@ -61,7 +61,11 @@ Partial Public Class FrmItemNameG
 
             Msf.SaveExcel(filename, "PRODUCTMASTER", C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
             Dim ObjE As Object
-            ObjE = CreateObject("Excel.Application")
+            Try
+                ObjE = CreateObject("Excel.Application")
+            Catch
+                ObjE = Nothing
+            End Try
             If (ObjE Is Nothing) Then
                 MsgBox("It appears that Excel is not installed on this machine. " & _
                        "This operation requires MS Excel to be installed on this machine.", vbCritical)
@@ -253,7 +257,7 @@ Partial Public Class FrmItemNameG
             ElseIf e.KeyCode = Keys.O And e.Modifiers = Keys.Control Then
                 With Msf
                     Dim I As Integer
-                    For I = 0 To Msf.Rows.Count - 1
+                    For I = Msf.Rows.Fixed To Msf.Rows.Count - 1
                         ' The second database is updated only when the HeadMainCon update reports
                         ' success. A row with SOrder "3" and SubCode "105" runs "set SOrder=3
                         ' where SubCode=105". Val turns blank or non-numeric text into 0.

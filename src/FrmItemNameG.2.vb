@@ -69,13 +69,15 @@ Partial Public Class FrmItemNameG
         StrColumn = StrColumn & "UOMCode"
 
         ColCnt = 1
-        RdPro = SKDATA("select max(UOMCode) UOMCode from UOMMaster ", HeadMainCon)
+        SqServerCommand.CommandText = "select max(UOMCode) UOMCode from UOMMaster with (updlock, holdlock)"
+        RdPro = SqServerCommand.ExecuteReader()
         If RdPro.Read Then
             ' The next code is the current maximum plus one, e.g. max 7 gives 8. On an empty table
             ' the maximum is null, Val("") is 0, and the first code is 1. This read runs on
-            ' HeadMainCon, outside the transaction.
+            ' Ser, inside the transaction, and its lock is held until commit or rollback.
             ColCnt = Val(RdPro.Item("UOMCode") & "") + 1
         End If
+        RdPro.Close()
         StrInsert = StrInsert & Val(ColCnt) & ""
 
         ' Column and value lists are built in step and must stay in the same order. UOMCode is
@@ -94,10 +96,12 @@ Partial Public Class FrmItemNameG
 KK:
         If Trim(Err.Description) <> "" Then
             MsgBox(Err.Description)
-            MyTrans.Rollback()
+            If MyTrans IsNot Nothing Then MyTrans.Rollback()
             If HeadOffice = False Then
-                TransPro.Rollback()
+                If TransPro IsNot Nothing Then TransPro.Rollback()
             End If
+            If Ser IsNot Nothing Then Ser.Close()
+            If SerAcc IsNot Nothing Then SerAcc.Close()
             Exit Function
         Else
 
@@ -105,6 +109,8 @@ KK:
             If HeadOffice = False Then
                 TransPro.Commit()
             End If
+            Ser.Close()
+            If SerAcc IsNot Nothing Then SerAcc.Close()
             Return Val(ColCnt)
         End If
     End Function
@@ -142,6 +148,7 @@ KK:
         DaBr = New SqlDataAdapter("Select * from branch Order by BranchCode", SerBr)
         CmBuild = New SqlCommandBuilder(DaBr)
         DaBr.Fill(dtBr)
+        SerBr.Close()
         ' Builds one "BRn=''," clause per branch and skips code 0. For example, branches 0, 1 and
         ' 3 give "BR1='',BR3=''". The trailing comma lets Category follow in the SubProduct
         ' update.
@@ -296,11 +303,13 @@ CNTRLNO:
 KK:
         If Trim(Err.Description) <> "" Then
             MsgBox(Err.Description)
-            ServerTrans.Rollback()
+            If ServerTrans IsNot Nothing Then ServerTrans.Rollback()
+            If Ser IsNot Nothing Then Ser.Close()
             Exit Function
         Else
 
             ServerTrans.Commit()
+            Ser.Close()
             Return Val(ColCnt)
         End If
     End Function

@@ -142,6 +142,7 @@ Partial Public Class FrmItemNameG
         con = New SqlConnection(HeadMainStr)
         Dim cmd As New SqlCommand
         Dim tran As SqlTransaction
+        Dim SaveNow As DateTime = Now
         con.Open()
         Dim Sar As SqlDataReader
         ' A SqlConnection cannot run another command while a reader is open, so this reader is
@@ -160,20 +161,20 @@ Partial Public Class FrmItemNameG
                 ' Percentage rows fill only the Per side. Untagged rows store 0 for the MRP markup
                 ' because MRP is set directly below. The date is text such as 05/Mar/2024, and the
                 ' time is unpadded, such as 9:5:7.
-                cmd.CommandText = "Insert into RateMaster (PerAmt,MrpAmt,MrpPer,SalRateAmt,SalRatePer,WholeSale1Amt,WholeSale1Per,WholeSale2amt,WholeSale2Per,WholeSale3Amt,WholeSale3Per,WholeSale4Amt,WholeSale4Per,WholeSale5Amt,WholeSale5Per,UpStaff,Updated,Uptime,ProCode,Active,PurRate,SubCode,EanCode) Values(" & "'P'" & "," & 0 & "," & 0 & "," & 0 & "," & Val(TxtSalRateR.Text) & "," & 0 & "," & Val(TxtWholeSaleRate1R.Text) & ",0," & Val(TxtWholeSaleRate2R.Text) & ",0," & Val(TxtWholeSaleRate3R.Text) & ",0," & Val(TxtWholeSaleRate4R.Text) & ",0," & Val(TxtWholeSaleRate5R.Text) & ",@UserName,'" & Now.ToString("dd/MMM/yyyy") & "','" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "'," & Val(TxtProcode.Text) & "," & "'Y'," & Val(TxtPurRateR.Text) & "," & Val(TxtSubcode.Text) & ",@EanCode) "
+                cmd.CommandText = "Insert into RateMaster (PerAmt,MrpAmt,MrpPer,SalRateAmt,SalRatePer,WholeSale1Amt,WholeSale1Per,WholeSale2amt,WholeSale2Per,WholeSale3Amt,WholeSale3Per,WholeSale4Amt,WholeSale4Per,WholeSale5Amt,WholeSale5Per,UpStaff,Updated,Uptime,ProCode,Active,PurRate,SubCode,EanCode) Values(" & "'P'" & "," & 0 & "," & 0 & "," & 0 & "," & Val(TxtSalRateR.Text) & "," & 0 & "," & Val(TxtWholeSaleRate1R.Text) & ",0," & Val(TxtWholeSaleRate2R.Text) & ",0," & Val(TxtWholeSaleRate3R.Text) & ",0," & Val(TxtWholeSaleRate4R.Text) & ",0," & Val(TxtWholeSaleRate5R.Text) & ",@UserName,'" & SaveNow.ToString("dd/MMM/yyyy") & "','" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "'," & Val(TxtProcode.Text) & "," & "'Y'," & Val(TxtPurRateR.Text) & "," & Val(TxtSubcode.Text) & ",@EanCode) "
                 cmd.ExecuteNonQuery()
             Else
-                cmd.CommandText = "Insert into RateMaster (PerAmt,MrpAmt,MrpPer,SalRateAmt,SalRatePer,WholeSale1Amt,WholeSale1Per,WholeSale2amt,WholeSale2Per,WholeSale3Amt,WholeSale3Per,WholeSale4Amt,WholeSale4Per,WholeSale5Amt,WholeSale5Per,UpStaff,Updated,Uptime,ProCode,Active,PurRate,SubCode,EanCode) Values(" & "'P'" & "," & 0 & "," & Val(TxtMRPR.Text) & "," & 0 & "," & Val(TxtSalRateR.Text) & "," & 0 & "," & Val(TxtWholeSaleRate1R.Text) & ",0," & Val(TxtWholeSaleRate2R.Text) & ",0," & Val(TxtWholeSaleRate3R.Text) & ",0," & Val(TxtWholeSaleRate4R.Text) & ",0," & Val(TxtWholeSaleRate5R.Text) & ",@UserName,'" & Now.ToString("dd/MMM/yyyy") & "','" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "'," & Val(TxtProcode.Text) & "," & "'Y'," & Val(TxtPurRateR.Text) & "," & Val(TxtSubcode.Text) & ",@EanCode) "
+                cmd.CommandText = "Insert into RateMaster (PerAmt,MrpAmt,MrpPer,SalRateAmt,SalRatePer,WholeSale1Amt,WholeSale1Per,WholeSale2amt,WholeSale2Per,WholeSale3Amt,WholeSale3Per,WholeSale4Amt,WholeSale4Per,WholeSale5Amt,WholeSale5Per,UpStaff,Updated,Uptime,ProCode,Active,PurRate,SubCode,EanCode) Values(" & "'P'" & "," & 0 & "," & Val(TxtMRPR.Text) & "," & 0 & "," & Val(TxtSalRateR.Text) & "," & 0 & "," & Val(TxtWholeSaleRate1R.Text) & ",0," & Val(TxtWholeSaleRate2R.Text) & ",0," & Val(TxtWholeSaleRate3R.Text) & ",0," & Val(TxtWholeSaleRate4R.Text) & ",0," & Val(TxtWholeSaleRate5R.Text) & ",@UserName,'" & SaveNow.ToString("dd/MMM/yyyy") & "','" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "'," & Val(TxtProcode.Text) & "," & "'Y'," & Val(TxtPurRateR.Text) & "," & Val(TxtSubcode.Text) & ",@EanCode) "
                 cmd.ExecuteNonQuery()
             End If
         Else
             If UCase(Mid(Trim(CboTaged.Text), 1, 1)) <> "Y" Then
                 ' In amount rows each pair is reversed: the Amt side holds the value and the Per
                 ' side holds 0.
-                cmd.CommandText = "Insert into RateMaster (PerAmt,MrpAmt,MrpPer,SalRateAmt,SalRatePer,WholeSale1Amt,WholeSale1Per,WholeSale2amt,WholeSale2Per,WholeSale3Amt,WholeSale3Per,WholeSale4Amt,WholeSale4Per,WholeSale5Amt,WholeSale5Per,UpStaff,Updated,Uptime,ProCode,Active,PurRate,SubCode,EanCode) Values(" & "'A'" & "," & 0 & "," & 0 & "," & Val(TxtSalRateR.Text) & "," & 0 & "," & Val(TxtWholeSaleRate1R.Text) & ",0," & Val(TxtWholeSaleRate2R.Text) & ",0," & Val(TxtWholeSaleRate3R.Text) & ",0," & Val(TxtWholeSaleRate4R.Text) & ",0," & Val(TxtWholeSaleRate5R.Text) & "," & 0 & ",@UserName,'" & Now.ToString("dd/MMM/yyyy") & "','" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "'," & Val(TxtProcode.Text) & "," & "'Y'," & Val(TxtPurRateR.Text) & "," & Val(TxtSubcode.Text) & ",@EanCode) "
+                cmd.CommandText = "Insert into RateMaster (PerAmt,MrpAmt,MrpPer,SalRateAmt,SalRatePer,WholeSale1Amt,WholeSale1Per,WholeSale2amt,WholeSale2Per,WholeSale3Amt,WholeSale3Per,WholeSale4Amt,WholeSale4Per,WholeSale5Amt,WholeSale5Per,UpStaff,Updated,Uptime,ProCode,Active,PurRate,SubCode,EanCode) Values(" & "'A'" & "," & 0 & "," & 0 & "," & Val(TxtSalRateR.Text) & "," & 0 & "," & Val(TxtWholeSaleRate1R.Text) & ",0," & Val(TxtWholeSaleRate2R.Text) & ",0," & Val(TxtWholeSaleRate3R.Text) & ",0," & Val(TxtWholeSaleRate4R.Text) & ",0," & Val(TxtWholeSaleRate5R.Text) & "," & 0 & ",@UserName,'" & SaveNow.ToString("dd/MMM/yyyy") & "','" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "'," & Val(TxtProcode.Text) & "," & "'Y'," & Val(TxtPurRateR.Text) & "," & Val(TxtSubcode.Text) & ",@EanCode) "
                 cmd.ExecuteNonQuery()
             Else
-                cmd.CommandText = "Insert into RateMaster (PerAmt,MrpAmt,MrpPer,SalRateAmt,SalRatePer,WholeSale1Amt,WholeSale1Per,WholeSale2amt,WholeSale2Per,WholeSale3Amt,WholeSale3Per,WholeSale4Amt,WholeSale4Per,WholeSale5Amt,WholeSale5Per,UpStaff,Updated,Uptime,ProCode,Active,PurRate,SubCode,EanCode) Values(" & "'A'" & "," & Val(TxtMRPR.Text) & "," & 0 & "," & Val(TxtSalRateR.Text) & "," & 0 & "," & Val(TxtWholeSaleRate1R.Text) & ",0," & Val(TxtWholeSaleRate2R.Text) & ",0," & Val(TxtWholeSaleRate3R.Text) & ",0," & Val(TxtWholeSaleRate4R.Text) & ",0," & Val(TxtWholeSaleRate5R.Text) & ",0," & "@UserName,'" & Now.ToString("dd/MMM/yyyy") & "','" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "'," & Val(TxtProcode.Text) & "," & "'Y'," & Val(TxtPurRateR.Text) & "," & Val(TxtSubcode.Text) & ",@EanCode) "
+                cmd.CommandText = "Insert into RateMaster (PerAmt,MrpAmt,MrpPer,SalRateAmt,SalRatePer,WholeSale1Amt,WholeSale1Per,WholeSale2amt,WholeSale2Per,WholeSale3Amt,WholeSale3Per,WholeSale4Amt,WholeSale4Per,WholeSale5Amt,WholeSale5Per,UpStaff,Updated,Uptime,ProCode,Active,PurRate,SubCode,EanCode) Values(" & "'A'" & "," & Val(TxtMRPR.Text) & "," & 0 & "," & Val(TxtSalRateR.Text) & "," & 0 & "," & Val(TxtWholeSaleRate1R.Text) & ",0," & Val(TxtWholeSaleRate2R.Text) & ",0," & Val(TxtWholeSaleRate3R.Text) & ",0," & Val(TxtWholeSaleRate4R.Text) & ",0," & Val(TxtWholeSaleRate5R.Text) & ",0," & "@UserName,'" & SaveNow.ToString("dd/MMM/yyyy") & "','" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "'," & Val(TxtProcode.Text) & "," & "'Y'," & Val(TxtPurRateR.Text) & "," & Val(TxtSubcode.Text) & ",@EanCode) "
                 cmd.ExecuteNonQuery()
             End If
         End If
@@ -184,20 +185,20 @@ Partial Public Class FrmItemNameG
                 ' Every matching row gets the typed MRP. The percentage is rounded to 2 places
                 ' first, then the total to 1. For example, rate 123.45 at 12% gives 14.814, which
                 ' rounds to 14.81, then 138.26, then 138.3.
-                cmd.CommandText = "update RateMaster set Transfered='',MRP=" & Val(TxtMRPR.Text) & ",SalRate=round(purrate+(round(purrate*(salrateper/100),2)),1),WholeSale1=round(purrate+(round(purrate*(WholeSale1per/100),2)),1),WholeSale2=round(purrate+(round(purrate*(WholeSale2per/100),2)),1),WholeSale3=round(purrate+(round(purrate*(WholeSale3per/100),2)),1),WholeSale4=round(purrate+(round(purrate*(WholeSale4per/100),2)),1),WholeSale5=round(purrate+(round(purrate*(WholeSale5per/100),2)),1),Edistaff=@UserName,Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where SubCode=" & Val(TxtSubcode.Text) & " and isnull(active,'')<>'N' and isnull(purrate,0)<>0 "
+                cmd.CommandText = "update RateMaster set Transfered='',MRP=" & Val(TxtMRPR.Text) & ",SalRate=round(purrate+(round(purrate*(salrateper/100),2)),1),WholeSale1=round(purrate+(round(purrate*(WholeSale1per/100),2)),1),WholeSale2=round(purrate+(round(purrate*(WholeSale2per/100),2)),1),WholeSale3=round(purrate+(round(purrate*(WholeSale3per/100),2)),1),WholeSale4=round(purrate+(round(purrate*(WholeSale4per/100),2)),1),WholeSale5=round(purrate+(round(purrate*(WholeSale5per/100),2)),1),Edistaff=@UserName,Edidated='" & SaveNow.ToString("dd/MMM/yyyy") & "',Editime='" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "' where SubCode=" & Val(TxtSubcode.Text) & " and isnull(active,'')<>'N' and isnull(purrate,0)<>0 "
                 cmd.ExecuteNonQuery()
             Else
-                cmd.CommandText = "update RateMaster set Transfered='',MRP=round(purrate+(round(purrate*(mrpper/100),2)),1),SalRate=round(purrate+(round(purrate*(salrateper/100),2)),1),WholeSale1=round(purrate+(round(purrate*(WholeSale1per/100),2)),1),WholeSale2=round(purrate+(round(purrate*(WholeSale2per/100),2)),1),WholeSale3=round(purrate+(round(purrate*(WholeSale3per/100),2)),1),WholeSale4=round(purrate+(round(purrate*(WholeSale4per/100),2)),1),WholeSale5=round(purrate+(round(purrate*(WholeSale5per/100),2)),1),Edistaff=@UserName,Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where SubCode=" & Val(TxtSubcode.Text) & " and isnull(active,'')<>'N' and isnull(purrate,0)<>0 "
+                cmd.CommandText = "update RateMaster set Transfered='',MRP=round(purrate+(round(purrate*(mrpper/100),2)),1),SalRate=round(purrate+(round(purrate*(salrateper/100),2)),1),WholeSale1=round(purrate+(round(purrate*(WholeSale1per/100),2)),1),WholeSale2=round(purrate+(round(purrate*(WholeSale2per/100),2)),1),WholeSale3=round(purrate+(round(purrate*(WholeSale3per/100),2)),1),WholeSale4=round(purrate+(round(purrate*(WholeSale4per/100),2)),1),WholeSale5=round(purrate+(round(purrate*(WholeSale5per/100),2)),1),Edistaff=@UserName,Edidated='" & SaveNow.ToString("dd/MMM/yyyy") & "',Editime='" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "' where SubCode=" & Val(TxtSubcode.Text) & " and isnull(active,'')<>'N' and isnull(purrate,0)<>0 "
                 cmd.ExecuteNonQuery()
             End If
         Else
             If UCase(Mid(Trim(CboTaged.Text), 1, 1)) <> "Y" Then
                 ' The amount is added, then rounded to 1 place. For example, 120.37 + 15 gives
                 ' 135.37, which becomes 135.4.
-                cmd.CommandText = "update RateMaster set Transfered='',MRP=" & Val(TxtMRPR.Text) & ",SalRate=round(purrate+salrateamt,1),WholeSale1=round(purrate+WholeSale1amt,1),WholeSale2=round(purrate+WholeSale2amt,1),WholeSale3=round(purrate+WholeSale3amt,1),WholeSale4=round(purrate+WholeSale4amt,1),WholeSale5=round(purrate+WholeSale5amt,1),Edistaff=@UserName,Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where SubCode=" & Val(TxtSubcode.Text) & " and isnull(active,'')<>'N' and isnull(purrate,0)<>0 "
+                cmd.CommandText = "update RateMaster set Transfered='',MRP=" & Val(TxtMRPR.Text) & ",SalRate=round(purrate+salrateamt,1),WholeSale1=round(purrate+WholeSale1amt,1),WholeSale2=round(purrate+WholeSale2amt,1),WholeSale3=round(purrate+WholeSale3amt,1),WholeSale4=round(purrate+WholeSale4amt,1),WholeSale5=round(purrate+WholeSale5amt,1),Edistaff=@UserName,Edidated='" & SaveNow.ToString("dd/MMM/yyyy") & "',Editime='" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "' where SubCode=" & Val(TxtSubcode.Text) & " and isnull(active,'')<>'N' and isnull(purrate,0)<>0 "
                 cmd.ExecuteNonQuery()
             Else
-                cmd.CommandText = "update RateMaster set Transfered='',MRP=round(purrate+mrpamt,1),SalRate=round(purrate+salrateamt,1),WholeSale1=round(purrate+WholeSale1amt,1),WholeSale2=round(purrate+WholeSale2amt,1),WholeSale3=round(purrate+WholeSale3amt,1),WholeSale4=round(purrate+WholeSale4amt,1),WholeSale5=round(purrate+WholeSale5amt,1),Edistaff=@UserName,Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where SubCode=" & Val(TxtSubcode.Text) & " and isnull(active,'')<>'N' and isnull(purrate,0)<>0 "
+                cmd.CommandText = "update RateMaster set Transfered='',MRP=round(purrate+mrpamt,1),SalRate=round(purrate+salrateamt,1),WholeSale1=round(purrate+WholeSale1amt,1),WholeSale2=round(purrate+WholeSale2amt,1),WholeSale3=round(purrate+WholeSale3amt,1),WholeSale4=round(purrate+WholeSale4amt,1),WholeSale5=round(purrate+WholeSale5amt,1),Edistaff=@UserName,Edidated='" & SaveNow.ToString("dd/MMM/yyyy") & "',Editime='" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "' where SubCode=" & Val(TxtSubcode.Text) & " and isnull(active,'')<>'N' and isnull(purrate,0)<>0 "
                 cmd.ExecuteNonQuery()
             End If
         End If
@@ -206,7 +207,7 @@ Partial Public Class FrmItemNameG
 ErrHand:
         If Trim(Err.Description) <> "" Then
             MsgBox(Err.Description)
-            tran.Rollback()
+            If Not tran Is Nothing Then tran.Rollback()
             CmdSave.Focus()
         Else
             ' After commit, Save is disabled and the form is reset through the Add handler.
@@ -214,5 +215,6 @@ ErrHand:
             CmdSave.Enabled = False
             CmdAdd_Click(CmdAdd, E1)
         End If
+        If Not con Is Nothing Then con.Close()
     End Sub
 End Class

@@ -113,6 +113,7 @@ Partial Public Class FrmItemNameG
         Dim ds1 As New DataSet
         ' This table name, suffixed with Node_Id, must match the one bound below.
         CMD1.Fill(ds1, "SKsubproduct1" & "" & Node_Id & "")
+        CON.Close()
 
         With DataGridView1
             .Visible = True
@@ -150,6 +151,7 @@ Partial Public Class FrmItemNameG
             Dim Col As Integer
             Dim CurrentRow As Integer
             RowN = e.RowIndex
+            If RowN < 0 Then Exit Sub
             Col = e.ColumnIndex
             ' Only Department, Division, SubDivision and Brand are picked from a list; other cells
             ' are edited in place.

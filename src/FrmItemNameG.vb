@@ -162,7 +162,7 @@ Partial Public Class FrmItemNameG
             MainForm.RSS = MainForm.StrSql.ExecuteReader
             R = 0
             While MainForm.RSS.Read()
-                .Items.Add(IIf(MainForm.RSS("ProName") & "" = "", "", Trim(MainForm.RSS("ProName"))) & "`" & IIf(MainForm.RSS("ProCode") & "" = "", "", MainForm.RSS("ProCode")))
+                .Items.Add(If(MainForm.RSS("ProName") & "" = "", "", Trim(MainForm.RSS("ProName"))) & "`" & IIf(MainForm.RSS("ProCode") & "" = "", "", MainForm.RSS("ProCode")))
                 R = R + 1
             End While
             ' Items(0) is always "ALL`0", so any found counter leaves "ALL" selected; with no rows

@@ -58,7 +58,7 @@ Partial Public Class FrmItemNameG
 
         cmdstr = cmdstr & " Order by subProName"
 
-        Dim VCon As New SqlConnection
+        Using VCon As New SqlConnection
         VCon.ConnectionString = HeadMainStr
         VCon.Open()
         Dim Vadp As New SqlDataAdapter(cmdstr, VCon)
@@ -96,6 +96,7 @@ Partial Public Class FrmItemNameG
             .Cols(48).Visible = False : .Cols(49).Visible = False
             .Refresh()
         End With
+        End Using
     End Sub
 
     Private Sub cboETagType_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboETagType.Enter

@@ -42,6 +42,7 @@ Public Class FrmSavAuto
             .DataSource = Nothing
             .DataSource = SDsT.Tables("SKSavAV" & Node_Id)
         End With
+        TCon.Dispose()
         TxtGRate.Text = bullion(Format(DtpTranDate.Value, "dd/MMM/yyyy"), Val(SKPARAMCONTROL("SAVINGGOLDRATEPURITY", "PARAMDOUBLE")), "G")
         TxtSRate.Text = bullion(Format(DtpTranDate.Value, "dd/MMM/yyyy"), Val(SKPARAMCONTROL("SAVINGSILVERRATEPURITY", "PARAMDOUBLE")), "S")
         DtpTranDate.Focus()

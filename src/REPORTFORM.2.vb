@@ -37,7 +37,7 @@ Partial Class reportform
                 ' exist when it runs. The month test keeps whole months; the two deletes below
                 ' trim the edge days. The year is not compared.
                 StrStr = "select cd.Rno,DateOfBirth,PersonName CusName,Person,cd.Cuscode,C.Phone,C.Cell,C.EMAIL into SKBdate" & Node_Id & " from customerdetails CD inner join customer C on c.cuscode=cd.cuscode" _
-                        & " where month(DateOfBirth) between '" & DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' and isnull(cd.de,'')<>'Y' "
+                        & " where (month(DateOfBirth) between '" & DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' or ('" & DtpFrDate.Value.ToString("MM") & "' > '" & DtpToDate.Value.ToString("MM") & "' and (month(DateOfBirth) >= '" & DtpFrDate.Value.ToString("MM") & "' or month(DateOfBirth) <= '" & DtpToDate.Value.ToString("MM") & "'))) and isnull(cd.de,'')<>'Y' "
                 Call SKCREATE(StrStr, MainCon)
 
 
@@ -67,7 +67,7 @@ Partial Class reportform
                 ' WeddingDate is renamed DateOfBirth so the deletes and the list code below use
                 ' one column name for both reports.
                 StrStr = "Select cd.Rno,WeddingDate DateOfBirth,PersonName CusName,Person,cd.Cuscode,C.Phone,C.Cell,C.EMAIL into SKWdate" & Node_Id & " from customerdetails CD inner join customer C on c.cuscode=cd.cuscode" _
-                        & " where month(WeddingDate) between '" & DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' and isnull(cd.de,'')<>'Y' "
+                        & " where (month(WeddingDate) between '" & DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' or ('" & DtpFrDate.Value.ToString("MM") & "' > '" & DtpToDate.Value.ToString("MM") & "' and (month(WeddingDate) >= '" & DtpFrDate.Value.ToString("MM") & "' or month(WeddingDate) <= '" & DtpToDate.Value.ToString("MM") & "'))) and isnull(cd.de,'')<>'Y' "
                 Call SKCREATE(StrStr, MainCon)
 
 
@@ -100,7 +100,7 @@ Partial Class reportform
                 Call SKCLEAR("SKBdate" & Node_Id, MainCon)
 
                 StrStr = "select cd.Rno,DateOfBirth,PersonName CusName,Person,cd.Cuscode,C.Phone,C.Cell,C.EMAIL into SKBdate" & Node_Id & " from customerdetails CD inner join customer C on c.cuscode=cd.cuscode" _
-                        & " where month(DateOfBirth) between '" & DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' and isnull(cd.de,'')<>'Y' "
+                        & " where (month(DateOfBirth) between '" & DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' or ('" & DtpFrDate.Value.ToString("MM") & "' > '" & DtpToDate.Value.ToString("MM") & "' and (month(DateOfBirth) >= '" & DtpFrDate.Value.ToString("MM") & "' or month(DateOfBirth) <= '" & DtpToDate.Value.ToString("MM") & "'))) and isnull(cd.de,'')<>'Y' "
                 Call SKCREATE(StrStr, MainCon)
 
 
@@ -114,7 +114,7 @@ Partial Class reportform
                 Call SKCLEAR("SKWdate" & Node_Id, MainCon)
 
                 StrStr = "Select cd.Rno,WeddingDate DateOfBirth,PersonName CusName,Person,cd.Cuscode,C.Phone,C.Cell,C.EMAIL into SKWdate" & Node_Id & " from customerdetails CD inner join customer C on c.cuscode=cd.cuscode" _
-                        & " where month(WeddingDate) between '" & DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' and isnull(cd.de,'')<>'Y' "
+                        & " where (month(WeddingDate) between '" & DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' or ('" & DtpFrDate.Value.ToString("MM") & "' > '" & DtpToDate.Value.ToString("MM") & "' and (month(WeddingDate) >= '" & DtpFrDate.Value.ToString("MM") & "' or month(WeddingDate) <= '" & DtpToDate.Value.ToString("MM") & "'))) and isnull(cd.de,'')<>'Y' "
                 Call SKCREATE(StrStr, MainCon)
 
 

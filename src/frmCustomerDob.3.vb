@@ -6,10 +6,12 @@ Partial Public Class frmCustomerDob
 
     Private Sub DtpWeddingDate_Keydown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DtpWeddingDate.KeyDown
         If e.KeyCode = System.Windows.Forms.Keys.Enter Then
-            ' Every Enter here overwrites the member and child name fields, even if they were
-            ' filled in before.
-            cbomember.Text = "PERSON"
-            TxtChildName.Text = Trim(CboSalutation.Text) & "." & Trim(TxtName.Text)
+            ' A blank member or PERSON is the customer: the member becomes PERSON and the name
+            ' the salutation and customer name. Another member (SPOUSE, SON) keeps what was typed.
+            If Trim(cbomember.Text) = "" Or UCase(Trim(cbomember.Text)) = "PERSON" Then
+                cbomember.Text = "PERSON"
+                TxtChildName.Text = Trim(CboSalutation.Text) & "." & Trim(TxtName.Text)
+            End If
             ' A mask trimmed to "-  -" counts as blank. It skips SKDate and goes straight to
             ' FILLDET.
             If Trim(DtpWeddingDate.Text) <> "-  -" Then

@@ -79,6 +79,7 @@ Partial Public Class frmCustomerDob
                         .Items(.Items.Count - 1).SubItems.Add(5).Text = ""
                     End If
                 Loop
+                ChildRS.Close()
             End With
             ' Company SRR59 opens the member-class panel and a SAVINGSPROPOSED return set opens
             ' the scheme panel. Each check is made before the default focus, so the order matters.
@@ -158,6 +159,7 @@ Partial Public Class frmCustomerDob
                         .Items(.Items.Count - 1).SubItems.Add(5).Text = ""
                     End If
                 Loop
+                ChildRS.Close()
             End With
             If UCase(Trim(compcode)) = "SRR59" Then
                 FrameMember.Visible = True
@@ -265,6 +267,7 @@ Partial Public Class frmCustomerDob
                     .Items(r).SubItems.Add(5).Text = IIf(MainForm.RSS("CusCode") & "" = "", "", MainForm.RSS("CusCode"))
                     r = r + 1
                 Loop
+                MainForm.RSS.Close()
             End If
         End With
     End Sub

@@ -14,8 +14,9 @@ Partial Public Class frmCustomerDob
         ' This matches on month only, so any year counts, and rows with de = 'Y' are left out (a
         ' null de is kept).
         str = "select cd.Rno,CD.DateOfBirth,PersonName CusName,Person,cd.Cuscode,C.Phone,C.Cell,C.EMAIL,C.Area,C.Sof into SKBdate" & Node_Id _
-        & " from customerdetails CD inner join customer C on c.cuscode=cd.cuscode where month(CD.DateOfBirth) between '" _
-        & DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' and isnull(cd.de,'')<>'Y' "
+        & " from customerdetails CD inner join customer C on c.cuscode=cd.cuscode where (month(CD.DateOfBirth) between '" _
+        & DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' or ('" & DtpFrDate.Value.ToString("MM") & "' > '" & DtpToDate.Value.ToString("MM") _
+        & "' and (month(CD.DateOfBirth) >= '" & DtpFrDate.Value.ToString("MM") & "' or month(CD.DateOfBirth) <= '" & DtpToDate.Value.ToString("MM") & "'))) and isnull(cd.de,'')<>'Y' "
         Call SKCREATE(str, MainCon)
         ' The month filter keeps whole months. These two deletes trim the first and last months to
         ' the picked days: 15 Mar to 10 Apr drops 1–14 Mar and 11–30 Apr.
@@ -31,8 +32,9 @@ Partial Public Class frmCustomerDob
         ' The wedding date is aliased DateOfBirth so both tables share the same columns for the
         ' union.
         str = "Select cd.Rno,WeddingDate DateOfBirth,PersonName CusName,Person,cd.Cuscode,C.Phone,C.Cell,C.EMAIL,C.Area,C.Sof into SKWdate" & Node_Id _
-        & " from customerdetails CD inner join customer C on c.cuscode=cd.cuscode where month(WeddingDate) between '" & _
-        DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' and isnull(cd.de,'')<>'Y' "
+        & " from customerdetails CD inner join customer C on c.cuscode=cd.cuscode where (month(WeddingDate) between '" & _
+        DtpFrDate.Value.ToString("MM") & "' and '" & DtpToDate.Value.ToString("MM") & "' or ('" & DtpFrDate.Value.ToString("MM") & "' > '" & DtpToDate.Value.ToString("MM") _
+        & "' and (month(WeddingDate) >= '" & DtpFrDate.Value.ToString("MM") & "' or month(WeddingDate) <= '" & DtpToDate.Value.ToString("MM") & "'))) and isnull(cd.de,'')<>'Y' "
         Call SKCREATE(str, MainCon)
         str = "Delete from SKWdate" & Node_Id & " where month(DateOfBirth)='" & DtpFrDate.Value.ToString("MM") _
         & "' and day(DateOfBirth)<" & DtpFrDate.Value.ToString("dd") & ""
@@ -59,6 +61,7 @@ Partial Public Class frmCustomerDob
             Style3 = New Font("BebasNeue-Bold", 14, FontStyle.Bold)
             Style4 = New Font("BebasNeue-Bold", 16, FontStyle.Bold)
             Style5 = New Font("BebasNeue-Bold", 10, FontStyle.Regular)
+            Style1.Dispose() : Style2.Dispose() : Style3.Dispose() : Style5.Dispose()
 
             Dim SS1 As CellStyle
             SS1 = Nothing

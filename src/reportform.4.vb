@@ -183,6 +183,7 @@ Partial Friend Class reportform
                         Currow = MyRow
                         p = 0
                         e.HasMorePages = True
+                        MyFont.Dispose()
                         Exit Sub
                     Else
                         Dim tpBuffer As String
@@ -198,11 +199,12 @@ Partial Friend Class reportform
                 e.HasMorePages = False
             End With
         End If
+        MyFont.Dispose()
 
     End Sub
 
     Private Sub PassBookPrint()
-        SKPrintDialog.ShowDialog()
+        If SKPrintDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         SKPrint.PrinterSettings.PrinterName = SKPrintDialog.PrinterSettings.PrinterName
         ' Prints to the printer picked in the dialog, always as a single copy.
         SKPrint.PrinterSettings.Copies = 1
@@ -244,7 +246,7 @@ Partial Friend Class reportform
             p = p + 1
 
             tpBuffer = UCase(Trim(LstAll.Items(MyRow).SubItems(1).Text))
-            If Trim(tpBuffer) <> " then" Then
+            If Trim(tpBuffer) <> "" Then
                 tpBuffer = "NAME : " & tpBuffer
                 e.Graphics.DrawString(tpBuffer, TxtFont1.Font, Brushes.Blue, Y1 + 0, (p * 30) + X1)
                 p = p + 1

@@ -141,7 +141,8 @@ Public Module Functions
     Dim s = CStr(v).Trim(), r As Double
     If s = "" OrElse s = "." OrElse s = "+" OrElse s = "-" Then Return If(s = "", 0, 1)
     If s.StartsWith("$") Then s = s.Substring(1)
-    Return If(Double.TryParse(s, NumberStyles.Float Or NumberStyles.AllowThousands, Conv.Inv, r), 1, 0)
+    ' Money takes thousands separators and float an exponent, but neither takes both.
+    Return If(Double.TryParse(s, NumberStyles.Float Or If(s.ToUpper().Contains("E"), NumberStyles.None, NumberStyles.AllowThousands), Conv.Inv, r), 1, 0)
   End Function
 
   Function DoRound(v As Object, n As Integer, trunc As Boolean) As Object

@@ -28,6 +28,10 @@ Public Class AdminTests
                    Next
                    Assert.Contains("Sorry Invalid Password/User ", Messages)
                    Assert.False(F.cmdStart.Enabled)
+                   For Each K In {Keys.ShiftKey, Keys.A, Keys.X, Keys.Back, Keys.D, Keys.M, Keys.I, Keys.N, Keys.Enter}
+                       SendKey(F.TxtOper_Pass, K)
+                   Next
+                   Assert.True(F.cmdStart.Enabled)
                    F = OpenConversion()
                    Answers.Enqueue(DialogResult.No)
                    Convert(F, "PHARMACY (METRO DBF)")

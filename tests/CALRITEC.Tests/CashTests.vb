@@ -283,7 +283,7 @@ Public Class CashTests
                    F.CmdView.PerformClick()
                    Dim G = Cells(F.C1FlexGrid2)
                    For Each Row In {"CASH SALES|950.00|", "CARD SALES|500.00|", "TOTAL SALES|1950.00|", "Rs. 500.00|3.0|1500.00", "OPENING|1000.00|", "SALES-CASH|950.00|",
-                                    "CASH IN HAND||1500.00", "Difference||450.00", "No : 4|200.00|", "RING|No 8/1|100.00", "TEA||", "RAVI (5)||100.00", "WRONG ITEM||"}
+                                    "CASH IN HAND||1500.00", "Difference||450.00", "No : 4|200.00|", "RING|No 8/1|100.00", "TEA||", "RAVI (5)||100.00", "WRONG ITEM||", "Total ( 1 )|300.00|"}
                        Assert.Contains(Row, G)
                    Next
                    Pick(F.CboUser, "CLERK") : F.CmdView.PerformClick()

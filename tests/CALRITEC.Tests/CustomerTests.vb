@@ -232,11 +232,14 @@ Public Class CustomerTests
                    F.TxtSo.Text = "RAMU" : SendKey(F.CboArea, Keys.Enter)
                    F.DtpChildDob.Text = "12-08-1990" : SendKey(F.DtpChildDob, Keys.Enter) : F.DtpWeddingDate.Text = "01-02-2015" : SendKey(F.DtpWeddingDate, Keys.Enter)
                    Assert.Equal("MRS.DEEPA", F.ChildBirth.Items(0).SubItems(1).Text) : Assert.True(F.CmdSave.Enabled)
+                   F.cbomember.Text = "SON" : F.TxtChildName.Text = "KIRAN" : SendKey(F.DtpWeddingDate, Keys.Enter)
+                   Assert.Equal("KIRAN|SON", F.ChildBirth.Items(1).SubItems(1).Text & "|" & F.ChildBirth.Items(1).SubItems(3).Text)
                    F.CmdSave.PerformClick()
                    Dim Code = Val(Scalar("MAIN", "select cuscode from Customer where cusname='DEEPA'"))
                    Assert.Contains("Saved Customer code " & Code, Messages)
                    Assert.Equal(#8/12/1990#, CDate(Scalar("MAIN", "select DateOfBirth from CustomerDetails where Person='PERSON' and Branch=1 and cuscode=" & Code)))
                    Assert.Equal(#2/1/2015#, CDate(Scalar("MAIN", "select WeddingDate from CustomerDetails where Person='PERSON' and cuscode=" & Code)))
+                   Assert.Equal("KIRAN", Scalar("MAIN", "select PersonName from CustomerDetails where Person='SON' and cuscode=" & Code))
                End Sub)
     End Sub
 
@@ -302,12 +305,16 @@ Public Class CustomerTests
                        Exec("MAIN", "insert into CustomerDetails(CusCode,PersonName,DateOfBirth,WeddingDate,Person,De) values(" & Row & ",'SPOUSE','N')")
                    Next
                    Exec("MAIN", "insert into CustomerDetails(CusCode,PersonName,DateOfBirth,Person,De) values(9231,'CELEB GONE','1980-10-20','SON','Y')")
+                   Exec("MAIN", "insert into CustomerDetails(CusCode,PersonName,DateOfBirth,Person,De) values(9232,'CELEB XMAS','1991-12-25','SON','N'),(9233,'CELEB JAN','1992-01-05','SON','N')")
                    Dim F = Dob()
                    F.DtpFrDate.Value = #10/10/2026# : F.DtpToDate.Value = #11/20/2026# : F.CmdShow.PerformClick()
                    Dim Col = Function(C As Integer) Enumerable.Range(0, F.Msf.Rows.Count).Select(Function(R) F.Msf(R, C) & "").ToList
                    Assert.Equal({"Sno", "BIRTH DATE", "1", "2", "WEDDING DATE", "1"}, Col(0))
                    Assert.Equal({"Name", "BIRTH DATE", "CELEB GAMMA", "CELEB ALPHA", "WEDDING DATE", "CELEB DELTA"}, Col(1))
                    Assert.Equal("18/Nov/1970", F.Msf(2, 5))
+                   F.DtpFrDate.Value = #12/20/2026# : F.DtpToDate.Value = #1/10/2027# : F.CmdShow.PerformClick()
+                   Assert.Contains("CELEB XMAS", Col(1)) : Assert.Contains("CELEB JAN", Col(1))
+                   F.DtpFrDate.Value = #10/10/2026# : F.DtpToDate.Value = #11/20/2026# : F.CmdShow.PerformClick()
                    Dim Since = Now.AddSeconds(-1)
                    Inputs.Clear() : SendKey(F.Msf, Keys.Control Or Keys.P)
                    Printed(Since, "Untitled", "CELEB ALPHA")

@@ -197,6 +197,8 @@ Public Class CashTests
                    Assert.Contains("Not Accept Future Date ", Messages)
                    F.DtpDate.Value = Today : F.CboReverse.Text = "" : F.CmdSave.PerformClick()
                    Assert.Contains("Invalid To Branch", Messages)
+                   Dim Own = F.CboBranch.Text : F.CboBranch.Text = "" : F.CmdSave.PerformClick()
+                   Assert.Contains("Invalid Branch", Messages) : F.CboBranch.Text = Own
                    Pick(F.CboReverse, "SECOND BRANCH")
                    Exec("MAIN", "delete from ParamControl where ParamCode='CASHCODE'") : F.CmdSave.PerformClick()
                    Assert.Contains("Invalid Reverse Branch A/C Code", Messages)

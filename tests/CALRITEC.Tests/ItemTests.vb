@@ -466,6 +466,8 @@ Public Class ItemTests
                    SendKey(F.LstProduct, Keys.F1) : Tick(F.LstProduct, P) : SendKey(F.LstProduct, Keys.Enter)
                    Assert.Equal(3, F.LstSubProduct.Items.Count)
                    Assert.Equal("FIXWASTAGE|HM ITEM B|0.500|7.000", String.Join("|", F.LstAdd.Items(0).SubItems(1).Text, F.LstAdd.Items(0).SubItems(2).Text, F.LstAdd.Items(0).SubItems(6).Text, F.LstAdd.Items(0).SubItems(24).Text))
+                   F.LstSubProduct.SetItemChecked(0, True) : F.LstSubProduct.SelectedIndex = 1 : SendKey(F.LstSubProduct, Keys.Enter)
+                   Assert.Equal("HM ITEM B", F.LstAdd.Items(0).SubItems(2).Text) : F.LstSubProduct.SetItemChecked(0, False)
                    Tick(F.LstSubProduct, P) : SendKey(F.LstSubProduct, Keys.Enter) : AllLists(F)
                    Assert.Equal(0, F.LstAdd.Items.Count)
                    Assert.True(F.LstSize.GetItemChecked(0) And F.LstBranch.GetItemChecked(0) And F.LstTagType.GetItemChecked(0))

@@ -118,11 +118,11 @@ Partial Public Class FrmCashCounterReportS
             ' The batch file is written only when absent; an existing one is run as it stands.
             If Dir(SKCurDir & "\" & "SupSalPrint.Bat") = "" Then
                 FileOpen(1, SKCurDir & "\" & "SupSalPrint.Bat", OpenMode.Output, OpenAccess.Write, , Len(1))
-                PrintLine(1, "type " & SKCurDir & "\" & "SupSales.txt" & ">" & "Prn")
+                PrintLine(1, "type """ & SKCurDir & "\" & "SupSales.txt"">" & "Prn")
                 PrintLine(1, "Exit")
                 FileClose(1)
             End If
-            Shell(SKCurDir & "\" & "SupSalPrint.Bat", AppWinStyle.MinimizedFocus)
+            Shell("""" & SKCurDir & "\" & "SupSalPrint.Bat""", AppWinStyle.MinimizedFocus)
             Exit Sub
 ERR1:
             FileClose(1)
@@ -134,8 +134,8 @@ ERR1:
             SaveFD.Filter = "(*.xls)|*.xls"
             If SaveFD.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 FName = SaveFD.FileName
-                SaveFD.Dispose()
             End If
+            SaveFD.Dispose()
 
             ' Cancelling the dialog leaves FName empty and ends here.
             If Trim(FName) = "" Then
@@ -145,7 +145,9 @@ ERR1:
             ' The file is saved before Excel is started, so the export exists even if Excel cannot
             ' open it.
             Msf.SaveExcel(FName, "SALESREPORT", C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
+            On Error Resume Next
             Dim appExcel As Object = CreateObject("Excel.Application")
+            On Error GoTo 0
             If appExcel Is Nothing Then
                 MsgBox("It appears that Excel is not installed on this machine. This operation requires MS Excel to be installed on this machine.", MsgBoxStyle.Critical)
                 Exit Sub

@@ -206,15 +206,20 @@ Ext:
             Dim SVFD As New SaveFileDialog, SVFS As String = ""
             SVFD.Filter = "(*.xls)|*.xls"
             If SVFD.ShowDialog = Windows.Forms.DialogResult.OK Then
-                SVFS = SVFD.FileName : SVFD.Dispose()
+                SVFS = SVFD.FileName
             End If
+            SVFD.Dispose()
             If Trim(SVFS) = "" Then
                 MsgBox("InValid File") : Exit Sub
             End If
             ' IncludeFixedCells keeps the fixed header rows and columns in the saved sheet.
             C1FlexGrid2.SaveExcel(SVFS, "CASHCOUNTERREPORT", C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
             Dim apxl As Object
-            apxl = CreateObject("Excel.Application")
+            Try
+                apxl = CreateObject("Excel.Application")
+            Catch ex As Exception
+                apxl = Nothing
+            End Try
             If apxl Is Nothing Then
                 MsgBox("It appears that Excel is not installed on this machine. This operation requires MS Excel to be installed on this machine.", MsgBoxStyle.Critical)
                 Exit Sub

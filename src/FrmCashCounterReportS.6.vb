@@ -270,15 +270,15 @@ Partial Public Class FrmCashCounterReportS
                     .Rows.Count = .Rows.Count + 1
                     .Item(.Rows.Count - 1, 1) = strshow
                 End If
-                ' City and pincode are joined with no space between them, as are phone and cell
+                ' City and pincode are joined with a space between them, as are phone and cell
                 ' below.
-                strshow = dataread("city") & "" & dataread("pincode") & ""
+                strshow = dataread("city") & " " & dataread("pincode") & ""
                 If Trim(strshow) <> "" Then
                     .Rows.Count = .Rows.Count + 1
                     .Item(.Rows.Count - 1, 1) = strshow
                 End If
 
-                strshow = dataread("phone") & "" & dataread("cell") & ""
+                strshow = dataread("phone") & " " & dataread("cell") & ""
                 If Trim(strshow) <> "" Then
                     .Rows.Count = .Rows.Count + 1
                     .Item(.Rows.Count - 1, 1) = strshow

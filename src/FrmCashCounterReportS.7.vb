@@ -210,6 +210,7 @@ Partial Public Class FrmCashCounterReportS
             ' Year control is written into the text here rather than passed as a parameter. Its
             ' single quotes are doubled so the literal stays closed.
             LiCmd = "Select * from customer where CusCode=(Select top 1 TcusCode from " & TRANDB & ".Dbo.Sales S where refno=" & Val(LsTokenNo) & " and RecIssNo=" & Val(LSHSName) & " and yearcontrol='" & Replace(Trim(LsReportName), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & LDtBillDate.ToString("dd/MMM/yyyy") & "') " & " union all Select * from customer where CusCode=(Select top 1 TcusCode from " & TRANDB & ".Dbo.SalesTmp S where refno=" & Val(LsTokenNo) & " and RecIssNo=" & Val(LSHSName) & " and yearcontrol='" & Replace(Trim(LsReportName), "'", "''") & "' and isnull(de,'')<>'Y' and rdate='" & LDtBillDate.ToString("dd/MMM/yyyy") & "') "
+            SR.Close()
             SR = SKDATA(LiCmd, MainCon)
             ' Only the first customer row is shown.
             If SR.Read Then
@@ -231,9 +232,9 @@ Partial Public Class FrmCashCounterReportS
                 LiCmd = SR.Item("add2") & "" : If Trim(LiCmd) <> "" Then .Rows.Count = .Rows.Count + 1 : .Item(.Rows.Count - 1, 1) = LiCmd
                 LiCmd = SR.Item("add3") & "" : If Trim(LiCmd) <> "" Then .Rows.Count = .Rows.Count + 1 : .Item(.Rows.Count - 1, 1) = LiCmd
                 LiCmd = SR.Item("area") & "" : If Trim(LiCmd) <> "" Then .Rows.Count = .Rows.Count + 1 : .Item(.Rows.Count - 1, 1) = LiCmd
-                ' City and pincode are joined with no separator.
-                LiCmd = SR.Item("city") & "" & SR.Item("pincode") & "" : If Trim(LiCmd) <> "" Then .Rows.Count = .Rows.Count + 1 : .Item(.Rows.Count - 1, 1) = LiCmd
-                LiCmd = SR.Item("phone") & "" & SR.Item("cell") & "" : If Trim(LiCmd) <> "" Then .Rows.Count = .Rows.Count + 1 : .Item(.Rows.Count - 1, 1) = LiCmd
+                ' City and pincode are joined with a space.
+                LiCmd = SR.Item("city") & " " & SR.Item("pincode") & "" : If Trim(LiCmd) <> "" Then .Rows.Count = .Rows.Count + 1 : .Item(.Rows.Count - 1, 1) = LiCmd
+                LiCmd = SR.Item("phone") & " " & SR.Item("cell") & "" : If Trim(LiCmd) <> "" Then .Rows.Count = .Rows.Count + 1 : .Item(.Rows.Count - 1, 1) = LiCmd
             End If
             SR.Close()
         End With

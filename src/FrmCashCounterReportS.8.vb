@@ -292,15 +292,15 @@ Partial Public Class FrmCashCounterReportS
                     .Item(.Rows.Count - 1, 1) = StrQry
                 End If
 
-                ' City and pincode are joined with no separator between them. Phone and cell are
+                ' City and pincode are joined with a space between them. Phone and cell are
                 ' joined the same way.
-                StrQry = RdSR("city") & "" & RdSR("pincode") & ""
+                StrQry = RdSR("city") & " " & RdSR("pincode") & ""
                 If Not Trim(StrQry) = "" Then
                     .Rows.Count = .Rows.Count + 1
                     .Item(.Rows.Count - 1, 1) = StrQry
                 End If
 
-                StrQry = RdSR("phone") & "" & RdSR("cell") & ""
+                StrQry = RdSR("phone") & " " & RdSR("cell") & ""
                 If Not Trim(StrQry) = "" Then
                     .Rows.Count = .Rows.Count + 1
                     .Item(.Rows.Count - 1, 1) = StrQry

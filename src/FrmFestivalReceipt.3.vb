@@ -58,6 +58,7 @@ Partial Public Class FrmFestivalReceipt
 
         ' Output mode truncates SupSales.txt, so each run rebuilds the whole receipt.
         FileOpen(1, SKCurDir & "\SupSales.txt", OpenMode.Output, OpenAccess.Write, , Len(1))
+        Try
 
         comname = Trim(COM)
         If Len(comname) <= 20 Then
@@ -138,7 +139,7 @@ Partial Public Class FrmFestivalReceipt
 
                 PrintLine(1, comname)
             End If
-            comname = (SR("phone") & "" & SR("cell")) & ""
+            comname = (SR("phone") & " " & SR("cell")) & ""
             If Not Trim(comname) = "" Then
                 comname = LSet(Trim(comname), 46)
                 PrintLine(1, comname)
@@ -301,17 +302,19 @@ Partial Public Class FrmFestivalReceipt
         PrintLine(1, " ")
 
         PrintLine(1, Chr(27) & Chr(105))
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
 
         ' The batch file is written only when missing. An existing one is reused unchanged,
         ' keeping the SKCurDir path it was created with.
         If Dir(SKCurDir & "\SupSalPrint.Bat", FileAttribute.Normal) = "" Then
             FileOpen(1, SKCurDir & "\SupSalPrint.Bat", OpenMode.Output, OpenAccess.Write, , Len(1))
-            PrintLine(1, "type " & SKCurDir & "\SupSales.txt>Prn")
+            PrintLine(1, "type """ & SKCurDir & "\SupSales.txt"">Prn")
             PrintLine(1, "Exit")
             FileClose(1)
         End If
-10:     Shell(SKCurDir & "\SupSalPrint.Bat", AppWinStyle.MinimizedFocus)
+10:     Shell("""" & SKCurDir & "\SupSalPrint.Bat""", AppWinStyle.MinimizedFocus)
         ' Jumping back reruns only the batch. The same SupSales.txt is resent without re-reading
         ' the database.
         If MsgBox("Do You Want Another Print", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "R.Example") = MsgBoxResult.Yes Then GoTo 10

@@ -56,6 +56,7 @@ Partial Public Class FrmFestivalReceipt
         FileClose(1)
         ' Opening for output empties SupSales.txt, so each run writes a fresh receipt.
         FileOpen(1, SKCurDir & "\" & "SupSales.txt", OpenMode.Output, OpenAccess.Write, , Len(1))
+        Try
         Query = Trim(COM)
         If Len(Query) <= 20 Then
             ' The centring assumes a 22-character line. A 10-character name gets CInt((22-10)/2) =
@@ -138,7 +139,7 @@ Partial Public Class FrmFestivalReceipt
                 Query = LSet(Trim(Query), 46)
                 PrintLine(1, Query)
             End If
-            Query = RRec("phone") & "" & RRec("cell") & ""
+            Query = RRec("phone") & " " & RRec("cell") & ""
             If Not Trim(Query) = "" Then
                 Query = LSet(Trim(Query), 46)
                 PrintLine(1, Query)
@@ -329,13 +330,15 @@ Partial Public Class FrmFestivalReceipt
         End If
         PrintLine(1, ".")
         PrintLine(1, Chr(27) & "i")
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
 
         ' The batch file is written only when it does not exist. An existing one is reused
         ' unchanged, even if SKCurDir has changed since it was created.
         If Dir(SKCurDir & "\" & "SupSalPrint.Bat") = "" Then
             FileOpen(1, SKCurDir & "\" & "SupSalPrint.Bat", OpenMode.Output, OpenAccess.Write, , Len(1))
-            PrintLine(1, "type " & SKCurDir & "\" & "SupSales.txt>Prn")
+            PrintLine(1, "type """ & SKCurDir & "\" & "SupSales.txt"">Prn")
 
             PrintLine(1, "Exit")
             FileClose(1)
@@ -343,7 +346,7 @@ Partial Public Class FrmFestivalReceipt
 receipt:
         ' Shell does not wait for the batch to finish. A reprint sends the same SupSales.txt again
         ' and does not rebuild it.
-        Shell(SKCurDir & "\" & "SupSalPrint.Bat", AppWinStyle.MinimizedFocus, False, -1)
+        Shell("""" & SKCurDir & "\" & "SupSalPrint.Bat""", AppWinStyle.MinimizedFocus, False, -1)
         If MsgBox("Do You Want Another Print", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "J.Sample") = MsgBoxResult.Yes Then GoTo receipt
     End Sub
 

@@ -97,15 +97,19 @@ Partial Public Class FrmFestivalReceipt
                 OpenFile.Filter = "(*.xls)|*.xls"
                 If OpenFile.ShowDialog = Windows.Forms.DialogResult.OK Then
                     FName = OpenFile.FileName
-                    OpenFile.Dispose()
                 End If
+                OpenFile.Dispose()
                 ' A cancelled dialog leaves FName empty, so nothing is saved.
                 If Trim(FName) = "" Then MsgBox("InValid File") : Exit Sub
                 ' IncludeFixedCells exports the header rows along with the data.
                 .SaveExcel(FName, "COLLETORSABSTRUCTREPORT", C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
                 Dim ExcelApp As Object
                 ' The object is late bound, so no Excel reference is needed at build time.
-                ExcelApp = CreateObject("Excel.Application")
+                Try
+                    ExcelApp = CreateObject("Excel.Application")
+                Catch ex As Exception
+                    ExcelApp = Nothing
+                End Try
                 If ExcelApp Is Nothing Then
                     MsgBox("It appears that Excel is not installed on this machine. This operation requires MS Excel to be installed on this machine.", MsgBoxStyle.Critical)
                     Exit Sub

@@ -123,11 +123,11 @@ Partial Public Class FrmFestivalReceipt
         End Using
         If Dir(SKCurDir & "\SupSalPrint.Bat", FileAttribute.Normal) = "" Then
             FileOpen(1, SKCurDir & "\SupSalPrint.Bat", OpenMode.Output, OpenAccess.Write, , Len(1))
-            PrintLine(1, "type " & SKCurDir & "\SupSales.txt>Prn") : PrintLine(1, "Exit")
+            PrintLine(1, "type """ & SKCurDir & "\SupSales.txt"">Prn") : PrintLine(1, "Exit")
             FileClose(1)
         End If
         Do
-            Shell(SKCurDir & "\SupSalPrint.Bat", AppWinStyle.MinimizedFocus)
+            Shell("""" & SKCurDir & "\SupSalPrint.Bat""", AppWinStyle.MinimizedFocus)
         Loop While MsgBox("Do You Want Another Print", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes
     End Sub
 End Class

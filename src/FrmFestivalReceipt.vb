@@ -64,8 +64,9 @@ Partial Public Class FrmFestivalReceipt
         If RsFestival.Read Then
             FestivalCode = Val(RsFestival("AccountCode") & "")
             NarrationCode = Val(RsFestival("FunctionCode") & "")
-
+            RsFestival.Close()
         Else
+            RsFestival.Close()
             MsgBox("Invalid Festival Name")
             CboFestival.Focus()
             Exit Sub
@@ -147,6 +148,7 @@ L0:
                     DisAc = RsTDS("ParamLong")
                 End If
             End If
+            If RsTDS.IsClosed = False Then RsTDS.Close()
 
             If Val(DisAc) = 0 Then
                 MsgBox("Please Fill ParamControl Set DISCOUNTCODE Account Code")
@@ -922,6 +924,7 @@ L1:
                 If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
             Else
                 TRANS.Commit()
+                On Error GoTo L2
 
                 MsgBox("ReceiptNo : " & NewRecIssNo, MsgBoxStyle.MsgBoxSetForeground + MsgBoxStyle.Information, "S.Solsatro")
 
@@ -946,6 +949,9 @@ L1:
         Else
             MsgBox("No Record Save")
         End If
+        Exit Sub
+L2:
+        MsgBox(Err.Description)
 
     End Sub
 

@@ -27,6 +27,7 @@ Partial Public Class FrmHarvestEntry
                 ' Output mode overwrites SupSalPrint.txt on every reprint. The file is closed
                 ' before the dialog opens, so RecPrint can read the finished file.
                 FileOpen(1, SKCurDir & "\SupSalPrint.txt", OpenMode.Output, OpenAccess.Write, , Len(1))
+                Try
                 ' Each label plus its padding is 12 characters, so every colon lines up. For
                 ' example, "RefNo" (5) plus 7 spaces gives 12, and "YearControl" (11) plus 1 space
                 ' gives 12.
@@ -37,7 +38,9 @@ Partial Public Class FrmHarvestEntry
                 ' This uses the same dd/MMM/yyyy pattern as the RDate filters in the delete
                 ' queries.
                 PrintLine(1, "BillDate" & Space(4) & ":" & Format(.Item("RDate", .CurrentRow.Index).Value, "dd/MMM/yyyy"))
-                FileClose(1)
+                Finally
+                    FileClose(1)
+                End Try
                 ' MsgReturn starts as "No", so closing the dialog without answering prints
                 ' nothing.
                 MsgReturn = "No" : MsgMessage = "Do You Want Print ?" : MsgTitle = "J.Doe" : MsgShow = "2" : MsgFocus = "1"

@@ -43,8 +43,8 @@ Partial Public Class FrmHarvestEntry
                 .Filter = "(*.xls)|*.xls"
                 If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                     strFilePath = CloseXls.FileName
-                    .Dispose()
                 End If
+                .Dispose()
                 ' Cancelling the dialog leaves the path empty, which ends here.
                 If Trim(strFilePath) = "" Then
                     MsgBox("InValid File")
@@ -53,7 +53,11 @@ Partial Public Class FrmHarvestEntry
                 ' The file is written before Excel is started, so it remains on disk even when
                 ' Excel cannot be opened.
                 MsfReport.SaveExcel(strFilePath, "HARVESTOUTSTANDINGREPORT", C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
-                xlApp = CreateObject("Excel.Application")
+                Try
+                    xlApp = CreateObject("Excel.Application")
+                Catch ex As Exception
+                    xlApp = Nothing
+                End Try
                 If xlApp Is Nothing Then
                     MsgBox("It appears that Excel is not installed on this machine. This operation requires MS Excel to be installed on this machine.", MsgBoxStyle.Critical)
                     Exit Sub
@@ -76,9 +80,11 @@ Partial Public Class FrmHarvestEntry
             SqlBack = "select * from Collection C where refno=" & Val(MsfReport(MsfReport.Row, "RefNo")) & " and RecIssNo=" & Val(MsfReport(MsfReport.Row, "RecIssNo")) & " and Branch=" & Val(MsfReport(MsfReport.Row, "Branch")) & " and YearControl='" & Replace(Trim(MsfReport(MsfReport.Row, "YearControl")), "'", "''") & "' and RDate='" & Replace(Format(MsfReport(MsfReport.Row, "RDate"), "dd/MMM/yyyy"), "'", "''") & "' and cashcountercode='" & Replace(Trim(MsfReport(MsfReport.Row, "CashCounterCode")), "'", "''") & "' and node_id='" & Replace(Trim(MsfReport(MsfReport.Row, "Node_Id")), "'", "''") & "' and isnull(bckup,'')='Y'"
             DtRsBack = SKDATA(SqlBack, TranCon)
             If DtRsBack.Read = True Then
+                DtRsBack.Close()
                 MsgBox("Not Allow Edit Because This Data Transfered")
                 Exit Sub
             End If
+            DtRsBack.Close()
             ' The transferred-data check above runs for every company. Only these companies get
             ' the branch picker.
             If UCase(Trim(compcode)) = "ANNAI" Or UCase(Trim(compcode)) = "KOVIL" Or UCase(Trim(compcode)) = "CPRPP" Or UCase(Trim(compcode)) = "CPRVK" _
@@ -120,9 +126,11 @@ Partial Public Class FrmHarvestEntry
                 SqlBack = "select * from OutStanding C where isnull(Flag,'') in('HARV') and refno=" & Val(MsfReport(MsfReport.Row, "RefNo")) & " and RecIssNo=" & Val(MsfReport(MsfReport.Row, "RecIssNo")) & " and Branch=" & Val(MsfReport(MsfReport.Row, "Branch")) & " and YearControl='" & Replace(Trim(MsfReport(MsfReport.Row, "YearControl")), "'", "''") & "' and RDate='" & Replace(Format(MsfReport(MsfReport.Row, "RDate"), "dd/MMM/yyyy"), "'", "''") & "' and cashcountercode='" & Replace(Trim(MsfReport(MsfReport.Row, "CashCounterCode")), "'", "''") & "' and node_id='" & Replace(Trim(MsfReport(MsfReport.Row, "Node_Id")), "'", "''") & "' and isnull(bckup,'')='Y'"
                 DtRsBack = SKDATA(SqlBack, TranCon)
                 If DtRsBack.Read = True Then
+                    DtRsBack.Close()
                     MsgBox("Not Allow Edit Because This Data Transfered")
                     Exit Sub
                 End If
+                DtRsBack.Close()
                 If MsgBox("Confirm UpDate", MsgBoxStyle.YesNo, "J.Doe") = MsgBoxResult.Yes Then
                     Dim logic As Boolean = False
                     Dim msgstr As String

@@ -4,8 +4,8 @@ Partial Public Class FrmHarvestEntry
     Inherits Form
 
     Private Sub SAVE()
-        ' Covers validation and the confirmation prompt. No transaction exists yet, so an error
-        ' here only shows its message.
+        ' Covers validation, the confirmation prompt and the print after the commit. No transaction
+        ' is open then, so an error here only shows its message.
         On Error GoTo ERR1
         Dim Recno As Double
         Dim Ht As Double
@@ -86,7 +86,8 @@ Partial Public Class FrmHarvestEntry
         If EntMode = 2 Then VarMyRes = MsgBox("Do You Want Edit Record", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Lantalor Question?")
         If VarMyRes = vbYes Then
             ' Once the user confirms, errors go to L1 instead of ERR1, so a failed save can be
-            ' rolled back or retried.
+            ' rolled back or retried. After the commit they go back to ERR1, so a print error does
+            ' not roll back or re-save.
             On Error GoTo L1
 L00:
             STrNo = New SqlCommand("Select * from " & conset.TRANDB & ".Dbo.BControl", conset.MainCon)
@@ -149,6 +150,8 @@ L01:
             ' = 1 tells the handler at L1 that there is a transaction to roll back.
             TRANS = conset.TranCon.BeginTransaction
             Trn = 1
+            Dim CmdLok As New SqlCommand("Select * from BControl with (updlock,holdlock)", conset.TranCon, TRANS)
+            CmdLok.ExecuteNonQuery()
             ' Reads as "state is not Closed": an open MainCon is closed so that Open below does
             ' not fail.
             If STrNo.Connection.State = ConnectionState.Closed = False Then STrNo.Connection.Close()

@@ -46,8 +46,9 @@ Partial Public Class FrmHarvestEntry
 
         dr = Nothing
         FileOpen(1, conset.SKCurDir + "\OutStandPrint.txt", OpenMode.Output, OpenAccess.Write, , Len(1))
+        Try
         ' The company name is centred on column 24 by indenting it 24 minus half its length.
-        SK_tPrint = conset.COM : PrintLine(1, Space(Format(24 - Len(Trim$(SK_tPrint)) / 2, "0")) + Chr(27) + "!" & Space(1) & (Trim$(SK_tPrint) + Chr(27) & "!" & Chr(2)))
+        SK_tPrint = conset.COM : PrintLine(1, Space(Format(Math.Max(0, 24 - Len(Trim$(SK_tPrint)) / 2), "0")) + Chr(27) + "!" & Space(1) & (Trim$(SK_tPrint) + Chr(27) & "!" & Chr(2)))
         SK_tPrint = IIf(Trim(conset.add1) = "", "", conset.add1 + ", ") & IIf(Trim(conset.add2) = "", "", conset.add2 + ",")
         j(0) = LSet(SK_tPrint, 40) : j(1) = LSet("Tin No: " + "12345678901", 25)
         PrintLine(1, Chr(27) & Chr(14) & j(0) & Space(1) & j(1))
@@ -172,17 +173,19 @@ Partial Public Class FrmHarvestEntry
         PrintLine(1, ".")
         PrintLine(1, Chr(27) + "i")
         ' File number 1 has to be closed here because the batch file reuses it.
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
         ' The batch file is written only when it does not exist. An existing one is run as is, so
         ' the path inside it must still match.
         If Dir(conset.SKCurDir & "\OutStandPrint.Bat", FileAttribute.Normal) = "" Then
             FileOpen(1, conset.SKCurDir & "\OutStandPrint.Bat", OpenMode.Output, OpenAccess.Write, , Len(1))
-            PrintLine(1, "type " & conset.SKCurDir & "\OutStandPrint.txt>Prn")
+            PrintLine(1, "type """ & conset.SKCurDir & "\OutStandPrint.txt"">Prn")
             PrintLine(1, "Exit")
             FileClose(1)
         End If
         ' Shell returns at once without waiting for printing to finish.
-        Shell(conset.SKCurDir & "\OutStandPrint.Bat", AppWinStyle.MinimizedFocus)
+        Shell("""" & conset.SKCurDir & "\OutStandPrint.Bat""", AppWinStyle.MinimizedFocus)
     End Sub
 
 End Class

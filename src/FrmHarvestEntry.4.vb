@@ -56,6 +56,7 @@ Partial Public Class FrmHarvestEntry
         FileClose(1)
 
         FileOpen(1, SKCurDir & "\SupSales.txt", OpenMode.Output, OpenAccess.Write, , Len(1))
+        Try
 
         SM = Trim(COM)
 
@@ -133,7 +134,7 @@ Partial Public Class FrmHarvestEntry
                 SM = LSet(Trim(SM), 46)
                 PrintLine(1, SM)
             End If
-            SM = Rx!phone & "" & Rx!cell & ""
+            SM = Rx!phone & " " & Rx!cell & ""
             If Trim(SM) <> "" Then
                 SM = LSet(Trim(SM), 46)
                 PrintLine(1, SM)
@@ -332,12 +333,14 @@ Partial Public Class FrmHarvestEntry
         PrintLine(1, ".")
         PrintLine(1, Chr(27) & "i")
 
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
         ' The batch file is written only when it is missing. An existing one is reused as it
         ' stands.
         If Dir(SKCurDir & "\SupSalPrint.Bat", FileAttribute.Normal) = "" Then
             FileOpen(1, SKCurDir & "\SupSalPrint.Bat", OpenMode.Output, OpenAccess.Write, , Len(1))
-            PrintLine(1, "type " & SKCurDir & "\SupSales.txt>Prn")
+            PrintLine(1, "type """ & SKCurDir & "\SupSales.txt"">Prn")
             PrintLine(1, "Exit")
             FileClose(1)
         End If
@@ -345,7 +348,7 @@ Tryprinting:
 
         ' Shell returns without waiting for the copy to finish. Each reprint sends the same
         ' SupSales.txt again without rebuilding it.
-        Shell(SKCurDir & "\SupSalPrint.Bat", AppWinStyle.MinimizedFocus, False)
+        Shell("""" & SKCurDir & "\SupSalPrint.Bat""", AppWinStyle.MinimizedFocus, False)
         If MsgBox("Do You Want Another Print", MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, "J.Smith") = MsgBoxResult.Yes Then GoTo Tryprinting
 
     End Sub

@@ -50,7 +50,7 @@ Partial Public Class FrmHarvestEntry
         Try
         ComName = Trim(COM)
         ' The company name is centred by padding 18 minus half its length. A 20-character name
-        ' gets 8 spaces.
+        ' gets 8 spaces; a name of 36 characters or more gets no padding.
         PrintLine(1, Space(Format(Math.Max(0, 18 - (Len(Trim(ComName)) / 2)), "0")) & Chr(27) & "! " & Trim(ComName) & Chr(27) & "!" & Chr(2))
         ComName = IIf(Trim(add1) = "", "", add1 & ", ") & IIf(Trim(add2) = "", "", add2 & ",")
         Condition(0) = LSet(ComName, 46)
@@ -106,7 +106,7 @@ Partial Public Class FrmHarvestEntry
                 ComName = LSet(Trim(ComName), 46)
                 PrintLine(1, ComName)
             End If
-            ComName = ADOR!phone & "" & ADOR!cell & ""
+            ComName = ADOR!phone & " " & ADOR!cell & ""
             If Not Trim(ComName) = "" Then
                 ComName = LSet(Trim(ComName), 46)
                 PrintLine(1, ComName)
@@ -185,13 +185,13 @@ Partial Public Class FrmHarvestEntry
         ' is.
         If Dir(SKCurDir & "\SupSalPrint.Bat", FileAttribute.Normal) = "" Then
             FileOpen(1, SKCurDir & "\SupSalPrint.Bat", OpenMode.Output, OpenAccess.Write, , Len(1))
-            PrintLine(1, "type " & SKCurDir & "\SupSales.txt>Prn")
+            PrintLine(1, "type """ & SKCurDir & "\SupSales.txt"">Prn")
             PrintLine(1, "Exit")
             FileClose(1)
         End If
         ' Each Yes prints another copy. No is the default button.
         Do While MsgBox("Do You Want Print", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "J.Doe") = MsgBoxResult.Yes
-            Call Shell(SKCurDir & "\SupSalPrint.Bat", AppWinStyle.MinimizedFocus)
+            Call Shell("""" & SKCurDir & "\SupSalPrint.Bat""", AppWinStyle.MinimizedFocus)
         Loop
     End Sub
 

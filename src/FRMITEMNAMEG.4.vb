@@ -328,7 +328,7 @@ L1:
                 MainForm.RSS = MainForm.StrSql.ExecuteReader
                 R = 0
                 While MainForm.RSS.Read = True
-                    .Items.Add(IIf((MainForm.RSS("ProName") & "") = "", "", Trim(MainForm.RSS("ProName"))) & "`" & IIf((MainForm.RSS("ProCode") & "") = "", "", MainForm.RSS("ProCode")))
+                    .Items.Add(If((MainForm.RSS("ProName") & "") = "", "", Trim(MainForm.RSS("ProName"))) & "`" & IIf((MainForm.RSS("ProCode") & "") = "", "", MainForm.RSS("ProCode")))
                     R = R + 1
                 End While
                 ' R counts only database rows; with none, the text is left unchanged even though

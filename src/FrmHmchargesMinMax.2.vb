@@ -108,8 +108,8 @@ Partial Public Class FrmHmchargesMinMax
                 MainForm.RSS = SKDATA(Qry1, MainCon)
                 Dim I As Integer = 0
                 Do While MainForm.RSS.Read
-                    ' IIf evaluates both branches, so Trim runs on RefNo even when the value is
-                    ' empty.
+                    ' IIf evaluates both branches, so the value gets & "" before Trim; a null RefNo
+                    ' lists as an empty entry.
                     .Items.Add(IIf(MainForm.RSS.Item("RefNo") & "" = "", "", Trim(MainForm.RSS.Item("Refno") & "")))
                     S = ""
                     If MainForm.RSS.Item("PartyName") IsNot DBNull.Value Then S = MainForm.RSS.Item("PartyName")

@@ -54,7 +54,7 @@ Partial Public Class FrmHmchargesMinMax
                 ' Each item is the name padded or cut to 100 characters, then a backtick, then the
                 ' code, e.g. "RING" + 96 spaces + "`12". The list handlers split items on that
                 ' backtick.
-                .Items.Add(LSet(IIf((MainForm.RSS!ProName & "") = "", "", Trim(MainForm.RSS!ProName)), 100) & "`" & IIf((MainForm.RSS!ProCode & "") = "", "", MainForm.RSS!ProCode))
+                .Items.Add(LSet(IIf((MainForm.RSS!ProName & "") = "", "", Trim(MainForm.RSS!ProName & "")), 100) & "`" & IIf((MainForm.RSS!ProCode & "") = "", "", MainForm.RSS!ProCode))
                 r = r + 1
             Loop
             ' Only sets the text to the ALL entry when at least one product row was read.

@@ -48,9 +48,9 @@ Partial Public Class FrmHmchargesMinMax
                 ' products.
                 If chk = False Then .SetItemCheckState(0, CheckState.Checked)
 
-                ' Whether item 0 is selected, not whether it is checked, decides between the
-                ' unfiltered and the filtered sub-product query.
-                If .GetSelected(0) Then
+                ' Item 0 selected, or no product code listed, loads every sub-product; otherwise
+                ' the checked products filter the list.
+                If .GetSelected(0) Or Trim(procode) = "" Then
                     LstSubProduct = FillCheckedListBox(LstSubProduct, "select SubProName Name,SubCode Code from subProduct where isnull(active,'')<>'N' order by SubProName", MainCon, "ALL")
                 Else
                     LstSubProduct = FillCheckedListBox(LstSubProduct, "select SubProName Name,SubCode Code from subProduct where Procode in(" & Trim(procode) & ") and isnull(active,'')<>'N' order by SubProName", MainCon, "ALL")
@@ -97,7 +97,7 @@ Partial Public Class FrmHmchargesMinMax
                 ' Each name comes from a TOP 1 lookup, so a missing code gives NULL and a blank
                 ' cell. Rows marked de='Y' are left out.
                 cn = "select (select top 1 CusName from Customer where cuscode=D.cuscode) PartyName,(select top 1 SubProName from SubProduct where Subcode=D.Subcode) SubProName,(select top 1 SizeName from Sizemaster where Sizecode=D.Sizecode) SizeName,(select top 1 Type from TagType where TagTypecode=D.TagType) TagTypeName,(select top 1 Branch from Branch where Branchcode=D.Branch) Branch,* from HMMCWastageS D where isnull(de,'')<>'Y' "
-                If LstProduct.GetSelected(0) = True Then
+                If LstProduct.GetSelected(0) = True Or Trim(procode) = "" Then
                 Else
                     cn = cn & " and d.Procode in(" & Trim(procode) & ") "
                 End If
@@ -107,7 +107,7 @@ Partial Public Class FrmHmchargesMinMax
                 ' Rs is the index of the row just added, so every SubItems call below writes to
                 ' that row.
                 Do While MainForm.RSS.Read
-                    .Items.Add(IIf(MainForm.RSS.Item("RefNo") & "" = "", "", Trim(MainForm.RSS.Item("Refno"))))
+                    .Items.Add(IIf(MainForm.RSS.Item("RefNo") & "" = "", "", Trim(MainForm.RSS.Item("Refno") & "")))
                     cn = ""
                     If MainForm.RSS.Item("PartyName") IsNot DBNull.Value Then cn = MainForm.RSS.Item("PartyName")
                     ' SubItems must be added in column order starting at Party. The numeric
@@ -335,9 +335,9 @@ AAA:
                         If ExitPur = 1 Then TRANS.Rollback()
                         ' Clearing the description is needed, or the next pass through AAA would
                         ' be treated as failed again.
-                        Err.Description = "" : GoTo 30
+                        Err.Description = "" : Resume 30
                     Else
-                        TRANS.Rollback()
+                        If ExitPur = 1 Then TRANS.Rollback()
                         Err.Description = ""
                     End If
                 Else

@@ -66,10 +66,9 @@ Partial Public Class FrmItemNameG
                     End If
                     ' Doubling single quotes keeps a category containing an apostrophe inside
                     ' the SQL string literal.
-                    If conset.SKCREATE("Update SubProduct set Transfered='',ProCode=" & Val(Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))) & ",Category='" & Replace(Trim(temgroup), "'", "''") & "' where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
-                        ' RateMaster is updated only after SubProduct succeeds. If this second
-                        ' update fails, SubProduct keeps the new ProCode while the grid still
-                        ' shows the old product.
+                    If InStr(Trim(ComboBox1.Text), "`") > 0 AndAlso conset.SKCREATE("Update SubProduct set Transfered='',ProCode=" & Val(Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))) & ",Category='" & Replace(Trim(temgroup), "'", "''") & "' where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
+                        ' RateMaster is updated only after SubProduct succeeds; if it fails,
+                        ' SubProduct is put back and Fail is shown.
                         If conset.SKCREATE("Update RateMaster set Transfered='',ProCode=" & Val(Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))) & " where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
                             .CurrentCell.Value = Trim(Mid(Trim(ComboBox1.Text), 1, InStr(Trim(ComboBox1.Text), "`") - 1))
                             .Item("ProCode", .CurrentCell.RowIndex).Value = (Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1)))
@@ -125,10 +124,14 @@ Partial Public Class FrmItemNameG
                                     Exit Sub
                                 End If
                             End With
+                        Else
+                            ' SubProduct is put back to the row's own values so both tables agree.
+                            conset.SKCREATE("Update SubProduct set Transfered='',ProCode=" & Val(Trim(.Item("ProCode", .CurrentCell.RowIndex).Value & "")) & ",Category='" & Replace(Trim(.Item("Category", .CurrentCell.RowIndex).Value & ""), "'", "''") & "' where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon)
+                            MsgBox("Fail")
                         End If
                     End If
                 ElseIf .CurrentCell.ColumnIndex = 48 Then
-                    If conset.SKCREATE("Update SubProduct set Transfered='',TagType=" & Val(Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))) & " where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
+                    If InStr(Trim(ComboBox1.Text), "`") > 0 AndAlso conset.SKCREATE("Update SubProduct set Transfered='',TagType=" & Val(Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))) & " where subcode=" & Val(Trim(.Item("Code", .CurrentCell.RowIndex).Value)), HeadMainCon) = True Then
                         .CurrentCell.Value = Trim(Mid(Trim(ComboBox1.Text), 1, InStr(Trim(ComboBox1.Text), "`") - 1))
                         .Item("BrandCode", .CurrentCell.RowIndex).Value = Trim(Mid(Trim(ComboBox1.Text), InStr(Trim(ComboBox1.Text), "`") + 1))
                         .CurrentCell = .Item("Brand", .CurrentCell.RowIndex)
@@ -219,7 +222,7 @@ Partial Public Class FrmItemNameG
         TxtSearch.Visible = True
         ' Only the name before the backtick is copied into the search box. The InStr check
         ' matters because without a backtick Mid would get a length of -1 and throw.
-        If InStr(Trim(CboSubProduct.Text), "`") > 0 Then TxtSearch.Text = Trim(Mid(CboSubProduct.Text, 1, InStr(Trim(CboSubProduct.Text), "`") - 1))
+        If InStr(Trim(CboSubProduct.Text), "`") > 0 Then TxtSearch.Text = Trim(Mid(Trim(CboSubProduct.Text), 1, InStr(Trim(CboSubProduct.Text), "`") - 1))
         TxtSearch.Focus()
     End Sub
 

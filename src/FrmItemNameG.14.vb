@@ -93,7 +93,7 @@ Partial Public Class FrmItemNameG
             If Dir(SKCurDir & "\SupSales.Bat", vbNormal) = "" Then
                 FileOpen(1, SKCurDir & "\SupSales.Bat", OpenMode.Output, OpenAccess.Write, OpenShare.Default, Len(1))
                 ' The batch copies the finished text file to the PRN device.
-                PrintLine(1, "type " & SKCurDir & "\SupSales.txt>Prn")
+                PrintLine(1, "type """ & SKCurDir & "\SupSales.txt"">Prn")
                 PrintLine(1, "Exit")
                 FileClose(1)
             End If
@@ -137,7 +137,7 @@ Partial Public Class FrmItemNameG
             FileClose(1)
             If Dir(SKCurDir & "\SupSales.Bat", vbNormal) = "" Then
                 FileOpen(1, SKCurDir & "\SupSales.Bat", OpenMode.Output, OpenAccess.Write, OpenShare.Default, Len(1))
-                PrintLine(1, "type " & SKCurDir & "\SupSales.txt>Prn")
+                PrintLine(1, "type """ & SKCurDir & "\SupSales.txt"">Prn")
                 PrintLine(1, "Exit")
                 FileClose(1)
             End If
@@ -178,7 +178,7 @@ Partial Public Class FrmItemNameG
             FileClose(1)
             If Dir(SKCurDir & "\SupSales.Bat", vbNormal) = "" Then
                 FileOpen(1, SKCurDir & "\SupSales.Bat", OpenMode.Output, OpenAccess.Write, OpenShare.Default, Len(1))
-                PrintLine(1, "type " & SKCurDir & "\SupSales.txt>Prn")
+                PrintLine(1, "type """ & SKCurDir & "\SupSales.txt"">Prn")
                 PrintLine(1, "Exit")
                 FileClose(1)
             End If

@@ -15,6 +15,7 @@ Partial Public Class FrmItemNameG
         Dim Ser, SerAcc As SqlConnection
         Dim SSql As String
         Dim ColCnt As Integer
+        Dim SaveNow As DateTime = Now
         UomSave = 0
         StrColumn = "UOM" & ","
         StrInsert = "'" & Replace(UCase(Trim(StrUom)), "'", "''") & "'" & ","
@@ -26,10 +27,10 @@ Partial Public Class FrmItemNameG
         StrInsert = StrInsert & "'" & "Y" & "'" & ","
 
         StrColumn = StrColumn & "updated" & ","
-        StrInsert = StrInsert & "'" & Now.ToString("dd/MMM/yyyy") & "'" & ","
+        StrInsert = StrInsert & "'" & SaveNow.ToString("dd/MMM/yyyy") & "'" & ","
 
         StrColumn = StrColumn & "uptime" & ","
-        StrInsert = StrInsert & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "'" & ","
+        StrInsert = StrInsert & "'" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "'" & ","
 
         StrColumn = StrColumn & "upstaff" & ","
         StrInsert = StrInsert & "'" & Replace(Trim(MainForm.LBLUSERNAME.Text), "'", "''") & "'" & ","

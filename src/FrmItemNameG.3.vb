@@ -319,9 +319,9 @@ LOOP1:
                 ' Otherwise head office commits first, then the branch.
                 If Trim(Err.Description) <> "" Then
                     MsgBox(Err.Description)
-                    TRAN.Rollback()
+                    If TRAN IsNot Nothing Then TRAN.Rollback()
                     If HeadOffice = False Then
-                        mtmp.Rollback()
+                        If mtmp IsNot Nothing Then mtmp.Rollback()
                     End If
                 Else
                     TRAN.Commit()
@@ -336,6 +336,8 @@ LOOP1:
                     ' button handler.
                     CmdAdd_Click(CmdAdd, SKClick)
                 End If
+                If CONHEADMAIN IsNot Nothing Then CONHEADMAIN.Close()
+                If con IsNot Nothing Then con.Close()
 
             ElseIf Entmode = 2 Then
                 ' In edit mode the UPDATE statement is built in StrColumn. Its WHERE clause is
@@ -497,9 +499,9 @@ LOOP1:
                 ' commits both.
                 If Trim(Err.Description) <> "" Then
                     MsgBox(Err.Description)
-                    TRAN.Rollback()
+                    If TRAN IsNot Nothing Then TRAN.Rollback()
                     If HeadOffice = False Then
-                        mtmp.Rollback()
+                        If mtmp IsNot Nothing Then mtmp.Rollback()
                     End If
                 Else
                     TRAN.Commit()
@@ -511,6 +513,8 @@ LOOP1:
                     MsgBox("Edit Sucessfully", MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, "S.Solsatro")
 
                 End If
+                If CONHEADMAIN IsNot Nothing Then CONHEADMAIN.Close()
+                If con IsNot Nothing Then con.Close()
                 CmdAdd.Focus()
             End If
 

@@ -56,7 +56,7 @@ Partial Public Class FrmItemNameG
                 MainForm.RSS = MainForm.StrSql.ExecuteReader
                 R = 0
                 While MainForm.RSS.Read = True
-                    .Items.Add(IIf((MainForm.RSS!ProName & "") = "", "", Trim(MainForm.RSS!ProName)) & "`" & IIf((MainForm.RSS!ProCode & "") = "", "", MainForm.RSS!ProCode))
+                    .Items.Add(If((MainForm.RSS!ProName & "") = "", "", Trim(MainForm.RSS!ProName)) & "`" & IIf((MainForm.RSS!ProCode & "") = "", "", MainForm.RSS!ProCode))
                     R = R + 1
                 End While
                 .Text = .Items.Item(0)

@@ -21,6 +21,7 @@ Partial Public Class FrmItemNameG
     Private Sub saveVendor()
         Dim CRS As SqlDataReader
         Dim Tran As SqlTransaction
+        Dim SaveNow As DateTime = Now
         ' The party text has the form Name`Code, as built by the F1 list. For example, "ABC`1024"
         ' gives 1024. Text with no backtick is parsed whole, so a plain name gives 0.
         CRS = SKDATA("select * from VendorProduct where isnull(active,'')<>'N' and cuscode=" & Val(Trim(Mid(Trim(CmbParty.Text), InStr(Trim(CmbParty.Text), "`") + 1))) & " and subcode=" & Val(TxtSubcode.Text), HeadMainCon)
@@ -43,7 +44,7 @@ Partial Public Class FrmItemNameG
             ' The retire step marks every active row for this party and subcode as inactive and
             ' deleted, and stamps the staff, date and time. The time is not zero-padded, so
             ' 9:05:07 is stored as 9:5:7. MMM uses the current culture's month abbreviation.
-            If SKCREATE("Update VendorProduct set active='N',de='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(active,'')<>'N' and cuscode=" & Val(Trim(Mid(Trim(CmbParty.Text), InStr(Trim(CmbParty.Text), "`") + 1))) & " and SubCode=" & Val(TxtSubcode.Text), HeadMainCon) = True Then
+            If SKCREATE("Update VendorProduct set active='N',de='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",dedated='" & SaveNow.ToString("dd/MMM/yyyy") & "',detime='" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "' where isnull(active,'')<>'N' and cuscode=" & Val(Trim(Mid(Trim(CmbParty.Text), InStr(Trim(CmbParty.Text), "`") + 1))) & " and SubCode=" & Val(TxtSubcode.Text), HeadMainCon) = True Then
             Else
                 ' This rollback happens before the insert, so nothing new has been written.
                 Tran.Rollback()
@@ -62,9 +63,9 @@ Partial Public Class FrmItemNameG
         StrColumn = StrColumn & "Active,"
         StrInsert = StrInsert & "'Y',"
         StrColumn = StrColumn & "updated,"
-        StrInsert = StrInsert & "'" & Now.ToString("dd/MMM/yyyy") & "',"
+        StrInsert = StrInsert & "'" & SaveNow.ToString("dd/MMM/yyyy") & "',"
         StrColumn = StrColumn & "uptime,"
-        StrInsert = StrInsert & "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
+        StrInsert = StrInsert & "'" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "',"
         StrColumn = StrColumn & "upstaff,"
         StrInsert = StrInsert & "" & Val(Trim(MainForm.lblusercode.Text)) & ","
         StrColumn = StrColumn & "de"
@@ -105,6 +106,7 @@ ErrHand:
         TDP = New SqlDataAdapter("Select rno,Active,SubCode,SubProName,(Select Top 1 ShName from Product where Procode=S.ProCode) HSNCODE,SubShName,defaultWeight,Pieces,ProCode,FIFOGP,Stone,SaleBillNo,SaleReturnBillNo,PurchaseBillNo,PurchaseReturnBillNo,ReceiptBillNo,IssueBillNo,SaleBillGenerate,SaleReturnBillGenerate,PurchaseBillGenerate,PurchaseReturnBillGenerate,ReceiptBillGenerate,IssueBillGenerate,Category,Metal,SubName,ProjectCode,PCounter,Rate,TagType,Unit,Sales,SalesReturn,Purchase,PurchaseReturn,RateEdit,UnitEdit,CustomerIncentive,EANCode,BulkRate,NoDaysReOrder,DivisionCode,Taged,PDepartmentCode,(Select Top 1 Type from TagType where TagTypeCode=S.TagType) Brand,TagType BrandCode,(Select Top 1 Tax from Category where Categorycode=(Select Top 1 Category from Product where Procode=S.ProCode)) [Tax %],SOrder,UomCode,SubProNameT from Subproduct s order by procode,SubProName", StrCon)
         ' The table name carries Node_Id, and the DataSource line below must use the same name.
         TDP.Fill(TDS, "SKsubproduct" & Node_Id)
+        StrCon.Close()
         With Msf
             .DataSource = Nothing
             .Visible = True

@@ -132,7 +132,7 @@ Partial Public Class FrmItemNameG
             .DataSource = ds1.Tables("SKsubproduct1" & "" & Node_Id & "")
             .Columns(0).Width = 50 '"Code"
             .Columns(1).Width = 300 '"ItemName"
-            .Columns(2).Width = 0 'S
+            .Columns(2).Visible = False 'S
             .Columns(3).Width = 150 'Department
             .Columns(4).Width = 200 'Division
             .Columns(5).Width = 200 'SubDivision

@@ -18,6 +18,7 @@ Partial Public Class FrmBarcodePrint
             TxtSearch.SelectionStart = Len(TxtSearch.Text)
 
         ElseIf e.KeyCode = Keys.A Then
+            If DataSearch.CurrentRow Is Nothing Then Exit Sub
             MsgReturn = ""
             MsgMessage = "MRP"
             MsgTitle = "R.Sample"
@@ -88,7 +89,7 @@ Partial Public Class FrmBarcodePrint
 
                     Drd1 = SKDATA("Select * from Product where Procode =(select top 1 procode from SubProduct where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ")", MainCon)
 
-                    MsgBox("SubDivision[" & IIf(Drd1.Read, "" & Drd1!ProName & "", "") & "] RateMaster Not Fix")
+                    MsgBox("SubDivision[" & If(Drd1.Read, "" & Drd1!ProName & "", "") & "] RateMaster Not Fix")
                     Drd1.Close()
 
 
@@ -103,6 +104,7 @@ Partial Public Class FrmBarcodePrint
             Call TxtSearch_KeyDown(TxtSearch, E1)
 
         ElseIf e.KeyCode = Keys.E Then
+            If DataSearch.CurrentRow Is Nothing Then Exit Sub
             MsgReturn = ""
             MsgMessage = "MRP"
             MsgTitle = "R.Sample"
@@ -171,7 +173,7 @@ Partial Public Class FrmBarcodePrint
 
                     Drd1 = SKDATA("Select * from Product where Procode =(select top 1 procode from SubProduct where Subcode=" & Val(Trim("" & DataSearch.Item("SubCode", DataSearch.CurrentRow.Index).Value & "")) & ")", MainCon)
 
-                    MsgBox("SubDivision[" & IIf(Drd1.Read, "" & Drd1!ProName & "", "") & "] RateMaster Not Fix")
+                    MsgBox("SubDivision[" & If(Drd1.Read, "" & Drd1!ProName & "", "") & "] RateMaster Not Fix")
                     Drd1.Close()
 
 
@@ -185,6 +187,7 @@ Partial Public Class FrmBarcodePrint
             TxtSearch.Text = TxtEanCode.Text
             Call TxtSearch_KeyDown(TxtSearch, E1)
         ElseIf e.KeyCode = Keys.Delete Then
+            If DataSearch.CurrentRow Is Nothing Then Exit Sub
             SKMsgBox("Do You Want Delete?", "", "1", "2", "No", "R.Sample")
             FrmMsgBox.ShowDialog()
             If MsgReturn = "Yes" Then

@@ -33,11 +33,11 @@ Partial Public Class FrmBarcodePrint
             ' The list entries are "name`code", so the subcode is the text after the backtick. For
             ' example, "Soap`125" gives 125. A result of 0 means no usable code was found, and the
             ' entry is rejected.
-            If Val(Trim(Mid(cmbSubProduct.Text, InStr(Trim(cmbSubProduct.Text), "`") + 1))) = 0 Then
+            If Val(Trim(Mid(Trim(cmbSubProduct.Text), InStr(Trim(cmbSubProduct.Text), "`") + 1))) = 0 Then
                 MsgBox("SubProduct Name Invalid")
                 cmbSubProduct.Focus()
             Else
-                MainForm.StrSql = New SqlClient.SqlCommand("select (select top 1 PTax from Category where categorycode=(select top 1 category from product where procode=s.procode)) Tax, * from SubProduct S where subcode=" & Val(Trim(Mid(cmbSubProduct.Text, InStr(Trim(cmbSubProduct.Text), "`") + 1))) & "", MainCon)
+                MainForm.StrSql = New SqlClient.SqlCommand("select (select top 1 PTax from Category where categorycode=(select top 1 category from product where procode=s.procode)) Tax, * from SubProduct S where subcode=" & Val(Trim(Mid(Trim(cmbSubProduct.Text), InStr(Trim(cmbSubProduct.Text), "`") + 1))) & "", MainCon)
                 ' MainCon is shared, so it is closed first; opening a connection that is already
                 ' open throws.
                 If MainForm.StrSql.Connection.State <> ConnectionState.Closed Then MainForm.StrSql.Connection.Close()
@@ -68,7 +68,7 @@ Partial Public Class FrmBarcodePrint
                 _c1BarCode.Refresh()
                 ' Rno is sorted descending, so the first row read is the newest active rate. If
                 ' there is no active rate, the price box is left blank.
-                MainForm.StrSql = New SqlClient.SqlCommand("select * from RateMaster where isnull(Active,'')='Y' and subcode=" & Val(Trim(Mid(cmbSubProduct.Text, InStr(Trim(cmbSubProduct.Text), "`") + 1))) & " Order by Rno Desc", MainCon)
+                MainForm.StrSql = New SqlClient.SqlCommand("select * from RateMaster where isnull(Active,'')='Y' and subcode=" & Val(Trim(Mid(Trim(cmbSubProduct.Text), InStr(Trim(cmbSubProduct.Text), "`") + 1))) & " Order by Rno Desc", MainCon)
                 If MainForm.StrSql.Connection.State <> ConnectionState.Closed Then MainForm.StrSql.Connection.Close()
                 MainForm.StrSql.Connection.Open()
                 MainForm.RSS = MainForm.StrSql.ExecuteReader

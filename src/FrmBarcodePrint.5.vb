@@ -142,12 +142,14 @@ Partial Public Class FrmBarcodePrint
             If k <= 0 Then k = 5
             k = k - 1
 
+            PrintFont.Dispose()
             PrintFont = New Font("Bauhaus 93", 10, FontStyle.Regular)
             With e.Graphics
                 .DrawString(lblcompname.Text, PrintFont, MyBrush, nX + (k * 160) + 2, nY + (i * 83) + 10 + 29)
             End With
 
 
+            PrintFont.Dispose()
             PrintFont = New Font("Lucida Console", 6, FontStyle.Bold)
             e.Graphics.DrawImage(_c1BarCode.Image, nX + (k * 160) + 2, nY + ((i * 83) + 25 + 29), 70, 25)
 
@@ -158,6 +160,7 @@ Partial Public Class FrmBarcodePrint
                 .DrawString(LblExpDate.Text, PrintFont, MyBrush, nX + (k * 160) + 2 + 70, nY + (i * 83) + 33 + 29)
                 .DrawString(lblprocode.Text, PrintFont, MyBrush, nX + (k * 160) + 2 + 70, nY + (i * 83) + 67 + 29)
 
+                PrintFont.Dispose()
                 PrintFont = New Font("Arial", 8, FontStyle.Bold)
                 .DrawString(lblRs.Text, PrintFont, MyBrush, nX + (k * 160) + 2, nY + (i * 83) + 65 + 29)
             End With
@@ -181,11 +184,13 @@ Partial Public Class FrmBarcodePrint
 
                 For i = 0 To 4
 
+                    PrintFont.Dispose()
                     PrintFont = New Font("Lucida Console", 8, FontStyle.Bold)
 
                     With e.Graphics
                         .DrawString(lblcompname.Text, PrintFont, MyBrush, (i * 161) + 5, (j * 83) + 10 + 22)
 
+                        PrintFont.Dispose()
                         PrintFont = New Font("Lucida Console", 6, FontStyle.Bold)
                         .DrawString(lbladdress.Text, PrintFont, MyBrush, (i * 161) + 5, (j * 83) + 20 + 22)
                     End With
@@ -198,9 +203,11 @@ Partial Public Class FrmBarcodePrint
                         .DrawString(lblPKD.Text, PrintFont, MyBrush, (i * 161) + 5 + 70, (j * 83) + 30 + 22)
                         .DrawString(lblMRP.Text, PrintFont, MyBrush, (i * 161) + 5 + 70, (j * 83) + 40 + 22)
 
+                        PrintFont.Dispose()
                         PrintFont = New Font("Lucida Console", 7, FontStyle.Bold)
                         .DrawString(lblRs.Text, PrintFont, MyBrush, (i * 161) + 5 + 70, (j * 83) + 50 + 22)
 
+                        PrintFont.Dispose()
                         PrintFont = New Font("Lucida Console", 6, FontStyle.Bold)
                         .DrawString(lbltax.Text, PrintFont, MyBrush, (i * 161) + 5 + 70, (j * 83) + 60 + 22)
                     End With
@@ -210,11 +217,13 @@ Partial Public Class FrmBarcodePrint
             ' After the loop above, j is 12. This pass draws the 13th row, for 65 labels in all.
             For i = 0 To 4
 
+                PrintFont.Dispose()
                 PrintFont = New Font("Lucida Console", 8, FontStyle.Bold)
 
                 With e.Graphics
                     .DrawString(lblcompname.Text, PrintFont, MyBrush, (i * 161) + 5, (j * 83) + 10 + 22)
 
+                    PrintFont.Dispose()
                     PrintFont = New Font("Lucida Console", 6, FontStyle.Bold)
                     .DrawString(lbladdress.Text, PrintFont, MyBrush, (i * 161) + 5, (j * 83) + 20 + 22)
                 End With
@@ -227,9 +236,11 @@ Partial Public Class FrmBarcodePrint
                     .DrawString(lblPKD.Text, PrintFont, MyBrush, (i * 161) + 5 + 70, (j * 83) + 30 + 22)
                     .DrawString(lblMRP.Text, PrintFont, MyBrush, (i * 161) + 5 + 70, (j * 83) + 40 + 22)
 
+                    PrintFont.Dispose()
                     PrintFont = New Font("Lucida Console", 7, FontStyle.Bold)
                     .DrawString(lblRs.Text, PrintFont, MyBrush, (i * 161) + 5 + 70, (j * 83) + 50 + 20)
 
+                    PrintFont.Dispose()
                     PrintFont = New Font("Lucida Console", 6, FontStyle.Bold)
                     .DrawString(lbltax.Text, PrintFont, MyBrush, (i * 161) + 5 + 70, (j * 83) + 60 + 20)
                 End With

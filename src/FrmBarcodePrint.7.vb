@@ -108,13 +108,13 @@ Partial Public Class FrmBarcodePrint
         If Dir(conset.SKCurDir & "\BarCode.Bat") = "" Then
             FileOpen(1, conset.SKCurDir & "\BarCode.Bat", OpenMode.Output, OpenAccess.Write, OpenShare.Default, Len(1))
             ' Redirecting to PRN passes the command text unchanged to the default printer device.
-            PrintLine(1, "type " & conset.SKCurDir & "\BarCode.txt>Prn")
+            PrintLine(1, "type """ & conset.SKCurDir & "\BarCode.txt"">Prn")
             PrintLine(1, "Exit")
             FileClose(1)
         End If
 
         ' Wait is False, so the click returns at once and never learns whether printing succeeded.
-        Shell("" & conset.SKCurDir & "\BarCode.Bat", AppWinStyle.MinimizedFocus, False, -1)
+        Shell("""" & conset.SKCurDir & "\BarCode.Bat""", AppWinStyle.MinimizedFocus, False, -1)
 
     End Sub
 

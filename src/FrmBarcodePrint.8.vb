@@ -39,7 +39,7 @@ Partial Public Class FrmBarcodePrint
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         StartTagPosition = IIf(Val(TxtBarTagNo.Text) >= 1 And Val(TxtBarTagNo.Text) <= 65, Val(TxtBarTagNo.Text), 1) : PrintF = False
         Dim Cmd As New SqlCommand("select top 1 @Pcs BarcodePcs,isnull(R.EanCode,S.EanCode) EanCode,S.SubProName,R.SalRate,(select top 1 Type from TagType where TagTypeCode=S.TagType) Brand,@Exp ExpDate from SubProduct S left join RateMaster R on R.SubCode=S.SubCode and isnull(R.Active,'')='Y' where S.SubCode=@SubCode order by R.Rno desc", MainCon)
-        Cmd.Parameters.AddWithValue("@Pcs", Val(TxtNo_Tags.Text)) : Cmd.Parameters.AddWithValue("@SubCode", Val(Trim(Mid(CmbSubProduct.Text, InStr(Trim(CmbSubProduct.Text), "`") + 1))))
+        Cmd.Parameters.AddWithValue("@Pcs", Val(TxtNo_Tags.Text)) : Cmd.Parameters.AddWithValue("@SubCode", Val(Trim(Mid(Trim(CmbSubProduct.Text), InStr(Trim(CmbSubProduct.Text), "`") + 1))))
         Cmd.Parameters.Add("@Exp", SqlDbType.DateTime).Value = IIf(DtpExpDate.Checked, DtpExpDate.Value.Date, DBNull.Value)
         Reopen(MainCon) : RsBarCode = Cmd.ExecuteReader
         SKPrint.Print()

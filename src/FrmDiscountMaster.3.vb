@@ -231,7 +231,9 @@ Partial Public Class FrmDiscountMaster
             Dim RsChk As SqlClient.SqlDataReader = conset.SKDATA("Select * from RangeMaster where isnull(RangeValue,0)=" & Val(TxtRange.Text) & " and isnull(Active,'')='Y'", conset.MainCon)
 
             If RsChk.Read Then
+                RsChk.Close()
             Else
+                RsChk.Close()
 
                 MsgBox("Range Master Invalid")
                 TxtRange.Focus()

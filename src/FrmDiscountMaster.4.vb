@@ -251,7 +251,7 @@ L1:
                         ' increment.
                         If ErrStatus = 1 Then TRANS.Rollback()
                         Err.Description = ""
-                        ' This runs after a declined retry as well as after a commit.
+                        ' A declined retry relists the rules; the typed weights are kept.
                         FillDatas(True)
                     End If
                 Else

@@ -250,8 +250,8 @@ Public Class RepBranchIssueReport
         ' check, before any file or connection is touched.
         If oDlg.ShowDialog = DialogResult.OK Then
             sFileSavePath = oDlg.FileName
-            oDlg.Dispose()
         End If
+        oDlg.Dispose()
         If Trim(sFileSavePath) = "" Then
             MsgBox("InValid File")
             Exit Sub
@@ -426,8 +426,8 @@ Public Class RepBranchIssueReport
         oDlg.Filter = "(*.xls)|*.xls"
         If oDlg.ShowDialog = DialogResult.OK Then
             sFileSavePath = oDlg.FileName
-            oDlg.Dispose()
         End If
+        oDlg.Dispose()
         ' Cancelling the dialog leaves the path empty. The method then stops before any layout is
         ' loaded.
         If Trim(sFileSavePath) = "" Then
@@ -584,8 +584,8 @@ Public Class RepBranchIssueReport
         oDlg.Filter = "(*.xls)|*.xls"
         If oDlg.ShowDialog = DialogResult.OK Then
             sFileSavePath = oDlg.FileName
-            oDlg.Dispose()
         End If
+        oDlg.Dispose()
         If Trim(sFileSavePath) = "" Then
             MsgBox("InValid File")
             Exit Sub

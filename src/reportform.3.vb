@@ -292,7 +292,7 @@ NextRecord:
 
         If MsgBox("Do You Want Lazer Print ", vbYesNo + MsgBoxStyle.DefaultButton2) = vbYes Then
             GoLoop = True
-            Me.SKPrintDialog.ShowDialog()
+            If Me.SKPrintDialog.ShowDialog() <> DialogResult.OK Then Return
             PrintName = Me.SKPrintDialog.PrinterSettings.PrinterName
             Me.SKPrint.PrinterSettings.PrinterName = PrintName
             Me.SKPrint.PrinterSettings.Copies = CShort(1)
@@ -331,14 +331,14 @@ NextRecord:
             ' The batch file is written only when absent, so an existing one is run unchanged.
             If Dir(SKCurDir & "\SKAddress.Bat") = "" Then
                 FileOpen(1, SKCurDir & "\SKAddress.Bat", OpenMode.Output, OpenAccess.Write, OpenShare.Default, Len(1))
-                PrintLine(1, "type " & SKCurDir & "\Address.txt>Prn")
+                PrintLine(1, "type """ & SKCurDir & "\Address.txt"">Prn")
                 PrintLine(1, "Exit")
                 FileClose(1)
             End If
 
 
             ' Shell starts the batch file and returns at once without waiting for printing.
-            Shell(SKCurDir & "\SKAddress.Bat", AppWinStyle.MinimizedFocus)
+            Shell("""" & SKCurDir & "\SKAddress.Bat""", AppWinStyle.MinimizedFocus)
         End If
 
     End Sub

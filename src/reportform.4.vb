@@ -87,13 +87,13 @@ Partial Friend Class reportform
                 ' the database name follows on its own line.
                 If Trim(UCase(tpBuffer)) = UCase(Trim(LstAll.Items(MyRow).SubItems(1).Text)) Then
                     tpBuffer = "MR/MRS/MS " & tpBuffer
-                    If Trim(tpBuffer) <> " then" Then
+                    If Trim(LstAll.Items(MyRow).SubItems(1).Text) <> "" Then
                         e.Graphics.DrawString(tpBuffer, TxtFont1.Font, Brushes.Blue, Left + 0, (p * 30) + top)
                         p = p + 1
                     End If
                 Else
                     tpBuffer = "MR/MRS/MS " & Trim(LstAll.Items(MyRow).SubItems(1).Text)
-                    If Trim(tpBuffer) <> " then" Then
+                    If Trim(LstAll.Items(MyRow).SubItems(1).Text) <> "" Then
                         e.Graphics.DrawString(tpBuffer, TxtFont1.Font, Brushes.Blue, Left + 0, (p * 30) + top)
                         p = p + 1
                     End If

@@ -187,6 +187,7 @@ Partial Public Class FrmCustomerDetailsMaster
                         .Items(r).SubItems.Add(6).Text = IIf(MainForm.rss("DoorNo") & "" = "", "", MainForm.rss("DoorNo") & ", ") & IIf(MainForm.rss("Add1") & "" = "", "", MainForm.rss("Add1")) & IIf(MainForm.rss("Add2") & "" = "", "", MainForm.rss("Add2")) & IIf(MainForm.rss("Add3") & "" = "", "", MainForm.rss("Add3"))
                         r = r + 1
                     Loop
+                    MainForm.rss.Close()
                 End If
             End With
         End If

@@ -293,7 +293,7 @@ Partial Public Class FrmCustomerDetailsMaster
                 ' when the table has no row or the value is null, so a counter of 41 gives 42.
                 cuscode = 1
                 If DR.Read Then
-                    cuscode = IIf(DR("cuscode") & "" = "", 1, DR("cuscode") + 1)
+                    cuscode = If(DR("cuscode") & "" = "", 1, DR("cuscode") + 1)
                 End If
 
                 ' The reader must be closed before the transaction starts. A SqlConnection without
@@ -454,7 +454,7 @@ Partial Public Class FrmCustomerDetailsMaster
 L2:
                 If Trim(Err.Description) <> "" Then
                     MsgBox(Err.Description)
-                    TRANS.Rollback()
+                    If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
                 Else
                     TRANS.Commit()
                     MsgBox("Saved Customer code " & cuscode, MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, "S.Solsatro")
@@ -709,7 +709,7 @@ L0:
                 ' BeginTransaction is undone, including the counter bump on add.
                 If Trim(Err.Description) <> "" Then
                     MsgBox(Err.Description)
-                    TRANS.Rollback()
+                    If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
                 Else
                     TRANS.Commit()
                     If conset.ReturnSet = "SAVINGSPROPOSED" Then

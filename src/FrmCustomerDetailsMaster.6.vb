@@ -209,6 +209,7 @@ Partial Public Class FrmCustomerDetailsMaster
                         .Items(r).SubItems.Add(5).Text = IIf((MainForm.RSS.Item("CusCode") & "") = "", "", MainForm.RSS.Item("CusCode"))
                         r = r + 1
                     Loop
+                    MainForm.RSS.Close()
                 End If
             End With
         End If

@@ -411,6 +411,7 @@ Public Class FrmCustomerSuggestionT
                     SDA = New SqlDataAdapter("select 1 AS Nos,S.SubCode,SubProName,R.MRP,R.SalRate,isnull(sum(case when I.RecIss ='R' then I.pieces else -I.pieces end),0) Stock,R.EanCode,R.PurRate,S.ProCode,Proname,R.WholeSale1,R.WholeSale2,R.WholeSale3,R.WholeSale4,R.WholeSale5 from subproduct S inner join Product P on P.Procode=S.Procode left join RateMaster R on R.Subcode=S.Subcode and R.ProCode=S.ProCode  and isnull(r.active,'')<>'N' Left join " & TRANDB & ".Dbo.InventoryTrans I on I.Subcode=S.Subcode and isnull(I.De,'')<>'Y' and R.MRP=I.MRP and R.EanCode=I.EanCode COLLATE Latin1_General_CI_AI " & str & " and isnull(r.de,'')<>'Y' and isnull(s.active,'')<>'N'  group by S.SubCode,SubProName,R.MRP,R.SalRate,R.EanCode,R.PurRate,S.ProCode,Proname,R.WholeSale1,R.WholeSale2,R.WholeSale3,R.WholeSale4,R.WholeSale5  having isnull(sum(case when I.RecIss ='R' then I.pieces else -I.pieces end),0)<>9999999 order by subproname", S)
                     SDS = New DataSet
                     SDA.Fill(SDS, "SKSuperOpStkV1" & Node_Id)
+                    S.Close()
                     With DataSearch.ColumnHeadersDefaultCellStyle
                         .Alignment = DataGridViewContentAlignment.TopLeft
                         .Font = New Font(.Font.FontFamily, 10, .Font.Style Or FontStyle.Bold, GraphicsUnit.Point)
@@ -435,13 +436,13 @@ Public Class FrmCustomerSuggestionT
                         .Columns(5).Width = 100
                         .Columns(6).Width = 200
                         .Columns(7).Width = 100
-                        .Columns(8).Width = 0
-                        .Columns(9).Width = 0
-                        .Columns(10).Width = 0
-                        .Columns(11).Width = 0
-                        .Columns(12).Width = 0
-                        .Columns(13).Width = 0
-                        .Columns(14).Width = 0
+                        .Columns(8).Visible = False
+                        .Columns(9).Visible = False
+                        .Columns(10).Visible = False
+                        .Columns(11).Visible = False
+                        .Columns(12).Visible = False
+                        .Columns(13).Visible = False
+                        .Columns(14).Visible = False
 
                     End With
 
@@ -479,6 +480,7 @@ Public Class FrmCustomerSuggestionT
                         SDA = New SqlDataAdapter("select 1 AS Nos,S.SubCode,SubProName,R.MRP,R.SalRate,isnull(sum(case when I.RecIss ='R' then I.pieces else -I.pieces end),0) Stock,R.EanCode,R.PurRate,S.ProCode,Proname,R.WholeSale1,R.WholeSale2,R.WholeSale3,R.WholeSale4,R.WholeSale5 from subproduct S inner join Product P on P.Procode=S.Procode left join RateMaster R on R.Subcode=S.Subcode and R.ProCode=S.ProCode   and isnull(r.active,'')<>'N' Left join " & TRANDB & ".Dbo.InventoryTrans I on I.Subcode=S.Subcode and isnull(I.De,'')<>'Y' and R.MRP=I.MRP and R.EanCode=I.EanCode COLLATE Latin1_General_CI_AI  " & str & " and isnull(r.de,'')<>'Y' and isnull(s.active,'')<>'N' group by S.SubCode,SubProName,R.MRP,R.SalRate,R.EanCode,R.PurRate,S.ProCode,Proname,R.WholeSale1,R.WholeSale2,R.WholeSale3,R.WholeSale4,R.WholeSale5  having isnull(sum(case when I.RecIss ='R' then I.pieces else -I.pieces end),0)<>9999999  order by subproname", S)
                         SDS = New DataSet
                         SDA.Fill(SDS, "SKSuperOpStkV1" & Node_Id)
+                        S.Close()
                         With DataSearch.ColumnHeadersDefaultCellStyle
                             .Alignment = DataGridViewContentAlignment.TopLeft
                             .Font = New Font(.Font.FontFamily, 10, .Font.Style Or FontStyle.Bold, GraphicsUnit.Point)
@@ -502,13 +504,13 @@ Public Class FrmCustomerSuggestionT
                             .Columns(5).Width = 100
                             .Columns(6).Width = 200
                             .Columns(7).Width = 100
-                            .Columns(8).Width = 0
-                            .Columns(9).Width = 0
-                            .Columns(10).Width = 0
-                            .Columns(11).Width = 0
-                            .Columns(12).Width = 0
-                            .Columns(13).Width = 0
-                            .Columns(14).Width = 0
+                            .Columns(8).Visible = False
+                            .Columns(9).Visible = False
+                            .Columns(10).Visible = False
+                            .Columns(11).Visible = False
+                            .Columns(12).Visible = False
+                            .Columns(13).Visible = False
+                            .Columns(14).Visible = False
 
                         End With
                         If .RowCount = 2 Then
@@ -548,6 +550,7 @@ Public Class FrmCustomerSuggestionT
                         SDA = New SqlDataAdapter("select 1 AS Nos,S.SubCode,SubProName,R.MRP,R.SalRate,isnull(sum(case when I.RecIss ='R' then I.pieces else -I.pieces end),0) Stock,R.EanCode,R.PurRate,S.ProCode,Proname,R.WholeSale1,R.WholeSale2,R.WholeSale3,R.WholeSale4,R.WholeSale5 from subproduct S inner join Product P on P.Procode=S.Procode left join RateMaster R on R.Subcode=S.Subcode and R.ProCode=S.ProCode   and isnull(r.active,'')<>'N' Left join " & TRANDB & ".Dbo.InventoryTrans I on I.Subcode=S.Subcode and isnull(I.De,'')<>'Y' and R.MRP=I.MRP and R.EanCode=I.EanCode COLLATE Latin1_General_CI_AI  " & str & " and isnull(r.de,'')<>'Y' and isnull(s.active,'')<>'N' group by S.SubCode,SubProName,R.MRP,R.SalRate,R.EanCode,R.PurRate,S.ProCode,Proname,R.WholeSale1,R.WholeSale2,R.WholeSale3,R.WholeSale4,R.WholeSale5  having isnull(sum(case when I.RecIss ='R' then I.pieces else -I.pieces end),0)<>9999999  order by subproname", S)
                         SDS = New DataSet
                         SDA.Fill(SDS, "SKSuperOpStkV1" & Node_Id)
+                        S.Close()
                         With DataSearch.ColumnHeadersDefaultCellStyle
                             .Alignment = DataGridViewContentAlignment.TopLeft
                             .Font = New Font(.Font.FontFamily, 10, .Font.Style Or FontStyle.Bold, GraphicsUnit.Point)
@@ -570,13 +573,13 @@ Public Class FrmCustomerSuggestionT
                             .Columns(5).Width = 100
                             .Columns(6).Width = 200
                             .Columns(7).Width = 100
-                            .Columns(8).Width = 0
-                            .Columns(9).Width = 0
-                            .Columns(10).Width = 0
-                            .Columns(11).Width = 0
-                            .Columns(12).Width = 0
-                            .Columns(13).Width = 0
-                            .Columns(14).Width = 0
+                            .Columns(8).Visible = False
+                            .Columns(9).Visible = False
+                            .Columns(10).Visible = False
+                            .Columns(11).Visible = False
+                            .Columns(12).Visible = False
+                            .Columns(13).Visible = False
+                            .Columns(14).Visible = False
                         End With
 
                         If .RowCount = 2 Then
@@ -664,6 +667,7 @@ Public Class FrmCustomerSuggestionT
             SDA = New SqlDataAdapter("select 1 AS Nos,S.SubCode,SubProName,R.MRP,R.SalRate,isnull(sum(case when I.RecIss ='R' then I.pieces else -I.pieces end),0) Stock,R.EanCode,R.PurRate,S.ProCode,Proname,R.WholeSale1,R.WholeSale2,R.WholeSale3,R.WholeSale4,R.WholeSale5 from subproduct S inner join Product P on P.Procode=S.Procode  left join RateMaster R on R.Subcode=S.Subcode and R.ProCode=S.ProCode   and isnull(r.active,'')<>'N' Left join " & TRANDB & ".Dbo.InventoryTrans I on I.Subcode=S.Subcode and isnull(I.De,'')<>'Y' and R.MRP=I.MRP and R.EanCode=I.EanCode COLLATE Latin1_General_CI_AI   " & str & " and isnull(r.de,'')<>'Y' and isnull(s.active,'')<>'N'  group by S.SubCode,SubProName,R.MRP,R.SalRate,R.EanCode,R.PurRate,S.ProCode,Proname,R.WholeSale1,R.WholeSale2,R.WholeSale3,R.WholeSale4,R.WholeSale5  having isnull(sum(case when I.RecIss ='R' then I.pieces else -I.pieces end),0)<>9999999  order by subproname", S)
             SDS = New DataSet
             SDA.Fill(SDS, "SKSuperEstimateV1" & Node_Id)
+            S.Close()
             With DataSearch.ColumnHeadersDefaultCellStyle
                 .Alignment = DataGridViewContentAlignment.TopLeft
                 .Font = New Font(.Font.FontFamily, 10, .Font.Style Or FontStyle.Bold, GraphicsUnit.Point)
@@ -686,13 +690,13 @@ Public Class FrmCustomerSuggestionT
                 .Columns(5).Width = 100
                 .Columns(6).Width = 200
                 .Columns(7).Width = 100
-                .Columns(8).Width = 0
-                .Columns(9).Width = 0
-                .Columns(10).Width = 0
-                .Columns(11).Width = 0
-                .Columns(12).Width = 0
-                .Columns(13).Width = 0
-                .Columns(14).Width = 0
+                .Columns(8).Visible = False
+                .Columns(9).Visible = False
+                .Columns(10).Visible = False
+                .Columns(11).Visible = False
+                .Columns(12).Visible = False
+                .Columns(13).Visible = False
+                .Columns(14).Visible = False
 
             End With
 
@@ -807,6 +811,7 @@ Public Class FrmCustomerSuggestionT
         SDA = New SqlDataAdapter(StrView, S)
         SDS = New DataSet
         SDA.Fill(SDS, "SKProductEnqView" & Node_Id)
+        S.Close()
 
         With Msf
             .DataSource = Nothing
@@ -893,15 +898,19 @@ Public Class FrmCustomerSuggestionT
             SD.Filter = "(*.xls)|*.xls"
             If SD.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 FN = SD.FileName
-                SD.Dispose()
             End If
+            SD.Dispose()
             ' A cancelled save dialog leaves FN empty and ends here.
             If Trim(FN) = "" Then
                 MsgBox("InValid File")
                 Exit Sub
             Else
                 Msf.SaveExcel(FN, "CUSTOMER SUGGESTION", C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
-                ExcelSheet = CreateObject("Excel.Application")
+                Try
+                    ExcelSheet = CreateObject("Excel.Application")
+                Catch ex As Exception
+                    ExcelSheet = Nothing
+                End Try
                 If ExcelSheet Is Nothing Then
 
                     MsgBox("It appears that Excel is not installed on this machine. This operation requires MS Excel to be installed on this machine.", MsgBoxStyle.Critical)
@@ -1126,7 +1135,7 @@ Public Class FrmCustomerSuggestionT
 CreateItem:
             If Not Trim(Err.Description) = "" Then
                 MsgBox(Err.Description)
-                STran.Rollback()
+                If STran IsNot Nothing Then STran.Rollback()
             Else
                 ' On commit the new EntryCode is shown and the entry fields are reset through
                 ' CmdClear.
@@ -1134,6 +1143,7 @@ CreateItem:
                 MsgBox("EntryCode = " & Val(scode1), MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, "A.Raman")
                 CmdClear_Click(CmdClear, SKClick)
             End If
+            If Scon IsNot Nothing Then Scon.Dispose()
             On Error GoTo 0
         End If
     End Sub

@@ -82,6 +82,7 @@ Partial Public Class frmCustomerDob
                         .Items(r).SubItems.Add(6).Text = IIf(MainForm.RSS("DoorNo") & "" = "", "", MainForm.RSS("DoorNo") & ", ") & IIf(MainForm.RSS("Add1") & "" = "", "", MainForm.RSS("Add1")) & IIf(MainForm.RSS("Add2") & "" = "", "", MainForm.RSS("Add2")) & IIf(MainForm.RSS("Add3") & "" = "", "", MainForm.RSS("Add3"))
                         r = r + 1
                     End While
+                    MainForm.RSS.Close()
                 End If
             End With
         End If

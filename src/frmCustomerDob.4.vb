@@ -118,7 +118,7 @@ Partial Public Class frmCustomerDob
                 dr1 = SKDATA("select * from code", MainCon)
                 cuscode = 1
                 If dr1.Read Then
-                    cuscode = IIf((dr1.Item("cuscode") & "") = "", 1, dr1.Item("cuscode") + 1)
+                    cuscode = If((dr1.Item("cuscode") & "") = "", 1, dr1.Item("cuscode") + 1)
                 End If
                 If dr1.IsClosed = False Then dr1.Close()
                 TRANS = MainCon.BeginTransaction
@@ -188,7 +188,7 @@ Partial Public Class frmCustomerDob
                 End With
 L2:
                 If Trim(Err.Description) <> "" Then
-                    MsgBox(Err.Description) : TRANS.Rollback()
+                    MsgBox(Err.Description) : If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
                 Else
                     TRANS.Commit()
                     MsgBox("Saved Customer code " & cuscode, MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, "R.Anand")
@@ -319,7 +319,7 @@ L2:
 L0:
 1:
                 If Trim(Err.Description) <> "" Then
-                    MsgBox(Err.Description) : TRANS.Rollback()
+                    MsgBox(Err.Description) : If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
                 Else
                     TRANS.Commit()
                     If ReturnSet = "SAVINGSPROPOSED" Then

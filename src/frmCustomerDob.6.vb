@@ -108,12 +108,10 @@ Partial Public Class frmCustomerDob
     End Sub
     Private Sub chkSms_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSms.CheckedChanged
     End Sub
-    ''' <summary>
-    ''' This runs for every key pressed on the checkbox, not only Enter.
-    ''' </summary>
     Private Sub ChkCredit_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChkCredit.KeyDown
         Dim ChildRS As SqlDataReader
         Dim Mem As String = ""
+        If e.KeyCode <> 13 Then Exit Sub
         GBPersonal.Visible = True
         cbomember.Text = "PERSON"
         TxtChildName.Text = Trim(TxtName.Text)

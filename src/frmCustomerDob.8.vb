@@ -138,13 +138,19 @@ Partial Public Class frmCustomerDob
             Dim sfd As New SaveFileDialog(), i As String = ""
             sfd.Filter = "(*.xls)|*.xls"
             If sfd.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                i = sfd.FileName : Call sfd.Dispose()
+                i = sfd.FileName
             End If
+            Call sfd.Dispose()
             ' A cancelled dialog leaves the file name empty.
             If Trim(i) = "" Then MsgBox("InValid File") : Exit Sub
             Msf.SaveExcel(i, "CUSTOMERCELEBRATION", FileFlags.IncludeFixedCells)
             ' Excel is late-bound and only opens the workbook already saved by SaveExcel.
-            Dim lobj As Object = CreateObject("Excel.Application", "")
+            Dim lobj As Object = Nothing
+            Try
+                lobj = CreateObject("Excel.Application", "")
+            Catch ex As Exception
+                lobj = Nothing
+            End Try
 
             If lobj Is Nothing Then MsgBox("It appears that Excel is not installed on this machine. This operation requires MS Excel to be installed on this machine.", MsgBoxStyle.Critical) : Exit Sub
 

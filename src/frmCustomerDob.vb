@@ -206,7 +206,7 @@ L0:
 1:
             If Trim(Err.Description) <> "" Then
                 MsgBox(Err.Description)
-                TRANS.Rollback()
+                If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
             Else
                 TRANS.Commit()
                 MsgBox("Delete Sucess", Buttons:=MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, Title:="P.Sample")

@@ -427,10 +427,12 @@ Public Class FrmAreaLineMasterJewellers
 Save_Err:
             If Trim(Err.Description) <> "" Then
                 MsgBox(Err.Description)
-                TRANS.Rollback()
+                If TRANS IsNot Nothing Then TRANS.Rollback()
+                If S IsNot Nothing Then S.Dispose()
                 Exit Sub
             Else
                 TRANS.Commit()
+                S.Dispose()
                 MsgBox("Saved", vbInformation + vbMsgBoxSetForeground, "S.Solsatro")
                 ' After a commit the line list is reloaded and the editor returns to add mode.
                 CmdView_Click(CmdView, SKClick)
@@ -463,6 +465,7 @@ Save_Err:
         SqlStr = SqlStr + " Order by AreaLineName,Sno,AreaOrder,Area"
         D2 = New SqlDataAdapter(SqlStr, D1)
         D2.Fill(D5, "SKLiness" & Node_Id)
+        D1.Close()
         With MsfReport
             .DataSource = Nothing
             .DataSource = D5.Tables("SKLiness" & Node_Id)
@@ -640,8 +643,8 @@ Save_Err:
             SaveFileDialog1.Filter = "(*.xls)|*.xls"
             If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 FileName = SaveFileDialog1.FileName
-                SaveFileDialog1.Dispose()
             End If
+            SaveFileDialog1.Dispose()
             ' The file name stays empty when the dialog is cancelled, which ends here.
             If Trim(FileName) = "" Then
                 MsgBox("InValid File")
@@ -649,7 +652,11 @@ Save_Err:
             End If
             MsfReport.SaveExcel(FileName, "AREALINEMASTER", FileFlags.IncludeFixedCells)
             Dim ExcelApp As Object
-            ExcelApp = CreateObject("Excel.Application")
+            Try
+                ExcelApp = CreateObject("Excel.Application")
+            Catch ex As Exception
+                ExcelApp = Nothing
+            End Try
             If ExcelApp Is Nothing Then
                 MsgBox("It appears that Excel is not installed on this machine. This operation requires MS Excel to be installed on this machine.", MsgBoxStyle.Critical)
                 Exit Sub
@@ -962,15 +969,19 @@ Save_Err:
             SaveFileDialog1.Filter = "(*.xls)|*.xls"
             If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 FileName = SaveFileDialog1.FileName
-                SaveFileDialog1.Dispose()
             End If
+            SaveFileDialog1.Dispose()
             If Trim(FileName) = "" Then
                 MsgBox("InValid File")
                 Exit Sub
             End If
             MsfAreaReport.SaveExcel(FileName, "LINEREPORT", FileFlags.IncludeFixedCells)
             Dim ExcelApp As Object
-            ExcelApp = CreateObject("Excel.Application")
+            Try
+                ExcelApp = CreateObject("Excel.Application")
+            Catch ex As Exception
+                ExcelApp = Nothing
+            End Try
             If ExcelApp Is Nothing Then
                 MsgBox("It appears that Excel is not installed on this machine. This operation requires MS Excel to be installed on this machine.", MsgBoxStyle.Critical)
                 Exit Sub

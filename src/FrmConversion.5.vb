@@ -59,10 +59,10 @@ Partial Public Class FrmConversion
                     End If
 
                     pro = Val(DataProduct.Item("ProCode", Counter).Value)
-                    Category = Trim(DataProduct.Item("Category", Counter).Value)
+                    Category = Trim(DataProduct.Item("Category", Counter).Value & "")
                     Weight = Val(DataProduct.Item("Weight", Counter).Value)
                     Pieces = 1
-                    UOM = Trim(DataProduct.Item("UOM", Counter).Value)
+                    UOM = Trim(DataProduct.Item("UOM", Counter).Value & "")
                     TagTypeCode = Val(DataProduct.Item("TagTypeCode", Counter).Value)
                     ' Rows with a blank description are skipped without any message.
                     If Trim(StrCompName) = "" Then

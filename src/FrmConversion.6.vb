@@ -32,7 +32,7 @@ Partial Public Class FrmConversion
                 TD = SKDATA("Select * from code", MainCon)
                 cuscode = 1
                 If TD.Read Then
-                    cuscode = IIf(TD.Item("cuscode") & "" = "", 1, TD.Item("cuscode") + 1)
+                    cuscode = If(TD.Item("cuscode") & "" = "", 1, TD.Item("cuscode") + 1)
                 End If
                 If TD.IsClosed = False Then TD.Close()
                 CMA = Nothing : CTR = Nothing
@@ -52,7 +52,7 @@ Partial Public Class FrmConversion
                     SkPrgBar.Refresh()
                     Label1.Text = "Customer Processing " & .Rows.Count & " - " & I & " = " & .Rows.Count - I
                     Label1.Refresh()
-                    STEMP = Trim(.Item("MemberName", I).Value)
+                    STEMP = Trim(.Item("MemberName", I).Value & "")
                     If Trim(STEMP) <> "" Then
                         StrColumn = "cusname," : StrInsert = "'" & Replace(UCase(Trim(STEMP)), "'", "''") & "',"
                         StrColumn = StrColumn & "Salutation," : StrInsert = StrInsert & "'',"
@@ -85,13 +85,13 @@ Partial Public Class FrmConversion
                         StrInsert = StrInsert & "'',"
 
                         StrColumn = StrColumn & "pincode,"
-                        StrInsert = StrInsert & "'" & Replace(Trim(.Item("Zipcode", I).Value), "'", "''") & "',"
+                        StrInsert = StrInsert & "'" & Replace(Trim(.Item("Zipcode", I).Value & ""), "'", "''") & "',"
 
                         StrColumn = StrColumn & "phone,"
-                        StrInsert = StrInsert & "'" & Replace(Trim(.Item("ResPhone", I).Value), "'", "''") & "',"
+                        StrInsert = StrInsert & "'" & Replace(Trim(.Item("ResPhone", I).Value & ""), "'", "''") & "',"
 
                         StrColumn = StrColumn & "cell,"
-                        StrInsert = StrInsert & "'" & Replace(Trim(.Item("Mobile", I).Value), "'", "''") & "',"
+                        StrInsert = StrInsert & "'" & Replace(Trim(.Item("Mobile", I).Value & ""), "'", "''") & "',"
 
                         StrColumn = StrColumn & "email,"
                         StrInsert = StrInsert & "'',"
@@ -132,7 +132,7 @@ Partial Public Class FrmConversion
                 Next
 L0:
                 If Trim(Err.Description) <> "" Then
-                    MAINS.Rollback()
+                    If MAINS IsNot Nothing Then MAINS.Rollback()
                     MsgBox(Err.Description)
                     ConversionData = False
                     Exit Sub
@@ -182,7 +182,7 @@ L0:
             TD = SKDATA("Select * from code", MainCon)
             cuscode = 1
             If TD.Read Then
-                cuscode = IIf(TD.Item("cuscode") & "" = "", 1, TD.Item("cuscode") + 1)
+                cuscode = If(TD.Item("cuscode") & "" = "", 1, TD.Item("cuscode") + 1)
             End If
             If TD.IsClosed = False Then TD.Close()
             CMD = New SqlClient.SqlCommand("Select * from sysobjects", MainCon)

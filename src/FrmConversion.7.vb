@@ -130,17 +130,17 @@ Partial Public Class FrmConversion
                             StrColumn += "CreditDays,"
                             StrInsert += "0,"
                             StrColumn += "chequeprintname,"
-                            StrInsert += "'" & Replace(Trim(.Item("chequeprintname", i).Value), "'", "''") & "',"
+                            StrInsert += "'" & Replace(Trim(.Item("chequeprintname", i).Value & ""), "'", "''") & "',"
                             StrColumn += "Gst,"
-                            StrInsert += "'" & Val(Trim(.Item("GST", i).Value)) & "',"
+                            StrInsert += "'" & Val(Trim(.Item("GST", i).Value & "")) & "',"
                             StrColumn += "GstNo,"
                             StrInsert += "'" & Replace(Trim(.Item("GstNo", i).Value & ""), "'", "''") & "',"
                             StrColumn += "bankcode,"
-                            StrInsert += "'" & Replace(Trim(.Item("bankcode", i).Value), "'", "''") & "',"
+                            StrInsert += "'" & Replace(Trim(.Item("bankcode", i).Value & ""), "'", "''") & "',"
                             StrColumn += "bankaccountno,"
-                            StrInsert += "'" & Replace(Trim(.Item("bankaccountno", i).Value), "'", "''") & "',"
+                            StrInsert += "'" & Replace(Trim(.Item("bankaccountno", i).Value & ""), "'", "''") & "',"
                             StrColumn += "paymentmode,"
-                            StrInsert += "'" & IIf(Trim(.Item("paymentmode", i).Value) = "CHEQUE", "Q", "C") & "',"
+                            StrInsert += "'" & IIf(Trim(.Item("paymentmode", i).Value & "") = "CHEQUE", "Q", "C") & "',"
                             StrColumn += "baddebts,"
                             StrInsert += "'N',"
                             StrColumn += "updated,"
@@ -238,7 +238,7 @@ BACK:
                     Label1.Text = "Customer1 Processing " & .Rows.Count & " - " & i & " = " & .Rows.Count - i
                     Label1.Refresh()
                     Dim Vendor As String
-                    Vendor = Trim(.Item("Mcm_Cust_Name", i).Value)
+                    Vendor = Trim(.Item("Mcm_Cust_Name", i).Value & "")
                     If Trim(Vendor) <> "" Then
 
                         StrColumn = "cusname,"
@@ -278,11 +278,11 @@ BACK:
                         StrColumn += "city,"
                         StrInsert += "'" & Replace(Trim(.Item("Mcm_Place", i).Value & ""), "'", "''") & "',"
                         StrColumn += "pincode,"
-                        StrInsert += "'" & Replace(Trim(.Item("Mcm_Cust_Pin", i).Value), "'", "''") & "',"
+                        StrInsert += "'" & Replace(Trim(.Item("Mcm_Cust_Pin", i).Value & ""), "'", "''") & "',"
                         StrColumn += "phone,"
                         StrInsert += "'',"
                         StrColumn += "cell,"
-                        StrInsert += "'" & Replace(Trim(.Item("Mcm_Cust_Tel", i).Value), "'", "''") & "',"
+                        StrInsert += "'" & Replace(Trim(.Item("Mcm_Cust_Tel", i).Value & ""), "'", "''") & "',"
                         StrColumn += "email,"
                         StrInsert += "'',"
 

@@ -41,7 +41,7 @@ Partial Public Class FrmConversion
                 ' The next customer code is 1 when the code table has no row or cuscode is NULL or
                 ' empty. Otherwise it is the stored value plus one. It reaches StrCuscode only on
                 ' commit.
-                If RsCode.Read Then cuscode = IIf(RsCode("cuscode") & "" = "", 1, RsCode("cuscode") + 1)
+                If RsCode.Read Then cuscode = If(RsCode("cuscode") & "" = "", 1, RsCode("cuscode") + 1)
 
                 If Not RsCode.IsClosed Then RsCode.Close()
 
@@ -137,7 +137,7 @@ three:
 L0:
                 ' Any recorded VB error rolls back and leaves ConversionData False.
                 If Trim(Err.Description) <> "" Then
-                    Trans.Rollback()
+                    If Trans IsNot Nothing Then Trans.Rollback()
                     MsgBox(Err.Description)
                     ConversionData = False
                     Exit Sub

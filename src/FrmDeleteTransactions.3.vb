@@ -86,6 +86,7 @@ Partial Public Class FrmDeleteTransactions
         SKSalDs = New DataSet
         ' The table name carries Node_Id.
         sqlDa.Fill(SKSalDs, "SKSalDel" & Node_Id)
+        SalCon.Close()
         SKSalView.DataSource = Nothing
         SKSalView.DataSource = SKSalDs.Tables("SKSalDel" & Node_Id)
         SKSalView.Refresh()

@@ -66,6 +66,8 @@ Partial Public Class FrmDeleteTransactions
                 DATACheck = False
                 MsgBox(Err.Description)
             End Try
+        Finally
+            ComCon.Close() : UPConn.Close()
         End Try
     End Function
     ''' <summary>
@@ -146,6 +148,8 @@ Partial Public Class FrmDeleteTransactions
             Catch ex1 As Exception
                 MsgBox(Err.Description)
             End Try
+        Finally
+            ComCon.Close() : UPConn.Close()
         End Try
     End Sub
 End Class

@@ -60,7 +60,7 @@ Public Class FrmExcel
         DrSrch = SKDATA("select * from code", MainCon)
         cuscode = 1
         If DrSrch.Read Then
-            cuscode = IIf((DrSrch.Item("cuscode") & "") = "", 1, DrSrch.Item("cuscode") + 1)
+            cuscode = If((DrSrch.Item("cuscode") & "") = "", 1, DrSrch.Item("cuscode") + 1)
         End If
         If DrSrch.IsClosed = False Then DrSrch.Close()
         TRANS = MainCon.BeginTransaction
@@ -247,7 +247,7 @@ check:                  DrSrch = SKDATA("Select * from " & MAINDB & ".Dbo.Custom
 
 L0:     If Trim(Err.Description) <> "" Then
             MsgBox(Err.Description)
-            TRANS.Rollback()
+            If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
         Else
             TRANS.Commit()
             MsgBox("Saved Customer code " & cuscode, MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, "S.Solsatro")
@@ -267,7 +267,7 @@ L0:     If Trim(Err.Description) <> "" Then
             DrSrch = SKDATA("select * from code", MainCon)
             cuscode = 1
             If DrSrch.Read Then
-                cuscode = IIf((DrSrch.Item("cuscode") & "") = "", 1, DrSrch.Item("cuscode") + 1)
+                cuscode = If((DrSrch.Item("cuscode") & "") = "", 1, DrSrch.Item("cuscode") + 1)
             End If
             If DrSrch.IsClosed = False Then DrSrch.Close()
             TRANS = MainCon.BeginTransaction
@@ -304,7 +304,7 @@ L0:     If Trim(Err.Description) <> "" Then
             End With
 L0:         If Trim(Err.Description) <> "" Then
                 MsgBox(Err.Description)
-                TRANS.Rollback()
+                If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
             Else
                 TRANS.Commit()
                 MsgBox("Save Product Success", MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground, "S.Solsatro")

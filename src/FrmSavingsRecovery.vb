@@ -145,6 +145,7 @@ Public Class FrmSavingsRecovery
             End If
             Ds = New DataSet
             Da.Fill(Ds, "SKSavRecov1" & Node_Id)
+            MainCmd.Close()
             .DataSource = Nothing
             .DataSource = Ds.Tables("SKSavRecov1" & Node_Id)
             .Refresh()

@@ -408,6 +408,7 @@ L0:
                 Exit Sub
             End If
             tra.Commit()
+            conHere.Dispose()
 
             CboVehicle.Text = ""
             CboSubProName.Text = ""
@@ -575,12 +576,17 @@ L0:
             DialogSave.Filter = "(*.xls)|*.xls"
             If DialogSave.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Fstr = DialogSave.FileName
-                DialogSave.Dispose()
             End If
+            DialogSave.Dispose()
             If Trim(Fstr) = "" Then MsgBox("InValid File") : Exit Sub
             ' F4 saves the grid, fixed cells included, and then opens the file in Excel.
             MsfReport.SaveExcel(Fstr, "WEIGHTTRANSFER", C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
-            Dim oXl As Object = CreateObject("Excel.Application")
+            Dim oXl As Object = Nothing
+            Try
+                oXl = CreateObject("Excel.Application")
+            Catch ex As Exception
+                oXl = Nothing
+            End Try
             If oXl Is Nothing Then MsgBox("It appears that Excel is not installed on this machine. This operation requires MS Excel to be installed on this machine.", MsgBoxStyle.Critical) : Exit Sub
             oXl.Workbooks.Open(Fstr)
             oXl.Visible = True

@@ -148,6 +148,8 @@ Public Class ItemTests
                    Assert.Equal(B.ToString, F.TxtSubcode.Text)
                    F.TxtSearch.Visible = True : F.TxtSearch.Text = A.ToString : SendKey(F.TxtSearch, Keys.Enter)
                    Assert.Equal("SILVER CHAIN A", F.TxtSubProName.Text)
+                   F.TxtSearchSpl.Text = "SILVER C"
+                   Assert.Equal(2, F.DataGridView1.Rows.Cast(Of DataGridViewRow).Count(Function(R) Not R.IsNewRow))
                End Sub)
     End Sub
 

@@ -42,7 +42,7 @@ Partial Public Class FrmBranchCashTransfer
         LblHelp.Text = "SELECT THE DATE"
     End Sub
     Private Sub DtpDate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DtpDate.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' Formatting to a date string and assigning it back drops the time of day, so the
             ' check below compares calendar dates only.
             DtpDate.Value = Format(DtpDate.Value, "dd/MMM/yyyy")

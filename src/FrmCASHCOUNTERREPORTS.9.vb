@@ -104,7 +104,7 @@ Partial Public Class FrmCashCounterReportS
 
     Private Sub C1FlexGrid3_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles C1FlexGrid3.KeyDown
         ' Key code 27 is Escape.
-        If e.KeyCode = 27 Then
+        If e.KeyCode = Keys.Escape Then
             C1FlexGrid3.Visible = False
             C1FlexGrid1.Visible = False
             C1FlexGrid2.Focus()

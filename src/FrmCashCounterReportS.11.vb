@@ -10,7 +10,7 @@ Partial Public Class FrmCashCounterReportS
     ''' hides the grid.
     ''' </summary>
     Private Sub Msf_KeyDown(sender As Object, e As KeyEventArgs) Handles Msf.KeyDown
-        If e.KeyCode = 80 And e.Modifiers = Keys.Control Then 'Ctrl+P
+        If e.KeyCode = Keys.P And e.Modifiers = Keys.Control Then 'Ctrl+P
             ' The default button is No, so pressing Enter goes on to the slip print; Yes prints
             ' the grid and leaves before the slip code runs.
             If MsgBox("Do You Want Lazer Print", vbYesNo + vbDefaultButton2, "M.Rajan") = MsgBoxResult.Yes Then

@@ -202,28 +202,28 @@ Partial Public Class FrmCustomerDetailsMaster
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         ' 13 is the Enter key code.
-        If KeyCode = 13 Then
+        If KeyCode = Keys.Enter Then
             TxtAddress2.Focus()
         End If
     End Sub
     Private Sub TxtCo_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TxtCo.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
-        If KeyCode = 13 Then
+        If KeyCode = Keys.Enter Then
             TxtDoorNo.Focus()
         End If
     End Sub
     Private Sub TxtDoorNo_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TxtDoorNo.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
-        If KeyCode = 13 Then
+        If KeyCode = Keys.Enter Then
             TxtPanNo.Focus()
         End If
     End Sub
     Private Sub TxtAddress1_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TxtAddress1.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
-        If KeyCode = 13 Then
+        If KeyCode = Keys.Enter Then
             TxtAddress2.Focus()
         End If
     End Sub
@@ -231,12 +231,12 @@ Partial Public Class FrmCustomerDetailsMaster
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         ' 112 is F1. The area box result replaces CboArea, and F4 then opens its drop-down.
-        If KeyCode = 112 Then
+        If KeyCode = Keys.F1 Then
             CboArea = AreaBox(CboArea)
             CboArea.Focus()
             SendKeys.Send("{f4}")
         End If
-        If KeyCode = 13 Then
+        If KeyCode = Keys.Enter Then
             Dim rs As SqlDataReader
             ' A blank area skips the lookup and moves on without setting the postal code.
             If Trim(CboArea.Text) <> "" Then
@@ -260,7 +260,7 @@ Partial Public Class FrmCustomerDetailsMaster
         End If
         ' 114 is F3. CustSearch is set before frmarea is closed and shown again, so the value is
         ' in place when the form reopens.
-        If KeyCode = 114 Then
+        If KeyCode = Keys.F3 Then
             CustSearch = "CUSTOMERAREA"
             frmarea.Close()
             frmarea.Show()

@@ -86,7 +86,7 @@ Partial Public Class FrmCustomerDetailsMaster
         Dim s As String
         s = ""
 
-        If e.KeyCode <> 13 Then Exit Sub
+        If e.KeyCode <> Keys.Enter Then Exit Sub
         ' The member entry defaults to PERSON with the customer's own name, matching the row
         ' FillChildDet sorts first.
         cbomember.Text = "PERSON"
@@ -112,7 +112,7 @@ Partial Public Class FrmCustomerDetailsMaster
     End Sub
 
     Private Sub cbowholesalerate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cbowholesalerate.KeyDown
-        If e.KeyCode = 13 Then ChkCredit.Focus()
+        If e.KeyCode = Keys.Enter Then ChkCredit.Focus()
     End Sub
 
     Private Sub cusflx_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cusflx.SelectedIndexChanged
@@ -137,7 +137,7 @@ Partial Public Class FrmCustomerDetailsMaster
     End Sub
 
     Private Sub cboAgent_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cboAgent.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             CboReligion.Focus()
         ElseIf e.KeyCode = Keys.F1 Then
             ' F1 reloads the list with customers whose Category is AGENT, excluding those flagged
@@ -221,7 +221,7 @@ Partial Public Class FrmCustomerDetailsMaster
     End Sub
 
     Private Sub CboAreaMaster_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CboAreaMaster.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             CboCategory.Focus()
         ElseIf e.KeyCode = Keys.F1 Then
             CboAreaMaster = conset.FillComboBox1(CboAreaMaster, "Select AreaName Name,AreaCode code from AreaMaster where isnull(active,'')<>'N'", conset.MainCon, "", 0)
@@ -237,7 +237,7 @@ Partial Public Class FrmCustomerDetailsMaster
     End Sub
 
     Private Sub CboState_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CboState.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             TxtPincode.Focus()
         ElseIf e.KeyCode = Keys.F1 Then
             ' F1 lists each active state from Params once.
@@ -279,7 +279,7 @@ Partial Public Class FrmCustomerDetailsMaster
     End Sub
 
     Private Sub CboDistrict_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CboDistrict.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             TxtPincode.Focus()
         ElseIf e.KeyCode = Keys.F1 Then
             ' The list mixes districts from Params with those already used on customers. UNION
@@ -306,7 +306,7 @@ Partial Public Class FrmCustomerDetailsMaster
     End Sub
 
     Private Sub CboTaluca_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CboTaluca.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             CboDistrict.Focus()
         ElseIf e.KeyCode = Keys.F1 Then
             ' Taluka choices come only from values already saved on customers.
@@ -327,7 +327,7 @@ Partial Public Class FrmCustomerDetailsMaster
         Dim s As String
         s = ""
 
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             TxtAmount.Text = ""
             ' The scheme code is the number after the backtick, so "GOLD`12" gives 12. With no
             ' backtick, InStr returns 0 and the whole text is parsed, where Val of non-numeric
@@ -372,7 +372,7 @@ Partial Public Class FrmCustomerDetailsMaster
     End Sub
 
     Private Sub TxtAmount_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtAmount.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             DtpDueDate.Focus()
         End If
     End Sub
@@ -385,7 +385,7 @@ Partial Public Class FrmCustomerDetailsMaster
     End Sub
 
     Private Sub DtpDueDate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DtpDueDate.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' Reassigning the formatted text drops the time of day before the comparison. This
             ' relies on the current culture parsing dd/MMM/yyyy.
             DtpDueDate.Value = Format(DtpDueDate.Value, "dd/MMM/yyyy")

@@ -735,7 +735,7 @@ Public Class FrmCustomerSuggestionT
     End Sub
 
     Private Sub CmbSubProduct_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CmbSubProduct.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             If Val(Trim(Mid(CmbSubProduct.Text, InStr(Trim(CmbSubProduct.Text), "`") + 1))) = 0 Then
                 TxtPieces.Focus()
             Else
@@ -763,7 +763,7 @@ Public Class FrmCustomerSuggestionT
     End Sub
 
     Private Sub TxtPieces_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtPieces.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             TxtNo_Days.Focus()
             Exit Sub
         End If
@@ -839,7 +839,7 @@ Public Class FrmCustomerSuggestionT
         End With
     End Sub
     Private Sub TxtNo_Days_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtNo_Days.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             If Val(TxtNo_Days.Text) > 0 Then
                 ' The due date is the entry date plus the number of days, so 10 days from 5 Mar
                 ' gives 15 Mar. Zero or blank leaves the due date as it was.
@@ -869,7 +869,7 @@ Public Class FrmCustomerSuggestionT
         Dim SD As SaveFileDialog
         ' Delete (46) cancels the selected row after asking for a reason of at least 5 characters
         ' after trimming.
-        If e.KeyCode = 46 Then
+        If e.KeyCode = Keys.Delete Then
             RepString = ""
             RepString = InputBox("Enter the Reason", "")
             If Len(Trim(RepString)) < 5 Then
@@ -889,10 +889,10 @@ Public Class FrmCustomerSuggestionT
             End If
 
             Exit Sub
-        ElseIf (e.KeyCode = 80 And e.Modifiers = Keys.Control) Then
+        ElseIf (e.KeyCode = Keys.P And e.Modifiers = Keys.Control) Then
             Msf.PrintGrid("CUSTOMER SUGGESTION", C1.Win.C1FlexGrid.PrintGridFlags.FitToPageWidth Or C1.Win.C1FlexGrid.PrintGridFlags.ShowPreviewDialog, "PRODUCT ENQUIRY REPORT - " & Format(Now, "dd/MMM/yyyy"), "")
             Exit Sub
-        ElseIf e.KeyCode = 115 Then
+        ElseIf e.KeyCode = Keys.F4 Then
             SD = New SaveFileDialog
             FN = ""
             SD.Filter = "(*.xls)|*.xls"
@@ -1018,7 +1018,7 @@ Public Class FrmCustomerSuggestionT
 
     Private Sub TxtRemarks_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtRemarks.KeyDown
         ' Blank remarks are refused. This is the only place Save is called from.
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             If Trim(TxtRemarks.Text) = "" Then
                 MsgBox("Invalid Remarks")
                 Exit Sub

@@ -180,7 +180,7 @@ Partial Public Class FrmDiscountMaster
     End Sub
 
     Private Sub TxtMinPcs_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMinPcs.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             If Val(TxtMinPcs.Text) = 0 Then
                 TxtMaxPcs.Focus()
             Else
@@ -195,7 +195,7 @@ Partial Public Class FrmDiscountMaster
         BackColorSk(sender, 1)
     End Sub
     Private Sub TxtMinWt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMinWt.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             If Val(TxtMinWt.Text) = 0 Then
                 ' With no minimum weight, the minimum amount is pieces times to-weight, so 3 and
                 ' 2.5 give "7.50".
@@ -215,7 +215,7 @@ Partial Public Class FrmDiscountMaster
     End Sub
 
     Private Sub TxtMaxPcs_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMaxPcs.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' Copies the maximum into the minimum before the checks, so the two are equal whenever
             ' Save runs.
             TxtMinPcs.Text = TxtMaxPcs.Text
@@ -251,7 +251,7 @@ Partial Public Class FrmDiscountMaster
     End Sub
 
     Private Sub TxtFrWt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtFrWt.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             TxtToWt.Focus()
         End If
     End Sub
@@ -263,7 +263,7 @@ Partial Public Class FrmDiscountMaster
     End Sub
 
     Private Sub TxtToWt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtToWt.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             CboDisc.Focus()
         End If
     End Sub
@@ -283,7 +283,7 @@ Partial Public Class FrmDiscountMaster
     End Sub
 
     Private Sub TxtMaxWt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMaxWt.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             TxtSmith.Focus()
         End If
     End Sub

@@ -191,7 +191,7 @@ Partial Public Class FrmHarvestEntry
     End Sub
     Private Sub TxtRemarks_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtRemarks.KeyDown
 
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             Dim L1 As Double = 0
             Dim Sqlquery As String = System.String.Empty
             Dim DR As SqlDataReader
@@ -250,7 +250,7 @@ Partial Public Class FrmHarvestEntry
                 ' Runs the discount handler with the same Enter key after clearing the discount.
                 TxtDiscount_KeyDown(TxtDiscount, e)
             End With
-        ElseIf e.KeyCode = 112 Then
+        ElseIf e.KeyCode = Keys.F1 Then
             ' F1 reloads the remark choices from distinct past HARV outstanding remarks.
             TxtRemarks = conset.FillComboBoxNormal(TxtRemarks, "Select Distinct Remarks Name from Outstanding where isnull(de,'')<>'Y' and isnull(Flag,'') in('HARV') Order by Name", conset.TranCon, "")
         End If

@@ -224,7 +224,7 @@ Partial Public Class FrmHarvestEntry
     End Sub
 
     Private Sub DtpChqdate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DtpChqdate.KeyDown
-        If e.KeyCode = 13 Then TxtRemarks.Focus()
+        If e.KeyCode = Keys.Enter Then TxtRemarks.Focus()
     End Sub
 
     Private Sub CboBranch_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboBranch.Enter

@@ -11,7 +11,7 @@ Partial Public Class FrmHmchargesMinMax
         Dim J As Integer
         Dim cn As String
         procode = ""
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             I = 0
             With ListProduct
                 .Clear()

@@ -134,7 +134,7 @@ ErrHand:
     End Sub
 
     Private Sub TxtTamilName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtTamilName.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             CboProduct.Focus()
         ElseIf e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Or e.KeyCode = Keys.Home Or e.KeyCode = Keys.End Or e.KeyCode = Keys.Right Or e.KeyCode = Keys.Left Then
             Exit Sub
@@ -161,7 +161,7 @@ ErrHand:
     End Sub
 
     Private Sub TxtAscending_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtAscending.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             TxtDefaultWeight.Focus()
         End If
     End Sub

@@ -7,7 +7,7 @@ Partial Public Class frmCustomerDob
         Dim ChildRS As SqlDataReader
         Dim Mem As String = ""
         Dim chkstatteam As Boolean
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' Enter goes on to the member-details step only for the three SRR5x company codes. Any
             ' other company running the SUPERMARKET product is sent to the wholesale-rate box
             ' instead, and the rest of this handler is skipped.
@@ -111,7 +111,7 @@ Partial Public Class frmCustomerDob
     Private Sub ChkCredit_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChkCredit.KeyDown
         Dim ChildRS As SqlDataReader
         Dim Mem As String = ""
-        If e.KeyCode <> 13 Then Exit Sub
+        If e.KeyCode <> Keys.Enter Then Exit Sub
         GBPersonal.Visible = True
         cbomember.Text = "PERSON"
         TxtChildName.Text = Trim(TxtName.Text)

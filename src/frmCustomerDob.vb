@@ -92,7 +92,7 @@ Partial Public Class frmCustomerDob
         ' only them, e.g. Shift+Enter is &H10000 + 13, giving 1.
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         ' Key code 13 is Enter.
-        If KeyCode = 13 Then
+        If KeyCode = Keys.Enter Then
             CboOccupation.Text = Nothing
             CboOccupation.Focus()
 

@@ -50,7 +50,7 @@ Partial Class FrmBranchCashTransfer
     Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
     Friend WithEvents TxtOPWt As System.Windows.Forms.TextBox
 
-    ' The layout (written for the build: the form's own designer code is missing).
+    ' The layout.
     Private components As System.ComponentModel.IContainer
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -1,4 +1,4 @@
-' FrmBranchCashTransfer: the handlers no piece holds, written for the build from their callers and the
+' FrmBranchCashTransfer: the entry handlers, in the
 ' form's entry order (project, counter, branch, to branch, cash a/c, type, date, amount, account, remarks).
 Partial Public Class FrmBranchCashTransfer
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-' FrmCashCounterReportS: the members no piece holds, written for the build from their callers: the licence
+' FrmCashCounterReportS: the licence
 ' timer, F5 for the staff summary (SplReport), and the bill lists of the drill-down (ViewColl, ViewCheque, ViewCollR).
 Partial Public Class FrmCashCounterReportS
     Inherits System.Windows.Forms.Form

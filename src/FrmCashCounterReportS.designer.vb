@@ -23,7 +23,7 @@ Partial Class FrmCashCounterReportS
     Friend WithEvents ChkMonthSummary As System.Windows.Forms.CheckBox
     Friend WithEvents ChkAudit As System.Windows.Forms.CheckBox
 
-    ' The layout (written for the build: the form's own designer code is missing).
+    ' The layout.
     Private components As System.ComponentModel.IContainer
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

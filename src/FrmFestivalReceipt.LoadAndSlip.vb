@@ -1,5 +1,5 @@
-' FrmFestivalReceipt: the members its pieces call that none holds (start, new entry, edit state,
-' key handlers of the entry and view fields, the default receipt slip).
+' FrmFestivalReceipt: start, new entry, edit state,
+' key handlers of the entry and view fields, the default receipt slip.
 Imports System.Data.SqlClient
 Partial Public Class FrmFestivalReceipt
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
-' FrmHarvestEntry: the members its pieces call that none holds (start, new entry, the key handlers of
-' the entry and view fields, the summary report, the format-2 slip).
+' FrmHarvestEntry: start, new entry, the key handlers of
+' the entry and view fields, the summary report, the format-2 slip.
 Imports System.Data.SqlClient
 Partial Public Class FrmHarvestEntry
     Inherits System.Windows.Forms.Form

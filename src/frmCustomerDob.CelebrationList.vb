@@ -55,13 +55,8 @@ Partial Public Class frmCustomerDob
         ' No BW value equals this start value, so the first record always opens a group header.
         tmp = "XXXXXXXXXXX"
         With Msf
-            Dim Style1, Style2, Style3, Style4, Style5 As Font
-            Style1 = New Font("BebasNeue-Bold", 12, FontStyle.Bold)
-            Style2 = New Font("BebasNeue-Bold", 12, FontStyle.Regular)
-            Style3 = New Font("BebasNeue-Bold", 14, FontStyle.Bold)
+            Dim Style4 As Font
             Style4 = New Font("BebasNeue-Bold", 16, FontStyle.Bold)
-            Style5 = New Font("BebasNeue-Bold", 10, FontStyle.Regular)
-            Style1.Dispose() : Style2.Dispose() : Style3.Dispose() : Style5.Dispose()
 
             Dim SS1 As CellStyle
             SS1 = Nothing

@@ -21,9 +21,12 @@ Partial Public Class frmCustomerDob
             ' date, relation, blood group, occupation, wedding date), not the numbers passed.
             .Items(.Items.Count - 1).SubItems.Add(0).Text = UCase(Trim(TxtChildName.Text))
             If Trim(DtpChildDob.Text) <> "-  -" Then
-                ' chkdate is read only after SKDate accepts the text.
+                ' chkdate is read only after SKDate accepts the text; a rejected date leaves the
+                ' cell blank, so the later columns keep their places.
                 If SKDate(DtpChildDob.Text) Then
                     .Items(.Items.Count - 1).SubItems.Add(1).Text = chkdate.ToString("dd/MMM/yyyy")
+                Else
+                    .Items(.Items.Count - 1).SubItems.Add(1).Text = ""
                 End If
             Else
                 .Items(.Items.Count - 1).SubItems.Add(1).Text = ""

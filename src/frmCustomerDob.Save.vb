@@ -17,13 +17,14 @@ Partial Public Class frmCustomerDob
                 MsgBox("Invalid Cell No") : TxtCellNo.Focus() : Exit Sub
             End If
         End If
-        Dim dr1 As SqlDataReader = SKDATA("select * from Params where isnull(area,'')='" & Trim(CboArea.Text) & "' and isnull(Active,'')<>'N' ", MainCon)
+        Dim LookCmd As New SqlCommand("select * from Params where isnull(area,'')=@Area and isnull(Active,'')<>'N' ", MainCon) : LookCmd.Parameters.AddWithValue("@Area", Trim(CboArea.Text)) : LookCmd.Parameters.AddWithValue("@State", Trim(CboState.Text))
+        Reopen(MainCon) : Dim dr1 As SqlDataReader = LookCmd.ExecuteReader
         If dr1.Read Then
         Else
-            MsgBox("Please Create Area in Area Master") : CboArea.Focus() : Exit Sub
+            MsgBox("Please Create Area in Area Master") : dr1.Close() : CboArea.Focus() : Exit Sub
         End If
 
-        dr1 = SKDATA("Select * from Params where State='" & Trim(CboState.Text) & "'", MainCon)
+        LookCmd.CommandText = "Select * from Params where State=@State" : Reopen(MainCon) : dr1 = LookCmd.ExecuteReader
         If dr1.Read = False Then
             MsgBox("Invalid State") : dr1.Close() : CboState.Focus() : Exit Sub
         End If
@@ -40,36 +41,36 @@ Partial Public Class frmCustomerDob
             SkCon = MsgBox("Do You Want Edit Record", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Lantalor Question?")
         End If
         If SkCon = vbYes Then
-            Dim InsCMD As SqlCommand
+            Dim InsCMD As New SqlCommand("Select * from code", MainCon)
             If ad = 1 Then
 
-                StrColumn = "cusname," : StrInsert = "'" & UCase(Trim(TxtName.Text)) & "',"
-                StrColumn += "Salutation," : StrInsert += "'" & Trim(CboSalutation.Text) & "',"
-                StrColumn += "sof," : StrInsert += "'" & UCase(Trim(TxtSo.Text)) & "',"
-                StrColumn += "cof," : StrInsert += "'" & UCase(Trim(TxtCo.Text)) & "',"
-                StrColumn += "doorno," : StrInsert += "'" & UCase(Trim(TxtDoorNo.Text)) & "',"
-                StrColumn += "add1," : StrInsert += "'" & UCase(Trim(TxtAddress1.Text)) & "',"
-                StrColumn += "add2," : StrInsert += "'" & UCase(Trim(TxtAddress2.Text)) & "',"
-                StrColumn += "add3," : StrInsert += "'" & UCase(Trim(TxtAddress3.Text)) & "',"
-                StrColumn += "area," : StrInsert += "'" & UCase(Trim(CboArea.Text)) & "',"
-                StrColumn += "city," : StrInsert += "'" & UCase(Trim(CboCity.Text)) & "',"
-                StrColumn += "State," : StrInsert += "'" & UCase(Trim(CboState.Text)) & "',"
-                StrColumn += "District," : StrInsert += "'" & UCase(Trim(CboDistrict.Text)) & "',"
-                StrColumn += "Taluca," : StrInsert += "'" & UCase(Trim(CboTaluca.Text)) & "',"
-                StrColumn += "pincode," : StrInsert += "'" & UCase(Trim(TxtPincode.Text)) & "',"
-                StrColumn += "phone," : StrInsert += "'" & UCase(Trim(TxtPhone.Text)) & "',"
-                StrColumn += "cell," : StrInsert += "'" & UCase(Trim(TxtCellNo.Text)) & "',"
-                StrColumn += "email," : StrInsert += "'" & Trim(TxtEmail.Text) & "',"
-                StrColumn += "AadharNo," : StrInsert += "'" & Trim(TxtAdharNo.Text) & "',"
-                StrColumn += "GSTNos," : StrInsert += "'" & Trim(TxtGSTNo.Text) & "',"
-                StrColumn += "category," : StrInsert += "'" & UCase(Trim(CboCategory.Text)) & "',"
-                StrColumn += "Religion," : StrInsert += "'" & UCase(Trim(CboReligion.Text)) & "',"
+                StrColumn = "cusname," : StrInsert = "@cusname," : InsCMD.Parameters.AddWithValue("@cusname", UCase(Trim(TxtName.Text)))
+                StrColumn += "Salutation," : StrInsert += "@Salutation," : InsCMD.Parameters.AddWithValue("@Salutation", Trim(CboSalutation.Text))
+                StrColumn += "sof," : StrInsert += "@sof," : InsCMD.Parameters.AddWithValue("@sof", UCase(Trim(TxtSo.Text)))
+                StrColumn += "cof," : StrInsert += "@cof," : InsCMD.Parameters.AddWithValue("@cof", UCase(Trim(TxtCo.Text)))
+                StrColumn += "doorno," : StrInsert += "@doorno," : InsCMD.Parameters.AddWithValue("@doorno", UCase(Trim(TxtDoorNo.Text)))
+                StrColumn += "add1," : StrInsert += "@add1," : InsCMD.Parameters.AddWithValue("@add1", UCase(Trim(TxtAddress1.Text)))
+                StrColumn += "add2," : StrInsert += "@add2," : InsCMD.Parameters.AddWithValue("@add2", UCase(Trim(TxtAddress2.Text)))
+                StrColumn += "add3," : StrInsert += "@add3," : InsCMD.Parameters.AddWithValue("@add3", UCase(Trim(TxtAddress3.Text)))
+                StrColumn += "area," : StrInsert += "@area," : InsCMD.Parameters.AddWithValue("@area", UCase(Trim(CboArea.Text)))
+                StrColumn += "city," : StrInsert += "@city," : InsCMD.Parameters.AddWithValue("@city", UCase(Trim(CboCity.Text)))
+                StrColumn += "State," : StrInsert += "@State," : InsCMD.Parameters.AddWithValue("@State", UCase(Trim(CboState.Text)))
+                StrColumn += "District," : StrInsert += "@District," : InsCMD.Parameters.AddWithValue("@District", UCase(Trim(CboDistrict.Text)))
+                StrColumn += "Taluca," : StrInsert += "@Taluca," : InsCMD.Parameters.AddWithValue("@Taluca", UCase(Trim(CboTaluca.Text)))
+                StrColumn += "pincode," : StrInsert += "@pincode," : InsCMD.Parameters.AddWithValue("@pincode", UCase(Trim(TxtPincode.Text)))
+                StrColumn += "phone," : StrInsert += "@phone," : InsCMD.Parameters.AddWithValue("@phone", UCase(Trim(TxtPhone.Text)))
+                StrColumn += "cell," : StrInsert += "@cell," : InsCMD.Parameters.AddWithValue("@cell", UCase(Trim(TxtCellNo.Text)))
+                StrColumn += "email," : StrInsert += "@email," : InsCMD.Parameters.AddWithValue("@email", Trim(TxtEmail.Text))
+                StrColumn += "AadharNo," : StrInsert += "@AadharNo," : InsCMD.Parameters.AddWithValue("@AadharNo", Trim(TxtAdharNo.Text))
+                StrColumn += "GSTNos," : StrInsert += "@GSTNos," : InsCMD.Parameters.AddWithValue("@GSTNos", Trim(TxtGSTNo.Text))
+                StrColumn += "category," : StrInsert += "@category," : InsCMD.Parameters.AddWithValue("@category", UCase(Trim(CboCategory.Text)))
+                StrColumn += "Religion," : StrInsert += "@Religion," : InsCMD.Parameters.AddWithValue("@Religion", UCase(Trim(CboReligion.Text)))
                 StrColumn += "AgentCode," : StrInsert += Val(Mid(cboAgent.Text, InStr(Trim(cboAgent.Text), "`") + 1)) & ","
-                StrColumn += "AreaCode," : StrInsert += "'" & Trim(Mid(CboAreaMaster.Text, InStr(Trim(CboAreaMaster.Text), "`") + 1)) & "',"
+                StrColumn += "AreaCode," : StrInsert += "@AreaCode," : InsCMD.Parameters.AddWithValue("@AreaCode", Trim(Mid(CboAreaMaster.Text, InStr(Trim(CboAreaMaster.Text), "`") + 1)))
                 StrColumn += "baddebts," : StrInsert += "'" & IIf(chkBadDebts.Checked = True, "Y", "N") & "',"
                 StrColumn += "baddebtsReason,"
                 If chkBadDebts.Checked = True Then
-                    StrInsert += "'" & UCase(Trim(InputBox("Enter Your BadDebts Reaason", "R.Anand"))) & "',"
+                    StrInsert += "@baddebtsReason," : InsCMD.Parameters.AddWithValue("@baddebtsReason", UCase(Trim(InputBox("Enter Your BadDebts Reaason", "R.Anand"))))
                 Else
                     StrInsert += "'',"
                 End If
@@ -77,7 +78,7 @@ Partial Public Class frmCustomerDob
                 StrColumn += "upstaff," : StrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
                 StrColumn += "uptime," : StrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                 StrColumn += "edi," : StrInsert += "'N',"
-                StrColumn += "PanNo," : StrInsert += "'" & UCase(Trim(TxtPanNo.Text)) & "',"
+                StrColumn += "PanNo," : StrInsert += "@PanNo," : InsCMD.Parameters.AddWithValue("@PanNo", UCase(Trim(TxtPanNo.Text)))
                 StrColumn += "de," : StrInsert += "'N',"
                 StrColumn += "sms,"
                 If chkSms.Checked = True Then
@@ -97,13 +98,13 @@ Partial Public Class frmCustomerDob
                 StrInsert += Val(DefaultBranch) & ","
                 If UCase(Trim(compcode)) = "SRR59" Then
                     StrColumn += "MemberNo,"
-                    StrInsert += "'" & UCase(Trim(TxtMemberNo.Text)) & "',"
+                    StrInsert += "@MemberNo," : InsCMD.Parameters.AddWithValue("@MemberNo", UCase(Trim(TxtMemberNo.Text)))
                     StrColumn += "MemberEmployeeNo,"
-                    StrInsert += "'" & UCase(Trim(TxtEmployeeNo.Text)) & "',"
+                    StrInsert += "@MemberEmployeeNo," : InsCMD.Parameters.AddWithValue("@MemberEmployeeNo", UCase(Trim(TxtEmployeeNo.Text)))
                     StrColumn += "MemberClass,"
-                    StrInsert += "'" & UCase(Trim(CboClass.Text)) & "',"
+                    StrInsert += "@MemberClass," : InsCMD.Parameters.AddWithValue("@MemberClass", UCase(Trim(CboClass.Text)))
                     StrColumn += "MemberOrganisation,"
-                    StrInsert += "'" & UCase(Trim(CboOrganisation.Text)) & "',"
+                    StrInsert += "@MemberOrganisation," : InsCMD.Parameters.AddWithValue("@MemberOrganisation", UCase(Trim(CboOrganisation.Text)))
                     StrColumn += "MemberDepositAmt,"
                     StrInsert += Format(Val(TxtDepositAmt.Text), "0.00") & ","
                     StrColumn += "MemberJDate,"
@@ -114,7 +115,6 @@ Partial Public Class frmCustomerDob
                 StrInsert += Val(Trim(Mid(cbowholesalerate.Text, InStr(Trim(cbowholesalerate.Text), "`") + 1))) & ","
                 StrColumn += "Cuscode"
                 On Error GoTo L2
-                InsCMD = New SqlCommand("Select * from code", MainCon)
                 dr1 = SKDATA("select * from code", MainCon)
                 cuscode = 1
                 If dr1.Read Then
@@ -145,8 +145,8 @@ Partial Public Class frmCustomerDob
                     StrColumn += "DueDate," : StrInsert += "'" & Format(DtpDueDate.Value, "dd/MMM/yyyy") & "',"
                     StrColumn += "updated," : StrInsert += "'" & Now.ToString("dd/MMM/yyyy") & "',"
                     StrColumn += "upstaff," : StrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
-                    StrColumn += "Node_ID," : StrInsert += "'" & Trim(Node_Id) & "',"
-                    StrColumn += "Remarks," : StrInsert += "'" & Trim(TxtRemarks.Text) & "',"
+                    StrColumn += "Node_ID," : StrInsert += "@Node_ID," : InsCMD.Parameters.AddWithValue("@Node_ID", Trim(Node_Id))
+                    StrColumn += "Remarks," : StrInsert += "@Remarks," : InsCMD.Parameters.AddWithValue("@Remarks", Trim(TxtRemarks.Text))
                     StrColumn += "uptime," : StrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                     StrColumn += "edi," : StrInsert += "'N',"
                     StrColumn += "de," : StrInsert += "'N',"
@@ -163,17 +163,17 @@ Partial Public Class frmCustomerDob
                         For I As Integer = 0 To .Items.Count - 1
                             If Trim(.Items(I).SubItems(1).Text) = "" And Trim(.Items(I).SubItems(2).Text) = "" And Trim(.Items(I).SubItems(3).Text) = "" And Trim(.Items(I).SubItems(4).Text) = "" And Trim(.Items(I).SubItems(5).Text) = "" And Trim(.Items(I).SubItems(6).Text) = "" Then
                             Else
-                                PStrColumn = "Cuscode," : PStrInsert = "" & cuscode & ","
-                                PStrColumn += "Person," : PStrInsert += "'" & UCase(Trim(.Items(I).SubItems(3).Text)) & "',"
-                                PStrColumn += "Personname," : PStrInsert += "'" & UCase(Trim(.Items(I).SubItems(1).Text)) & "',"
-                                PStrColumn += "BloodGroup," : PStrInsert += "'" & UCase(Trim(.Items(I).SubItems(4).Text)) & "',"
+                                PStrColumn = "Cuscode," : PStrInsert = "" & cuscode & "," : InsCMD.Parameters.Clear()
+                                PStrColumn += "Person," : PStrInsert += "@Person," : InsCMD.Parameters.AddWithValue("@Person", UCase(Trim(.Items(I).SubItems(3).Text)))
+                                PStrColumn += "Personname," : PStrInsert += "@Personname," : InsCMD.Parameters.AddWithValue("@Personname", UCase(Trim(.Items(I).SubItems(1).Text)))
+                                PStrColumn += "BloodGroup," : PStrInsert += "@BloodGroup," : InsCMD.Parameters.AddWithValue("@BloodGroup", UCase(Trim(.Items(I).SubItems(4).Text)))
                                 If Trim(.Items(I).SubItems(6).Text) <> "" And IsDate(Trim(.Items(I).SubItems(6).Text)) = True Then
                                     PStrColumn += "WeddingDate," : PStrInsert += "'" & Trim(.Items(I).SubItems(6).Text) & "',"
                                 End If
                                 If Trim(.Items(I).SubItems(2).Text) <> "" And IsDate(Trim(.Items(I).SubItems(2).Text)) = True Then
                                     PStrColumn += "DateOfBirth," : PStrInsert += "'" & Trim(.Items(I).SubItems(2).Text) & "',"
                                 End If
-                                PStrColumn += "Occupation," : PStrInsert += "'" & UCase(Trim(.Items(I).SubItems(5).Text)) & "',"
+                                PStrColumn += "Occupation," : PStrInsert += "@Occupation," : InsCMD.Parameters.AddWithValue("@Occupation", UCase(Trim(.Items(I).SubItems(5).Text)))
                                 PStrColumn += "updated," : PStrInsert += "'" & Now.ToString("dd/MMM/yyyy") & "',"
                                 PStrColumn += "upstaff," : PStrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
                                 PStrColumn += "uptime," : PStrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
@@ -197,33 +197,33 @@ L2:
                 CmdAdd.Focus()
             ElseIf ad = 2 Then
 
-                StrColumn = "cusname='" & UCase(Trim(TxtName.Text)) & "',"
-                StrColumn += "Salutation='" & Trim(CboSalutation.Text) & "',"
-                StrColumn += "sof='" & UCase(Trim(TxtSo.Text)) & "',"
-                StrColumn += "cof='" & UCase(Trim(TxtCo.Text)) & "',"
-                StrColumn += "doorno='" & UCase(Trim(TxtDoorNo.Text)) & "',"
-                StrColumn += "add1='" & UCase(Trim(TxtAddress1.Text)) & "',"
-                StrColumn += "add2='" & UCase(Trim(TxtAddress2.Text)) & "',"
-                StrColumn += "add3='" & UCase(Trim(TxtAddress3.Text)) & "',"
-                StrColumn += "area='" & UCase(Trim(CboArea.Text)) & "',"
-                StrColumn += "city='" & UCase(Trim(CboCity.Text)) & "',"
-                StrColumn += "State='" & UCase(Trim(CboState.Text)) & "',"
-                StrColumn += "District='" & UCase(Trim(CboDistrict.Text)) & "',"
-                StrColumn += "Taluca='" & UCase(Trim(CboTaluca.Text)) & "',"
-                StrColumn += "pincode='" & UCase(Trim(TxtPincode.Text)) & "',"
-                StrColumn += "phone='" & UCase(Trim(TxtPhone.Text)) & "',"
-                StrColumn += "cell='" & UCase(Trim(TxtCellNo.Text)) & "',"
-                StrColumn += "email='" & Trim(TxtEmail.Text) & "',"
-                StrColumn += "AadharNo='" & UCase(Trim(TxtAdharNo.Text)) & "',"
-                StrColumn += "GSTNos='" & UCase(Trim(TxtGSTNo.Text)) & "',"
-                StrColumn += "PanNo='" & UCase(Trim(TxtPanNo.Text)) & "',"
-                StrColumn += "category='" & UCase(Trim(CboCategory.Text)) & "',"
-                StrColumn += "religion='" & UCase(Trim(CboReligion.Text)) & "',"
+                StrColumn = "cusname=@cusname," : InsCMD.Parameters.AddWithValue("@cusname", UCase(Trim(TxtName.Text)))
+                StrColumn += "Salutation=@Salutation," : InsCMD.Parameters.AddWithValue("@Salutation", Trim(CboSalutation.Text))
+                StrColumn += "sof=@sof," : InsCMD.Parameters.AddWithValue("@sof", UCase(Trim(TxtSo.Text)))
+                StrColumn += "cof=@cof," : InsCMD.Parameters.AddWithValue("@cof", UCase(Trim(TxtCo.Text)))
+                StrColumn += "doorno=@doorno," : InsCMD.Parameters.AddWithValue("@doorno", UCase(Trim(TxtDoorNo.Text)))
+                StrColumn += "add1=@add1," : InsCMD.Parameters.AddWithValue("@add1", UCase(Trim(TxtAddress1.Text)))
+                StrColumn += "add2=@add2," : InsCMD.Parameters.AddWithValue("@add2", UCase(Trim(TxtAddress2.Text)))
+                StrColumn += "add3=@add3," : InsCMD.Parameters.AddWithValue("@add3", UCase(Trim(TxtAddress3.Text)))
+                StrColumn += "area=@area," : InsCMD.Parameters.AddWithValue("@area", UCase(Trim(CboArea.Text)))
+                StrColumn += "city=@city," : InsCMD.Parameters.AddWithValue("@city", UCase(Trim(CboCity.Text)))
+                StrColumn += "State=@State," : InsCMD.Parameters.AddWithValue("@State", UCase(Trim(CboState.Text)))
+                StrColumn += "District=@District," : InsCMD.Parameters.AddWithValue("@District", UCase(Trim(CboDistrict.Text)))
+                StrColumn += "Taluca=@Taluca," : InsCMD.Parameters.AddWithValue("@Taluca", UCase(Trim(CboTaluca.Text)))
+                StrColumn += "pincode=@pincode," : InsCMD.Parameters.AddWithValue("@pincode", UCase(Trim(TxtPincode.Text)))
+                StrColumn += "phone=@phone," : InsCMD.Parameters.AddWithValue("@phone", UCase(Trim(TxtPhone.Text)))
+                StrColumn += "cell=@cell," : InsCMD.Parameters.AddWithValue("@cell", UCase(Trim(TxtCellNo.Text)))
+                StrColumn += "email=@email," : InsCMD.Parameters.AddWithValue("@email", Trim(TxtEmail.Text))
+                StrColumn += "AadharNo=@AadharNo," : InsCMD.Parameters.AddWithValue("@AadharNo", UCase(Trim(TxtAdharNo.Text)))
+                StrColumn += "GSTNos=@GSTNos," : InsCMD.Parameters.AddWithValue("@GSTNos", UCase(Trim(TxtGSTNo.Text)))
+                StrColumn += "PanNo=@PanNo," : InsCMD.Parameters.AddWithValue("@PanNo", UCase(Trim(TxtPanNo.Text)))
+                StrColumn += "category=@category," : InsCMD.Parameters.AddWithValue("@category", UCase(Trim(CboCategory.Text)))
+                StrColumn += "religion=@religion," : InsCMD.Parameters.AddWithValue("@religion", UCase(Trim(CboReligion.Text)))
                 StrColumn += "baddebts='" & IIf(chkBadDebts.Checked = True, "Y", "N") & "',"
                 StrColumn += "AgentCode=" & Val(Mid(cboAgent.Text, InStr(Trim(cboAgent.Text), "`") + 1)) & ","
-                StrColumn += "AreaCode='" & Trim(Mid(CboAreaMaster.Text, InStr(Trim(CboAreaMaster.Text), "`") + 1)) & "',"
+                StrColumn += "AreaCode=@AreaCode," : InsCMD.Parameters.AddWithValue("@AreaCode", Trim(Mid(CboAreaMaster.Text, InStr(Trim(CboAreaMaster.Text), "`") + 1)))
                 If chkBadDebts.Checked = True Then
-                    StrColumn += "baddebtsReason='" & UCase(Trim(InputBox("Enter Your BadDebts Reaason", "R.Anand"))) & "',"
+                    StrColumn += "baddebtsReason=@baddebtsReason," : InsCMD.Parameters.AddWithValue("@baddebtsReason", UCase(Trim(InputBox("Enter Your BadDebts Reaason", "R.Anand"))))
                 Else
                     StrColumn += "baddebtsReason='',"
                 End If
@@ -235,10 +235,10 @@ L2:
                 StrColumn += "Edistaff="
                 StrColumn += Val(Trim(MainForm.lblusercode.Text)) & ","
                 If UCase(Trim(compcode)) = "SRR59" Then
-                    StrColumn += "MemberNo='" & UCase(Trim(TxtMemberNo.Text)) & "',"
-                    StrColumn += "MemberEmployeeNo='" & UCase(Trim(TxtEmployeeNo.Text)) & "',"
-                    StrColumn += "MemberClass='" & UCase(Trim(CboClass.Text)) & "',"
-                    StrColumn += "MemberOrganisation='" & UCase(Trim(CboOrganisation.Text)) & "',"
+                    StrColumn += "MemberNo=@MemberNo," : InsCMD.Parameters.AddWithValue("@MemberNo", UCase(Trim(TxtMemberNo.Text)))
+                    StrColumn += "MemberEmployeeNo=@MemberEmployeeNo," : InsCMD.Parameters.AddWithValue("@MemberEmployeeNo", UCase(Trim(TxtEmployeeNo.Text)))
+                    StrColumn += "MemberClass=@MemberClass," : InsCMD.Parameters.AddWithValue("@MemberClass", UCase(Trim(CboClass.Text)))
+                    StrColumn += "MemberOrganisation=@MemberOrganisation," : InsCMD.Parameters.AddWithValue("@MemberOrganisation", UCase(Trim(CboOrganisation.Text)))
                     StrColumn += "MemberDepositAmt=" & Format(Val(TxtDepositAmt.Text), "0.00") & ","
                     StrColumn += "MemberJDate='" & Format(DtpJDate.Value, "dd/MMM/yyyy") & "',"
                 End If
@@ -255,7 +255,6 @@ L2:
                 End If
                 StrColumn += "WholeSaleRate=" & Val(Trim(Mid(cbowholesalerate.Text, InStr(Trim(cbowholesalerate.Text), "`") + 1)))
                 On Error GoTo L0
-                InsCMD = New SqlCommand("Select * from code", MainCon)
                 dr1 = SKDATA("select * from code", MainCon)
                 If dr1.IsClosed = False Then dr1.Close()
                 TRANS = MainCon.BeginTransaction
@@ -276,8 +275,8 @@ L2:
                     StrColumn += "DueDate," : StrInsert += "'" & Format(DtpDueDate.Value, "dd/MMM/yyyy") & "',"
                     StrColumn += "updated," : StrInsert += "'" & Now.ToString("dd/MMM/yyyy") & "',"
                     StrColumn += "upstaff," : StrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
-                    StrColumn += "Node_ID," : StrInsert += "'" & Trim(Node_Id) & "',"
-                    StrColumn += "Remarks," : StrInsert += "'" & Trim(TxtRemarks.Text) & "',"
+                    StrColumn += "Node_ID," : StrInsert += "@Node_ID," : InsCMD.Parameters.AddWithValue("@Node_ID", Trim(Node_Id))
+                    StrColumn += "Remarks," : StrInsert += "@Remarks," : InsCMD.Parameters.AddWithValue("@Remarks", Trim(TxtRemarks.Text))
                     StrColumn += "uptime," : StrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"
                     StrColumn += "edi," : StrInsert += "'N',"
                     StrColumn += "de," : StrInsert += "'N',"
@@ -293,17 +292,17 @@ L2:
                         For J As Integer = 0 To .Items.Count - 1
                             If Trim(.Items(J).SubItems(1).Text) = "" And Trim(.Items(J).SubItems(2).Text) = "" And Trim(.Items(J).SubItems(3).Text) = "" And Trim(.Items(J).SubItems(4).Text) = "" And Trim(.Items(J).SubItems(5).Text) = "" And Trim(.Items(J).SubItems(6).Text) = "" Then
                             Else
-                                PStrColumn = "Cuscode," : PStrInsert = "" & Ecuscode & ","
-                                PStrColumn += "Person," : PStrInsert += "'" & UCase(Trim(.Items(J).SubItems(3).Text)) & "',"
-                                PStrColumn += "Personname," : PStrInsert += "'" & UCase(Trim(.Items(J).SubItems(1).Text)) & "',"
-                                PStrColumn += "BloodGroup," : PStrInsert += "'" & UCase(Trim(.Items(J).SubItems(4).Text)) & "',"
+                                PStrColumn = "Cuscode," : PStrInsert = "" & Ecuscode & "," : InsCMD.Parameters.Clear()
+                                PStrColumn += "Person," : PStrInsert += "@Person," : InsCMD.Parameters.AddWithValue("@Person", UCase(Trim(.Items(J).SubItems(3).Text)))
+                                PStrColumn += "Personname," : PStrInsert += "@Personname," : InsCMD.Parameters.AddWithValue("@Personname", UCase(Trim(.Items(J).SubItems(1).Text)))
+                                PStrColumn += "BloodGroup," : PStrInsert += "@BloodGroup," : InsCMD.Parameters.AddWithValue("@BloodGroup", UCase(Trim(.Items(J).SubItems(4).Text)))
                                 If Trim(.Items(J).SubItems(6).Text) <> "" And IsDate(Trim(.Items(J).SubItems(6).Text)) = True Then
                                     PStrColumn += "WeddingDate," : PStrInsert += "'" & Trim(.Items(J).SubItems(6).Text) & "',"
                                 End If
                                 If Trim(.Items(J).SubItems(2).Text) <> "" And IsDate(Trim(.Items(J).SubItems(2).Text)) = True Then
                                     PStrColumn += "DateOfBirth," : PStrInsert += "'" & Trim(.Items(J).SubItems(2).Text) & "',"
                                 End If
-                                PStrColumn += "Occupation," : PStrInsert += "'" & UCase(Trim(.Items(J).SubItems(5).Text)) & "',"
+                                PStrColumn += "Occupation," : PStrInsert += "@Occupation," : InsCMD.Parameters.AddWithValue("@Occupation", UCase(Trim(.Items(J).SubItems(5).Text)))
                                 PStrColumn += "updated," : PStrInsert += "'" & Now.ToString("dd/MMM/yyyy") & "',"
                                 PStrColumn += "upstaff," : PStrInsert += Val(Trim(MainForm.lblusercode.Text)) & ","
                                 PStrColumn += "uptime," : PStrInsert += "'" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "',"

@@ -22,6 +22,7 @@ Partial Public Class frmCustomerDob
                 Else
                     MsgBox("Invalid Scheme")
                 End If
+                CRs.Close()
             Else
                 TxtAmount.Focus()
             End If

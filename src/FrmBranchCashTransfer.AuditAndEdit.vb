@@ -44,10 +44,11 @@ Partial Public Class FrmBranchCashTransfer
                 End If
             ElseIf e.KeyCode = Keys.Delete Then
                 ' Delete is soft: rows get de='Y' plus the staff, date and time. Collection is
-                ' changed only after CollTran succeeds. If the Collection update then fails, the
-                ' CollTran change stays and the user sees Failure.
-                If SKCREATE("UpDate CollTran set Transfered='',de='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' and RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'", TranCon) = True Then
-                    If SKCREATE("UpDate Collection set Transfered='',de='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' AND RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'  and EntryPoint='BRANCHCASHTRANSFER'", TranCon) = True Then
+                ' changed only after CollTran succeeds, in one transaction. If the Collection update
+                ' then fails, the CollTran change is rolled back and the user sees Failure.
+                If TranCreate(New SqlCommand("UpDate CollTran set Transfered='',de='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' and RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'", TranCon), True) = True Then
+                    If TranCreate(New SqlCommand("UpDate Collection set Transfered='',de='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',detime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' AND RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'  and EntryPoint='BRANCHCASHTRANSFER'", TranCon)) = True Then
+                        TRANS.Commit()
                         MsgBox("Delete Sucess")
                         ' The grid is reloaded so it shows the saved state of both tables.
                         CmdView_Click(CmdView, SKClick)
@@ -58,19 +59,27 @@ Partial Public Class FrmBranchCashTransfer
                     MsgBox("Failure")
                 End If
             ElseIf e.KeyCode = Keys.A Then
-                Dim Val1 As Double
-                ' Val turns an empty or cancelled prompt into 0, and that 0 is written as the
-                ' amount. Val also stops at the first non-numeric character, so "12a" becomes 12.
-                Val1 = Val(InputBox("Enter The Amount", "R.Anand", Val(.Item("Amount", .CurrentRow.Index).Value)))
-                ' CollTran is written first, and Collection only when that succeeds.
-                If SKCREATE("UpDate CollTran set Amount=" & Val1 & ",Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' and RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "' and CusCode=" & Val(.Item("CusCode", .CurrentRow.Index).Value), TranCon) = True Then
-                    If SKCREATE("UpDate Collection set Amount=" & Val1 & ",Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' AND RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'  and EntryPoint='BRANCHCASHTRANSFER' and CusCode=" & Val(.Item("CusCode", .CurrentRow.Index).Value), TranCon) = True Then
+                Dim Val1 As Double, Ans1 As String
+                ' An empty or cancelled prompt writes nothing. Val stops at the first non-numeric
+                ' character, so "12a" becomes 12.
+                Ans1 = InputBox("Enter The Amount", "R.Anand", Val(.Item("Amount", .CurrentRow.Index).Value))
+                If Trim(Ans1) = "" Then Exit Sub
+                Val1 = Val(Ans1)
+                ' CollTran is written first, and Collection only when that succeeds, in one
+                ' transaction that is rolled back when any of the updates fails.
+                If TranCreate(New SqlCommand("UpDate CollTran set Amount=" & Val1 & ",Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' and RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "' and CusCode=" & Val(.Item("CusCode", .CurrentRow.Index).Value), TranCon), True) = True Then
+                    If TranCreate(New SqlCommand("UpDate Collection set Amount=" & Val1 & ",Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' AND RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'  and EntryPoint='BRANCHCASHTRANSFER' and CusCode=" & Val(.Item("CusCode", .CurrentRow.Index).Value), TranCon)) = True Then
                         ' The voucher's cash rows carry its total: they move by the line's change.
                         Dim Cash As New SqlCommand("UpDate Collection set Amount=Amount+@Diff where flag='C' and CashCounterCode=@Cc and RecIssno=@No and node_id=@Node AND RefNo=@Ref and YearControl=@Yc and EntryPoint='BRANCHCASHTRANSFER'", TranCon)
                         Cash.Parameters.AddWithValue("@Diff", Val1 - Val(.Item("Amount", .CurrentRow.Index).Value)) : Cash.Parameters.AddWithValue("@Cc", Trim(.Item("CashCounterCode", .CurrentRow.Index).Value & "")) : Cash.Parameters.AddWithValue("@No", Val(.Item("RecIssNo", .CurrentRow.Index).Value))
-                        Cash.Parameters.AddWithValue("@Node", Trim(.Item("Node_Id", .CurrentRow.Index).Value & "")) : Cash.Parameters.AddWithValue("@Ref", Val(.Item("RefNo", .CurrentRow.Index).Value)) : Cash.Parameters.AddWithValue("@Yc", Trim(.Item("YearControl", .CurrentRow.Index).Value & "")) : Cash.ExecuteNonQuery()
-                        MsgBox("Edit Succes")
-                        CmdView_Click(CmdView, SKClick)
+                        Cash.Parameters.AddWithValue("@Node", Trim(.Item("Node_Id", .CurrentRow.Index).Value & "")) : Cash.Parameters.AddWithValue("@Ref", Val(.Item("RefNo", .CurrentRow.Index).Value)) : Cash.Parameters.AddWithValue("@Yc", Trim(.Item("YearControl", .CurrentRow.Index).Value & ""))
+                        If TranCreate(Cash) = True Then
+                            TRANS.Commit()
+                            MsgBox("Edit Succes")
+                            CmdView_Click(CmdView, SKClick)
+                        Else
+                            MsgBox("Failure")
+                        End If
                     Else
                         MsgBox("Failure")
                     End If
@@ -80,10 +89,11 @@ Partial Public Class FrmBranchCashTransfer
             ElseIf e.KeyCode = Keys.R Then
                 Dim Val1 As String
                 ' A cancelled prompt returns an empty string, which clears the remarks in both
-                ' tables. Input is trimmed and uppercased before saving.
+                ' tables, in one transaction. Input is trimmed and uppercased before saving.
                 Val1 = UCase(Trim(InputBox("Enter The Remarks", "R.Anand", Trim(.Item("Remarks", .CurrentRow.Index).Value & "").ToString)))
-                If SKCREATE("UpDate CollTran set Remarks='" & Replace(Val1, "'", "''") & "',Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' and RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'", TranCon) = True Then
-                    If SKCREATE("UpDate Collection set Remarks='" & Replace(Val1, "'", "''") & "',Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' AND RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'  and EntryPoint='BRANCHCASHTRANSFER'", TranCon) = True Then
+                If TranCreate(New SqlCommand("UpDate CollTran set Remarks='" & Replace(Val1, "'", "''") & "',Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' and RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'", TranCon), True) = True Then
+                    If TranCreate(New SqlCommand("UpDate Collection set Remarks='" & Replace(Val1, "'", "''") & "',Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' AND RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'  and EntryPoint='BRANCHCASHTRANSFER'", TranCon)) = True Then
+                        TRANS.Commit()
                         MsgBox("Edit Succes")
                         CmdView_Click(CmdView, SKClick)
                     Else
@@ -94,9 +104,10 @@ Partial Public Class FrmBranchCashTransfer
                 End If
             ElseIf e.KeyCode = Keys.O Then
                 Dim Val2 As String
-                Val2 = UCase(Trim(InputBox("Enter The Other Remarks", "R.Anand", Trim(.Item("Remarks", .CurrentRow.Index).Value & "").ToString)))
-                If SKCREATE("UpDate CollTran set OthRemrks='" & Replace(Val2, "'", "''") & "',Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' and RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'", TranCon) = True Then
-                    If SKCREATE("UpDate Collection set OthRemrks='" & Replace(Val2, "'", "''") & "',Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' AND RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'  and EntryPoint='BRANCHCASHTRANSFER'", TranCon) = True Then
+                Val2 = UCase(Trim(InputBox("Enter The Other Remarks", "R.Anand", Trim(.Item("OthRemrks", .CurrentRow.Index).Value & "").ToString)))
+                If TranCreate(New SqlCommand("UpDate CollTran set OthRemrks='" & Replace(Val2, "'", "''") & "',Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' and RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'", TranCon), True) = True Then
+                    If TranCreate(New SqlCommand("UpDate Collection set OthRemrks='" & Replace(Val2, "'", "''") & "',Transfered='',Edi='Y',Edistaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where CashCounterCode='" & SqlText(.Item("CashCounterCode", .CurrentRow.Index).Value) & "' and RecIssno=" & Val(.Item("RecIssNo", .CurrentRow.Index).Value) & " and node_id='" & SqlText(.Item("Node_Id", .CurrentRow.Index).Value) & "' AND RefNo=" & Val(.Item("RefNo", .CurrentRow.Index).Value) & " and YearControl='" & SqlText(.Item("YearControl", .CurrentRow.Index).Value) & "'  and EntryPoint='BRANCHCASHTRANSFER'", TranCon)) = True Then
+                        TRANS.Commit()
                         MsgBox("Edit Succes")
                         CmdView_Click(CmdView, SKClick)
                     Else
@@ -161,6 +172,25 @@ Partial Public Class FrmBranchCashTransfer
     ''' </summary>
     Private Shared Function SqlText(ByVal value As Object) As String
         Return Replace(Trim(value & ""), "'", "''")
+    End Function
+
+    ''' <summary>
+    ''' Runs the command on TranCon inside TRANS; First reopens TranCon and begins TRANS. On failure
+    ''' TRANS is rolled back, undoing the statements before it too, and False is returned.
+    ''' </summary>
+    Private Function TranCreate(ByVal Cmd As SqlCommand, Optional ByVal First As Boolean = False) As Boolean
+        Try
+            If First = True Then
+                Reopen(TranCon)
+                TRANS = TranCon.BeginTransaction
+            End If
+            Cmd.Connection = TranCon : Cmd.Transaction = TRANS : Cmd.CommandTimeout = Val(SqlTimeOut)
+            Cmd.ExecuteNonQuery()
+            Return True
+        Catch ex As Exception
+            If TRANS IsNot Nothing AndAlso TRANS.Connection IsNot Nothing Then TRANS.Rollback()
+            Return False
+        End Try
     End Function
 
 End Class

@@ -132,7 +132,7 @@ Partial Public Class FrmBranchCashTransfer
         Dim DS As DataSet
         Dim Condt As String = ""
         ' Only rows entered from this screen are read, with flag PA or RE and de not equal to 'Y'.
-        Condt = "select (select top 1 Branch from " & MAINDB & ".Dbo.Branch  with (nolock) where BranchCode=C.Branch) BranchName,CONVERT(VARCHAR(10), RDATE, 103) TRANDATE,(select top 1 cusname from " & MAINDB & ".Dbo.Customer  with (nolock) where cuscode=C.CusCode) CusName,CashCounterCode,RecIss,RecIssNo,Amount,Remarks,YearControl,RefNo,Node_Id,Branch,CusCode,0 Sno,RDate,convert(varchar,AuditDate,103) AuditDates  from collection c  with (nolock) where isnull(flag,'') in('PA','RE') and rdate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and isnull(de,'')<>'Y' and EntryPoint='BRANCHCASHTRANSFER' "
+        Condt = "select (select top 1 Branch from " & MAINDB & ".Dbo.Branch  with (nolock) where BranchCode=C.Branch) BranchName,CONVERT(VARCHAR(10), RDATE, 103) TRANDATE,(select top 1 cusname from " & MAINDB & ".Dbo.Customer  with (nolock) where cuscode=C.CusCode) CusName,CashCounterCode,RecIss,RecIssNo,Amount,Remarks,YearControl,RefNo,Node_Id,Branch,CusCode,0 Sno,RDate,convert(varchar,AuditDate,103) AuditDates,OthRemrks  from collection c  with (nolock) where isnull(flag,'') in('PA','RE') and rdate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and isnull(de,'')<>'Y' and EntryPoint='BRANCHCASHTRANSFER' "
 
         If Trim(CboTranTypeV.Text) = "PAYMENT" Then
             Condt = Condt & " and isnull(flag,'') in('PA')  "
@@ -156,7 +156,7 @@ Partial Public Class FrmBranchCashTransfer
         ' payments subtracted. For example, receipts of 500 and 300 and a payment of 200 give 600.
         ' Its filters repeat the first SELECT's filters so that the total covers exactly the
         ' listed rows.
-        Condt = Condt & " union all select Null BranchName,Null TRANDATE,'TOTAL' CusName,Null CashCounterCode,Null RecIss,Null RecIssno,sum(case when RecIss='R' then Amount Else -Amount End) Amount,Null Remarks,Null YearControl,Null RefNo,Null Node_Id,Null Branch,Null CusCode,1 Sno,Null RDate,Null AuditDates  from collection c  with (nolock) where isnull(flag,'') in('PA','RE') and rdate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and isnull(de,'')<>'Y' and EntryPoint='BRANCHCASHTRANSFER' "
+        Condt = Condt & " union all select Null BranchName,Null TRANDATE,'TOTAL' CusName,Null CashCounterCode,Null RecIss,Null RecIssno,sum(case when RecIss='R' then Amount Else -Amount End) Amount,Null Remarks,Null YearControl,Null RefNo,Null Node_Id,Null Branch,Null CusCode,1 Sno,Null RDate,Null AuditDates,Null OthRemrks  from collection c  with (nolock) where isnull(flag,'') in('PA','RE') and rdate between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and isnull(de,'')<>'Y' and EntryPoint='BRANCHCASHTRANSFER' "
 
         If Trim(CboTranTypeV.Text) = "PAYMENT" Then
             Condt = Condt & " and isnull(flag,'') in('PA')  "
@@ -195,7 +195,8 @@ Partial Public Class FrmBranchCashTransfer
             .DataSource = Nothing
             .DataSource = DS.Tables("SKCashTrans" & Node_Id)
             ' These grid column indexes follow the order of the SELECT list: 0 is BranchName and
-            ' 15 is AuditDates. Columns 8 to 14 run from YearControl to RDate and are hidden.
+            ' 15 is AuditDates. Columns 8 to 14 run from YearControl to RDate and are hidden, and so
+            ' is 16, OthRemrks.
             ' Reordering the SELECT list means updating these lines.
             .Columns(0).Width = 135
             .Columns(1).Width = 75
@@ -213,6 +214,7 @@ Partial Public Class FrmBranchCashTransfer
             .Columns(13).Visible = False
             .Columns(14).Visible = False
             .Columns(15).Width = 75
+            .Columns(16).Visible = False
             .RowsDefaultCellStyle.BackColor = System.Drawing.Color.PowderBlue
             .Refresh()
         End With

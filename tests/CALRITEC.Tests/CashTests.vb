@@ -142,11 +142,13 @@ Public Class CashTests
                    F.CmdSave.PerformClick()
                    F.DataProduct.CurrentCell = F.DataProduct.Rows(0).Cells(0)
                    Inputs.Enqueue("350") : SendKey(F.DataProduct, Keys.A)
+                   Inputs.Enqueue("") : SendKey(F.DataProduct, Keys.A)
                    Assert.Equal("101,PA,350.00,TEA,,N;101,RE,350.00,TEA,,N;102,PA,200.00,TEA,,N;102,RE,200.00,TEA,,N;900,C,550.00,TEA,,N;900,C,550.00,TEA,,N", Amounts("1=1"))
                    Inputs.Enqueue("snacks") : SendKey(F.DataProduct, Keys.R)
                    Inputs.Enqueue("for audit") : SendKey(F.DataProduct, Keys.O)
+                   Inputs.Enqueue(Nothing) : SendKey(F.DataProduct, Keys.O)
                    Assert.Equal("900,C,550.00,SNACKS,FOR AUDIT,N", Amounts("Flag='C' and Branch=1"))
-                   Assert.Equal(3, Messages.Where(Function(M) M = "Edit Succes").Count)
+                   Assert.Equal(4, Messages.Where(Function(M) M = "Edit Succes").Count)
                End Sub)
     End Sub
 

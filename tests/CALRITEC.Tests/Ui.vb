@@ -14,7 +14,7 @@ Imports System.Threading
 Public Module Ui
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Answers As New Queue(Of DialogResult)
-    ''' <summary>Texts for the next input boxes (FrmMsgBox's TxtInput, InputBox: "" when none is queued) and file
+    ''' <summary>Texts for the next input boxes (FrmMsgBox's TxtInput, InputBox: "" when none is queued, its default kept for Nothing) and file
     ''' dialogs (the file name: cancelled when none is queued).</summary>
     Public ReadOnly Inputs As New Queue(Of String)
     Private ReadOnly Work As New BlockingCollection(Of Action)
@@ -135,7 +135,9 @@ Public Module Ui
             Messages.Add(Box.LblMessage.Text)
             If NextAnswer(DialogResult.Yes) = DialogResult.No Then Box.CmdNo.PerformClick() Else Box.CmdYes.PerformClick()
         ElseIf F.GetType Is GetType(Form) AndAlso F.Modal AndAlso F.Controls.OfType(Of TextBox).Any Then
-            F.Controls.OfType(Of TextBox).First.Text = If(Inputs.Count > 0, Inputs.Dequeue, "") : F.DialogResult = DialogResult.OK
+            Dim Text = If(Inputs.Count > 0, Inputs.Dequeue, "")
+            If Text IsNot Nothing Then F.Controls.OfType(Of TextBox).First.Text = Text
+            F.DialogResult = DialogResult.OK
         ElseIf F.GetType.Name = "DialogForm" Then
             If Not Settled Then Return True
             Dim Owner = F.GetType.GetField("owner", Flags).GetValue(F)

@@ -192,6 +192,7 @@ Partial Public Class FrmDeleteTransactions
         If dt.Read Then
             VCompCode = Trim(dt("CompCode") & "")
         End If
+        dt.Close()
 
         If Trim(VCompCode) = "" Then
             MsgBox("Transaction DataBase Not Found")

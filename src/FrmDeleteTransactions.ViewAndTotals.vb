@@ -29,6 +29,7 @@ Partial Public Class FrmDeleteTransactions
         If RdSal.Read = True Then
             BrCompCode = Trim(RdSal("CompCode") & "")
         End If
+        RdSal.Close()
         If Trim(BrCompCode) = "" Then MsgBox("Transaction DataBase Not Found") : Exit Sub
         ' The Branch row only gates the screen: a blank or missing CompCode stops here, but the
         ' database name is then built from compcode, not from the branch's own value.
@@ -44,6 +45,7 @@ Partial Public Class FrmDeleteTransactions
         SalCon = New SqlConnection
         SalCon.ConnectionString = SkCon
         SalCon.Open()
+        Try
         SKSalView = Msf
         FrmPleaseWait.Show()
         Enabled = False
@@ -114,8 +116,11 @@ Partial Public Class FrmDeleteTransactions
         SKSalView.Cols(17).Visible = False
         SKSalView.Cols(18).Visible = False
         calc()
-        FrmPleaseWait.Close()
-        Enabled = True
+        Finally
+            FrmPleaseWait.Close()
+            Enabled = True
+            SalCon.Dispose()
+        End Try
         SKSalView = Nothing
     End Sub
     Private Sub calc()

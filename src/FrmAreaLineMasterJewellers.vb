@@ -546,7 +546,7 @@ Save_Err:
                     MsgBox("Invalid Area Line")
                     Exit Sub
                 End If
-                ' Only weekday lines set the day box here.
+                ' Weekday lines set the day box to the day's entry; date lines set it to the day number.
                 If UCase(Trim(.Item(I, "WeekDayDate") & "")) = "W" Then
                     If Val(.Item(I, "Days") & "") = 1 Then
                         CboDayDate.Text = "SUNDAY    `1"
@@ -563,6 +563,8 @@ Save_Err:
                     ElseIf Val(.Item(I, "Days") & "") = 7 Then
                         CboDayDate.Text = "SATURDAY  `7"
                     End If
+                Else
+                    CboDayDate.Text = Val(.Item(I, "Days") & "")
                 End If
                 CboLineName.Text = Trim(.Item(I, "AreaLineName") & "")
                 TxtCode.Text = Val(.Item(I, "AreaLineCode") & "")
@@ -574,7 +576,7 @@ Save_Err:
                 SqlStr = ""
                 ' Every live area of the line comes in already marked Y, named from AreaMaster by
                 ' AreaCode.
-                SqlStr = "Select  Distinct 'Y' Sele,(select top 1 AreaName from AreaMaster where isnull(AreaCode,'')=isnull(D.AreaCode,'')) Area,0 Sno,AreaCode from AreaLineMaster D where isnull(AreaLineCode,0)=" & Val(TxtCode.Text) & " and isnull(De,'')<>'Y' Order by Area"
+                SqlStr = "Select  Distinct 'Y' Sele,(select top 1 AreaName from AreaMaster where isnull(AreaCode,'')=isnull(D.AreaCode,'')) City,0 Sno,AreaCode CityCode from AreaLineMaster D where isnull(AreaLineCode,0)=" & Val(TxtCode.Text) & " and isnull(De,'')<>'Y' Order by City"
                 D2 = New SqlDataAdapter(SqlStr, D1)
                 D2.Fill(D5, "SKLines" & Node_Id)
                 With Msf

@@ -353,23 +353,23 @@ Partial Public Class FrmDiscountMaster
                         ' null.
                         QRY = QRY & "min(D.MinPcs) MinPcs,max(D.MaxPcs) MaxPcs from " & MAINDB & ".Dbo.DiscMaster D where isnull(D.De,'')<>'Y' and D.SubCode=" & Val(bSubcode) & " and isnull(D.Ranges,0)=" & Val(MsfReport.Item(0, ZWSTOCK) & "") & " and isnull(SizeCode,0)=" & zsize
                         ' Grouping by weight band and branch can return several rows for one range
-                        ' and size. Only the first row the reader returns is shown.
+                        ' and size. Stock, Min and Max of all those rows are added up in the cells.
                         QRY = QRY & branchstr & " group by D.SubCode,isnull(D.SizeCode,0),FromWeight,ToWeight,D.Branch "
                         Dim Rs As SqlClient.SqlDataReader
                         Rs = SKDATA(QRY, TranCon)
-                        If Rs.Read Then
-                            MsfReport.Item(MsfReport.Row, ZWSTOCK) = Val(Rs.Item("Pieces") & "")
-                            MsfReport.Item(MsfReport.Row, ZWSTOCK + 1) = Val(Rs.Item("MinPcs") & "")
-                            MsfReport.Item(MsfReport.Row, ZWSTOCK + 2) = Val(Rs.Item("MaxPcs") & "")
-                            ' Stock below Min turns red. Stock at or above Min but below Max turns
-                            ' yellow. At or above Max there is no highlight. For example, with Min
-                            ' 5 and Max 10, stock 3 is red, 7 is yellow and 10 is plain. A missing
-                            ' sum reads as 0, so any positive Min shows red.
-                            If Val(Rs.Item("MinPcs") & "") > Val(MsfReport.Item(MsfReport.Row, ZWSTOCK) & "") Then
-                                MsfReport.SetCellStyle(MsfReport.Row, ZWSTOCK, Trose)
-                            ElseIf Val(Rs.Item("MaxPcs") & "") > Val(MsfReport.Item(MsfReport.Row, ZWSTOCK) & "") Then
-                                MsfReport.SetCellStyle(MsfReport.Row, ZWSTOCK, TYellow)
-                            End If
+                        While Rs.Read
+                            MsfReport.Item(MsfReport.Row, ZWSTOCK) = Val(MsfReport.Item(MsfReport.Row, ZWSTOCK) & "") + Val(Rs.Item("Pieces") & "")
+                            MsfReport.Item(MsfReport.Row, ZWSTOCK + 1) = Val(MsfReport.Item(MsfReport.Row, ZWSTOCK + 1) & "") + Val(Rs.Item("MinPcs") & "")
+                            MsfReport.Item(MsfReport.Row, ZWSTOCK + 2) = Val(MsfReport.Item(MsfReport.Row, ZWSTOCK + 2) & "") + Val(Rs.Item("MaxPcs") & "")
+                        End While
+                        ' Stock below Min turns red. Stock at or above Min but below Max turns
+                        ' yellow. At or above Max there is no highlight. For example, with Min
+                        ' 5 and Max 10, stock 3 is red, 7 is yellow and 10 is plain. A missing
+                        ' sum reads as 0, so any positive Min shows red.
+                        If Val(MsfReport.Item(MsfReport.Row, ZWSTOCK + 1) & "") > Val(MsfReport.Item(MsfReport.Row, ZWSTOCK) & "") Then
+                            MsfReport.SetCellStyle(MsfReport.Row, ZWSTOCK, Trose)
+                        ElseIf Val(MsfReport.Item(MsfReport.Row, ZWSTOCK + 2) & "") > Val(MsfReport.Item(MsfReport.Row, ZWSTOCK) & "") Then
+                            MsfReport.SetCellStyle(MsfReport.Row, ZWSTOCK, TYellow)
                         End If
                         Rs.Close()
                         ZWSTOCK = ZWSTOCK + 2

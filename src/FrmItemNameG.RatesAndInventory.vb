@@ -207,16 +207,16 @@ L10:
         StrInsert = StrInsert & Format(Val(TxtWholeSaleRate1R.Text), "0.00") & ","
 
         StrColumn = StrColumn & "WholeSale2,"
-        StrInsert = StrInsert & Format(Val(TxtWholeSaleRate1R.Text), "0.00") & ","
+        StrInsert = StrInsert & Format(Val(TxtWholeSaleRate2R.Text), "0.00") & ","
 
         StrColumn = StrColumn & "WholeSale3,"
-        StrInsert = StrInsert & Format(Val(TxtWholeSaleRate1R.Text), "0.00") & ","
+        StrInsert = StrInsert & Format(Val(TxtWholeSaleRate3R.Text), "0.00") & ","
 
         StrColumn = StrColumn & "WholeSale4,"
-        StrInsert = StrInsert & Format(Val(TxtWholeSaleRate1R.Text), "0.00") & ","
+        StrInsert = StrInsert & Format(Val(TxtWholeSaleRate4R.Text), "0.00") & ","
 
         StrColumn = StrColumn & "WholeSale5,"
-        StrInsert = StrInsert & Format(Val(TxtWholeSaleRate1R.Text), "0.00") & ","
+        StrInsert = StrInsert & Format(Val(TxtWholeSaleRate5R.Text), "0.00") & ","
 
 
         StrColumn = StrColumn & "MRPPer,"

@@ -8,9 +8,11 @@ Partial Public Class FrmItemNameG
         Dim DS As New DataTable
         Dim CmdString As String
         Dim I As Double
-        ' Val returns 0 for a cancelled prompt, blank or non-numeric text. Any of these takes the
-        ' first branch and clears Transfered on every SubProduct row, not just one.
-        I = Val(InputBox("Enter ItemCode", "A.Sample"))
+        ' A cancelled or blank prompt ends here. Val returns 0 for 0 or non-numeric text, which
+        ' takes the first branch and clears Transfered on every SubProduct row, not just one.
+        Dim CodeText As String = InputBox("Enter ItemCode", "A.Sample")
+        If Trim(CodeText) = "" Then Exit Sub
+        I = Val(CodeText)
         If Val(I) = 0 Then
             CmdString = "UpDate SubProduct Set Transfered=Null "
         Else

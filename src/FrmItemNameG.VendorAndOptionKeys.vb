@@ -44,7 +44,9 @@ Partial Public Class FrmItemNameG
             ' The retire step marks every active row for this party and subcode as inactive and
             ' deleted, and stamps the staff, date and time. The time is not zero-padded, so
             ' 9:05:07 is stored as 9:5:7. MMM uses the current culture's month abbreviation.
-            If SKCREATE("Update VendorProduct set active='N',de='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",dedated='" & SaveNow.ToString("dd/MMM/yyyy") & "',detime='" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "' where isnull(active,'')<>'N' and cuscode=" & Val(Trim(Mid(Trim(CmbParty.Text), InStr(Trim(CmbParty.Text), "`") + 1))) & " and SubCode=" & Val(TxtSubcode.Text), HeadMainCon) = True Then
+            On Error Resume Next
+            StrSql.CommandText = "Update VendorProduct set active='N',de='Y',destaff=" & Val(Trim(MainForm.lblusercode.Text)) & ",dedated='" & SaveNow.ToString("dd/MMM/yyyy") & "',detime='" & SaveNow.Hour & ":" & SaveNow.Minute & ":" & SaveNow.Second & "' where isnull(active,'')<>'N' and cuscode=" & Val(Trim(Mid(Trim(CmbParty.Text), InStr(Trim(CmbParty.Text), "`") + 1))) & " and SubCode=" & Val(TxtSubcode.Text) : StrSql.ExecuteNonQuery()
+            If Err.Number = 0 Then
             Else
                 ' This rollback happens before the insert, so nothing new has been written.
                 Tran.Rollback()
@@ -70,6 +72,7 @@ Partial Public Class FrmItemNameG
         StrInsert = StrInsert & "" & Val(Trim(MainForm.lblusercode.Text)) & ","
         StrColumn = StrColumn & "de"
         StrInsert = StrInsert & "'N'"
+        On Error GoTo 1
         ' StrSql is enlisted in Tran, so the Commit or Rollback below decides whether this insert
         ' is kept.
         StrSql.CommandText = "insert into VendorProduct(" & StrColumn & ") values (" & StrInsert & ")" : StrSql.ExecuteNonQuery()

@@ -46,76 +46,76 @@ Partial Public Class FrmDeleteTransactions
         SalCon.ConnectionString = SkCon
         SalCon.Open()
         Try
-        SKSalView = Msf
-        FrmPleaseWait.Show()
-        Enabled = False
-        FrmEnableForm = Me
-        ' Customer names come from the compcode + "MAIN" database. Top 1 keeps the subquery to one
-        ' value even if a CusCode repeats.
-        Sql = "select convert(varchar,Rdate,103) BillDates,(Select Top 1 CusName From " & HeadTrancode & ".Dbo.Customer where CusCode=D.TCusCode) CusName,TCusCode,RecIssNo,"
-        Sql = Sql & "Metal,sum(Weight) Weight,Sum(CASE WHEN RECISS='I' THEN Total END) Sales,Sum(CASE WHEN RECISS='R' THEN Total END) Purchase,"
-        ' Each payment column nets issues as positive and receipts as negative, skips entries
-        ' marked de = 'Y', and is NULL when the bill has no entry of that flag.
-        Sql = Sql & "(select sum(case when flag='C' then (case when RecIss='I' then Amount else -Amount end) end) from "
-        Sql = Sql & "collection where ISNULL(de,'')<>'Y' and BillNo=D.BillNo and RefNo=D.RefNo and RecIssNo=D.RecIssNo) Cash,"
-        Sql = Sql & "(select sum(case when flag='CR' then (case when RecIss='I' then Amount else -Amount end) end) from "
-        Sql = Sql & "collection where ISNULL(de,'')<>'Y' and BillNo=D.BillNo and RefNo=D.RefNo and RecIssNo=D.RecIssNo) Credit,"
-        Sql = Sql & "(select sum(case when flag='CH' then (case when RecIss='I' then Amount else -Amount end) end) from "
-        Sql = Sql & "collection where ISNULL(de,'')<>'Y' and BillNo=D.BillNo and RefNo=D.RefNo and RecIssNo=D.RecIssNo) Chit,"
-        Sql = Sql & "(select sum(case when flag='R' then (case when RecIss='I' then Amount else -Amount end) end) from "
-        Sql = Sql & "collection where ISNULL(de,'')<>'Y' and BillNo=D.BillNo and RefNo=D.RefNo and RecIssNo=D.RecIssNo) Card,"
-        Sql = Sql & "(select sum(case when flag='Q' then (case when RecIss='I' then Amount else -Amount end) end) from "
-        Sql = Sql & "collection where ISNULL(de,'')<>'Y' and BillNo=D.BillNo and RefNo=D.RefNo and RecIssNo=D.RecIssNo) Cheque,"
-        Sql = Sql & " RDate,De,BillNo,YearControl,Branch,RefNo,SerNo SalBillNo,"
-        ' Every row starts with Allow = 'Y', so after loading, every bill counts as selected and
-        ' every balance box shows 0.00.
-        Sql = Sql & "'Y' Allow "
-        Sql = Sql & " from Sales D "
-        Sql = Sql & " where BillType in('SA','OD','SR','CR','CS','CC','MU','VO') "
-        Sql = Sql & " and Branch=" & Val(Trim(Microsoft.VisualBasic.Mid(CboBranch.Text, InStr(Trim(CboBranch.Text), "`") + 1)))
-        ' Between includes both the from date and the to date.
-        Sql = Sql & " and Rdate Between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and isnull(de,'')<>'Y' "
-        Sql = Sql & " and isnull(BillDate,'')<>'' "
-        ' The counter code is trimmed before matching, so an empty combo matches only blank
-        ' counter codes.
-        Sql = Sql & " and CashCounterCode=@CashCounterCode "
-        ' Sales and Purchase are summed only within this grouping, so a bill has one row per
-        ' metal, and a side with no lines is NULL.
-        Sql = Sql & " group by TCusCode,RDate,Metal,De,RecIssNo,BillNo,YearControl,Branch,SerNo,RefNo"
-        Sql = Sql & " order by RDate,RecIssNo"
-        sqlDa = New SqlClient.SqlDataAdapter(Sql, SalCon)
-        sqlDa.SelectCommand.Parameters.AddWithValue("@CashCounterCode", Trim(CboCashCounter.Text))
-        SKSalDs = New DataSet
-        ' The table name carries Node_Id.
-        sqlDa.Fill(SKSalDs, "SKSalDel" & Node_Id)
-        SalCon.Close()
-        SKSalView.DataSource = Nothing
-        SKSalView.DataSource = SKSalDs.Tables("SKSalDel" & Node_Id)
-        SKSalView.Refresh()
-        ' These indices follow the order of the select list. Adding or reordering a selected
-        ' column shifts every index below.
-        SKSalView.Cols(0).Width = 75
-        SKSalView.Cols(1).Width = 250
-        SKSalView.Cols(2).Visible = False
-        SKSalView.Cols(3).Width = 75
-        SKSalView.Cols(4).Width = 50
-        SKSalView.Cols(5).Width = 50
-        SKSalView.Cols(6).Width = 75
-        SKSalView.Cols(7).Width = 90 'PUR
-        SKSalView.Cols(8).Width = 90
-        SKSalView.Cols(9).Width = 90
-        SKSalView.Cols(10).Width = 90
-        SKSalView.Cols(11).Width = 90
-        SKSalView.Cols(12).Width = 90
-        ' Columns 13 to 18 hold RDate, De, BillNo, YearControl, Branch and RefNo, which stay in
-        ' the grid for later use but are hidden.
-        SKSalView.Cols(13).Visible = False
-        SKSalView.Cols(14).Visible = False
-        SKSalView.Cols(15).Visible = False
-        SKSalView.Cols(16).Visible = False
-        SKSalView.Cols(17).Visible = False
-        SKSalView.Cols(18).Visible = False
-        calc()
+            SKSalView = Msf
+            FrmPleaseWait.Show()
+            Enabled = False
+            FrmEnableForm = Me
+            ' Customer names come from the compcode + "MAIN" database. Top 1 keeps the subquery to one
+            ' value even if a CusCode repeats.
+            Sql = "select convert(varchar,Rdate,103) BillDates,(Select Top 1 CusName From " & HeadTrancode & ".Dbo.Customer where CusCode=D.TCusCode) CusName,TCusCode,RecIssNo,"
+            Sql = Sql & "Metal,sum(Weight) Weight,Sum(CASE WHEN RECISS='I' THEN Total END) Sales,Sum(CASE WHEN RECISS='R' THEN Total END) Purchase,"
+            ' Each payment column nets issues as positive and receipts as negative, skips entries
+            ' marked de = 'Y', and is NULL when the bill has no entry of that flag.
+            Sql = Sql & "(select sum(case when flag='C' then (case when RecIss='I' then Amount else -Amount end) end) from "
+            Sql = Sql & "collection where ISNULL(de,'')<>'Y' and BillNo=D.BillNo and RefNo=D.RefNo and RecIssNo=D.RecIssNo) Cash,"
+            Sql = Sql & "(select sum(case when flag='CR' then (case when RecIss='I' then Amount else -Amount end) end) from "
+            Sql = Sql & "collection where ISNULL(de,'')<>'Y' and BillNo=D.BillNo and RefNo=D.RefNo and RecIssNo=D.RecIssNo) Credit,"
+            Sql = Sql & "(select sum(case when flag='CH' then (case when RecIss='I' then Amount else -Amount end) end) from "
+            Sql = Sql & "collection where ISNULL(de,'')<>'Y' and BillNo=D.BillNo and RefNo=D.RefNo and RecIssNo=D.RecIssNo) Chit,"
+            Sql = Sql & "(select sum(case when flag='R' then (case when RecIss='I' then Amount else -Amount end) end) from "
+            Sql = Sql & "collection where ISNULL(de,'')<>'Y' and BillNo=D.BillNo and RefNo=D.RefNo and RecIssNo=D.RecIssNo) Card,"
+            Sql = Sql & "(select sum(case when flag='Q' then (case when RecIss='I' then Amount else -Amount end) end) from "
+            Sql = Sql & "collection where ISNULL(de,'')<>'Y' and BillNo=D.BillNo and RefNo=D.RefNo and RecIssNo=D.RecIssNo) Cheque,"
+            Sql = Sql & " RDate,De,BillNo,YearControl,Branch,RefNo,SerNo SalBillNo,"
+            ' Every row starts with Allow = 'Y', so after loading, every bill counts as selected and
+            ' every balance box shows 0.00.
+            Sql = Sql & "'Y' Allow "
+            Sql = Sql & " from Sales D "
+            Sql = Sql & " where BillType in('SA','OD','SR','CR','CS','CC','MU','VO') "
+            Sql = Sql & " and Branch=" & Val(Trim(Microsoft.VisualBasic.Mid(CboBranch.Text, InStr(Trim(CboBranch.Text), "`") + 1)))
+            ' Between includes both the from date and the to date.
+            Sql = Sql & " and Rdate Between '" & Format(DtpFrDate.Value, "dd/MMM/yyyy") & "' and '" & Format(DtpToDate.Value, "dd/MMM/yyyy") & "' and isnull(de,'')<>'Y' "
+            Sql = Sql & " and isnull(BillDate,'')<>'' "
+            ' The counter code is trimmed before matching, so an empty combo matches only blank
+            ' counter codes.
+            Sql = Sql & " and CashCounterCode=@CashCounterCode "
+            ' Sales and Purchase are summed only within this grouping, so a bill has one row per
+            ' metal, and a side with no lines is NULL.
+            Sql = Sql & " group by TCusCode,RDate,Metal,De,RecIssNo,BillNo,YearControl,Branch,SerNo,RefNo"
+            Sql = Sql & " order by RDate,RecIssNo"
+            sqlDa = New SqlClient.SqlDataAdapter(Sql, SalCon)
+            sqlDa.SelectCommand.Parameters.AddWithValue("@CashCounterCode", Trim(CboCashCounter.Text))
+            SKSalDs = New DataSet
+            ' The table name carries Node_Id.
+            sqlDa.Fill(SKSalDs, "SKSalDel" & Node_Id)
+            SalCon.Close()
+            SKSalView.DataSource = Nothing
+            SKSalView.DataSource = SKSalDs.Tables("SKSalDel" & Node_Id)
+            SKSalView.Refresh()
+            ' These indices follow the order of the select list. Adding or reordering a selected
+            ' column shifts every index below.
+            SKSalView.Cols(0).Width = 75
+            SKSalView.Cols(1).Width = 250
+            SKSalView.Cols(2).Visible = False
+            SKSalView.Cols(3).Width = 75
+            SKSalView.Cols(4).Width = 50
+            SKSalView.Cols(5).Width = 50
+            SKSalView.Cols(6).Width = 75
+            SKSalView.Cols(7).Width = 90 'PUR
+            SKSalView.Cols(8).Width = 90
+            SKSalView.Cols(9).Width = 90
+            SKSalView.Cols(10).Width = 90
+            SKSalView.Cols(11).Width = 90
+            SKSalView.Cols(12).Width = 90
+            ' Columns 13 to 18 hold RDate, De, BillNo, YearControl, Branch and RefNo, which stay in
+            ' the grid for later use but are hidden.
+            SKSalView.Cols(13).Visible = False
+            SKSalView.Cols(14).Visible = False
+            SKSalView.Cols(15).Visible = False
+            SKSalView.Cols(16).Visible = False
+            SKSalView.Cols(17).Visible = False
+            SKSalView.Cols(18).Visible = False
+            calc()
         Finally
             FrmPleaseWait.Close()
             Enabled = True

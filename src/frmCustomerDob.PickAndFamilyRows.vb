@@ -52,9 +52,9 @@ Partial Public Class frmCustomerDob
         If e.KeyCode = Keys.Enter Then
             ad = 7
             With cusflx
-                ' A row is loaded only when its name column is non-blank and column 6 holds a
-                ' positive customer code.
-                If Trim(.SelectedItems(0).SubItems(1).Text) <> "" And Val(.SelectedItems(0).SubItems(6).Text) > 0 Then
+                ' A row is loaded only when one is selected, its name column is non-blank and
+                ' column 6 holds a positive customer code.
+                If .SelectedItems.Count > 0 AndAlso (Trim(.SelectedItems(0).SubItems(1).Text) <> "" And Val(.SelectedItems(0).SubItems(6).Text) > 0) Then
                     ' The shared reader is closed before reuse, because a SqlConnection allows
                     ' only one open DataReader at a time by default.
                     If MainForm.RSS.IsClosed = False Then MainForm.RSS.Close()

@@ -306,12 +306,16 @@ Partial Public Class FrmHmchargesMinMax
                 '---------------------------------------------------------------------------
                 For I = 1 To LstProduct.Items.Count - 1
                     If LstProduct.GetItemChecked(I) Then
-                        J = 1
-                        ' Every product uses the party code from LstParty item 1. Only the four HM
-                        ' fields change, and the MC and wastage boxes are not read. Editime is not
-                        ' zero-padded, so 9h 5m 3s is stored as "9:5:3".
-                        StrSqlT.CommandText = "update " & MAINDB & ".dbo.HMMCWastageS set HMperMax=" & Val(TxtHMper.Text) & ",HMfixMax=" & Val(TxtHMfix.Text) & ",HMpcsMax=" & Val(TxtHMpcs.Text) & ",HMgmMax=" & Val(TxtHMgm.Text) & ",Edi='Y',Edistaff=@Edistaff,Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(de,'')<>'Y'   and isnull(CusCode,0)=" & Val(Trim(Mid(LstParty.Items(J), InStr(Trim(LstParty.Items(J)), "`") + 1))) & " and SubCode in(Select SubCode from " & MAINDB & ".Dbo.SubProduct where Procode=" & Val(Trim(Mid(LstProduct.Items(I), InStr(Trim(LstProduct.Items(I)), "`") + 1))) & ")"
-                        StrSqlT.ExecuteNonQuery()
+                        ' Each product is updated for every ticked party, or for every party when
+                        ' ALL PARTY or none is ticked, as leaving the party list ticks ALL. Only the
+                        ' four HM fields change, and the MC and wastage boxes are not read. Editime
+                        ' is not zero-padded, so 9h 5m 3s is stored as "9:5:3".
+                        For J = 1 To LstParty.Items.Count - 1
+                            If LstParty.GetItemChecked(J) = True Or LstParty.GetItemChecked(0) = True Or LstParty.CheckedItems.Count = 0 Then
+                                StrSqlT.CommandText = "update " & MAINDB & ".dbo.HMMCWastageS set HMperMax=" & Val(TxtHMper.Text) & ",HMfixMax=" & Val(TxtHMfix.Text) & ",HMpcsMax=" & Val(TxtHMpcs.Text) & ",HMgmMax=" & Val(TxtHMgm.Text) & ",Edi='Y',Edistaff=@Edistaff,Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(de,'')<>'Y'   and isnull(CusCode,0)=" & Val(Trim(Mid(LstParty.Items(J), InStr(Trim(LstParty.Items(J)), "`") + 1))) & " and SubCode in(Select SubCode from " & MAINDB & ".Dbo.SubProduct where Procode=" & Val(Trim(Mid(LstProduct.Items(I), InStr(Trim(LstProduct.Items(I)), "`") + 1))) & ")"
+                                StrSqlT.ExecuteNonQuery()
+                            End If
+                        Next
                         If ChkStockUpDate.Checked Then
                             ' Tagged stock counts as still on hand only while IDate is empty.
                             StrSqlT.CommandText = "update Taged set HMPer=" & Val(TxtHMper.Text) & ",HMFix=" & Val(TxtHMfix.Text) & ",HMPcs=" & Val(TxtHMpcs.Text) & ",HMGm=" & Val(TxtHMgm.Text) & ",Edi='Y',Edistaff=@Edistaff,Edidated='" & Now.ToString("dd/MMM/yyyy") & "',Editime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(IDate,'')=''  and SubCode in(Select SubCode from " & MAINDB & ".Dbo.SubProduct where Procode=" & Val(Trim(Mid(LstProduct.Items(I), InStr(Trim(LstProduct.Items(I)), "`") + 1))) & ")"

@@ -79,7 +79,7 @@ Partial Public Class FrmConversion
                     Label1.Text = "Customer Points Processing " & .Rows.Count & " - " & R & " = " & .Rows.Count - R
                     Label1.Refresh()
 
-                    SelectCom = Trim(.Item("mlh_Amount", R).Value)
+                    SelectCom = Trim(.Item("mlh_Amount", R).Value & "")
 
                     ' Val gives 0 for blank or non-numeric text, so those rows are skipped along
                     ' with real zero amounts.

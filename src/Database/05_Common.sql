@@ -39,7 +39,7 @@ CREATE TABLE SubProduct (Rno int IDENTITY(1,1) PRIMARY KEY, SubCode int, SubProN
   UnitEdit char(1), CustomerIncentive char(1), BulkRate char(1), SaleBillGenerate varchar(20), PurchaseBillGenerate varchar(20),
   SaleReturnBillGenerate varchar(20), PurchaseReturnBillGenerate varchar(20), ReceiptBillGenerate varchar(20), IssueBillGenerate varchar(20),
   SaleBillNo int, SaleReturnBillNo int, PurchaseBillNo int, PurchaseReturnBillNo int, ReceiptBillNo int, IssueBillNo int, SubName varchar(50),
-  ProjectCode int, EanCode varchar(50), Transfered varchar(1), BR1 varchar(1), BR2 varchar(1), Schedule varchar(10), Appn_Code varchar(20), CusCode decimal(20,5))
+  ProjectCode int, EanCode varchar(50), Transfered varchar(1), BR1 varchar(1), BR2 varchar(1), Schedule varchar(10), Appn_Code varchar(50), CusCode decimal(20,5))
 CREATE TABLE RateMaster (Rno int IDENTITY(1,1) PRIMARY KEY, ProCode int, SubCode int, EanCode varchar(50), MRP numeric(12,2), SalRate numeric(12,2),
   PurRate numeric(12,2), WholeSale1 numeric(12,2), WholeSale2 numeric(12,2), WholeSale3 numeric(12,2), WholeSale4 numeric(12,2), WholeSale5 numeric(12,2),
   PerAmt varchar(5), MrpAmt numeric(12,3), MrpPer numeric(12,3), SalRateAmt numeric(12,3), SalRatePer numeric(12,3),

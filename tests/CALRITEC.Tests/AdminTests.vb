@@ -120,11 +120,11 @@ Public Class AdminTests
     <Fact>
     Public Sub LoyaltyPointsConversionCopiesThePrivileges()
         Ui.Run(Sub()
-                   Exec("MAIN", "delete from Privilege", "insert into Privilege values ('7601',250,'05/Jan/2026')", "insert into Privilege values ('7602',0,'05/Jan/2026')")
-                   Exec("TRAN", "delete from CustomerPoints where Cuscode in (7601,7602)")
+                   Exec("MAIN", "delete from Privilege", "insert into Privilege values ('7601',250,'05/Jan/2026')", "insert into Privilege values ('7602',0,'05/Jan/2026')", "insert into Privilege values ('7603',NULL,'05/Jan/2026')")
+                   Exec("TRAN", "delete from CustomerPoints where Cuscode in (7601,7602,7603)")
                    Convert(OpenConversion(), "LOYALTY POINTS")
                    Assert.Equal(250D, CDec(Scalar("TRAN", "select Amount from CustomerPoints where Cuscode=7601 and RecIss='R' and Rdate='2026-01-05'")))
-                   Assert.Equal(0, Scalar("TRAN", "select count(*) from CustomerPoints where Cuscode=7602"))
+                   Assert.Equal(0, Scalar("TRAN", "select count(*) from CustomerPoints where Cuscode in (7602,7603)"))
                End Sub)
     End Sub
 

@@ -195,19 +195,20 @@ L01:
 
             ' In edit mode the old Collection and OutStanding rows are not deleted. They are
             ' flagged with de = 'Y' and a fresh set is inserted below under the same bill number
-            ' (EReceiptNo) but the new RefNo. Old rows match only when the bill number, old RefNo,
-            ' year and the date now in DtpTranDate all agree.
+            ' (EReceiptNo) but the new RefNo. Old rows match on the bill number, old RefNo and
+            ' year, so a changed DtpTranDate still finds them.
             If EntMode = 2 Then
                 TranId = EReceiptNo
+                CRSTRefNo = EReceiptNo
                 MainForm.StrSqlT.CommandText = "Update Bcontrol set RefNo=" & Ref
                 MainForm.StrSqlT.ExecuteNonQuery()
 
-                MainForm.StrSqlT.CommandText = "Update Collection set Transfered='',de='Y',DESTAFF=" & Val(conset.UserCode) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',DEtime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where BillNo=" & Val(EReceiptNo) & " and RefNo=" & Val(ERefNo) & " and YearControl =" & Trim(EYearNo) & " and Rdate='" & Format(DtpTranDate.Value, "dd/MMM/yyyy") & "'"
+                MainForm.StrSqlT.CommandText = "Update Collection set Transfered='',de='Y',DESTAFF=" & Val(conset.UserCode) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',DEtime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where BillNo=" & Val(EReceiptNo) & " and RefNo=" & Val(ERefNo) & " and YearControl =" & Trim(EYearNo)
                 MainForm.StrSqlT.ExecuteNonQuery()
 
                 ' Only OutStanding rows with Flag 'HARV' are flagged, which are the rows this form
                 ' inserts at the end of the save.
-                MainForm.StrSqlT.CommandText = "Update OutStanding set Transfered='',de='Y',DESTAFF=" & Val(conset.UserCode) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',DEtime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(Flag,'') in('HARV') and RecIssNo=" & Val(EReceiptNo) & " and RefNo=" & Val(ERefNo) & " and YearControl =" & Trim(EYearNo) & " and Rdate='" & Format(DtpTranDate.Value, "dd/MMM/yyyy") & "'"
+                MainForm.StrSqlT.CommandText = "Update OutStanding set Transfered='',de='Y',DESTAFF=" & Val(conset.UserCode) & ",dedated='" & Now.ToString("dd/MMM/yyyy") & "',DEtime='" & Now.Hour & ":" & Now.Minute & ":" & Now.Second & "' where isnull(Flag,'') in('HARV') and RecIssNo=" & Val(EReceiptNo) & " and RefNo=" & Val(ERefNo) & " and YearControl =" & Trim(EYearNo)
                 MainForm.StrSqlT.ExecuteNonQuery()
             Else
                 ServerDateString = ""
@@ -286,7 +287,8 @@ L01:
                 Next I1
                 ' The generated bill reference is "HI", the mapped stamp, "-", the YearControl,
                 ' then the branch code taken from after the backtick in CboBranch. It is used as
-                ' BillNo on every row only when CboTranNo is empty or "NONE".
+                ' BillNo on every row only when CboTranNo is empty or "NONE"; an edit keeps
+                ' EReceiptNo there.
                 CRSTRefNo = "HI" & YY1 & "-" & YY & Val(Trim(Mid(CboBranch.Text, InStr(Trim(CboBranch.Text), "`") + 1)))
             End If
             ChkOpening.Checked = False

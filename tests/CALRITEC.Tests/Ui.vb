@@ -111,6 +111,13 @@ Public Module Ui
 
     Private Sub AnswerBoxes(ByVal sender As Object, ByVal e As EventArgs)
         Ticks += 1
+        ' Each form's licence timer is stopped as the form appears, as ../shared/tools/Behind.cs does for a try: a form
+        ' whose load waits longer than the timer's second (a head office that doesn't answer) would end the run at its
+        ' first box, before the test's own stop.
+        For Each F As Form In Application.OpenForms
+            Dim P = F.GetType.GetProperty("SkTimer", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.IgnoreCase)
+            If P IsNot Nothing Then CType(P.GetValue(F), Windows.Forms.Timer).Enabled = False
+        Next
         Dim Open = Application.OpenForms.Cast(Of Form).Where(Function(X) X.Visible).ToList
         For Each F In SeenAt.Keys.Except(Open).ToList : SeenAt.Remove(F) : Printed1.Remove(F) : Next
         For Each F In Open
